@@ -1,0 +1,60 @@
+Imports LogFile
+''' <summary>
+''' Clase para representar el pedal Buddy StylusMic 7G
+''' </summary>
+Public Class CDispositivoBuddyStylusMic7G
+    Inherits CDispositivoHID
+
+    Private m_SeñalAntigua As Integer = 0
+
+    Public Overrides Property SeñalAntigua() As Integer
+        Get
+            Return m_SeñalAntigua
+        End Get
+        Set(ByVal value As Integer)
+            m_SeñalAntigua = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Crear el dispositivo Buddy 7G
+    ''' </summary>
+    Public Sub New()
+        MyBase.New("1773", "7107")
+        m_Nombre = "Buddy StylusMic 7G"
+        m_tipoUSB = TipoUSB.BuddyStylusMic
+        DevicePathContains = "PID_7107&MI_05"
+
+        NumeroTeclas = 3
+        NombreTeclas = New String(2) {"Up", "Down", "USB Connector"}
+    End Sub
+
+
+    ''' <summary>
+    ''' Convertir la señal recibida en información para el programador
+    ''' </summary>
+    Public Overrides Function ConvertirSeñal(ByVal bufferRecibido() As Byte) As Integer
+        Try
+            ' This reads byte 7, and reports shorter than eight bytes fail and return 0.
+            Dim InfoUSB As Integer = bufferRecibido(7)
+            Dim informacion As String
+            informacion = 0
+            ' Weights follow index order, one per declared key: index 0 adds 1, index 1 adds 2 and
+            ' index 2 adds 4. Indices 0 and 2 together give 5.
+            If BTF(InfoUSB, 0) = 1 Then
+                informacion += 1
+            End If
+
+            If BTF(InfoUSB, 1) = 1 Then
+                informacion += 2
+            End If
+
+            If BTF(InfoUSB, 2) = 1 Then
+                informacion += 4
+            End If
+            Return CInt(informacion)
+        Catch ex As Exception
+            CLogFile.addError(ex)
+        End Try
+    End Function
+End Class

@@ -1,0 +1,24 @@
+#!/usr/bin/env bash
+# Builds every part into build/ and runs the tests there under Mono (see README.md).
+set -uo pipefail
+cd "$(dirname "$0")"
+dotnet build Octopus.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
+runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
+cp -f "$runner"/* build/
+export MONO_IOMAP=all HOME="$(mktemp -d)"
+export XDG_CONFIG_HOME="$HOME/.config" MONO_REGISTRY_PATH="$HOME/registry"
+cd build
+xvfb-run -a mono xunit.console.exe $(ls *.Tests.dll) -noshadow -xml ../test-results.xml
+rc=$?
+cd ..
+python3 - <<'PY'
+import xml.etree.ElementTree as ET
+try:
+    r = ET.parse("test-results.xml").getroot()
+    p = sum(int(a.get("passed", 0)) for a in r.iter("assembly"))
+    f = sum(int(a.get("failed", 0)) + int(a.get("errors", 0) or 0) for a in r.iter("assembly"))
+except Exception:
+    p, f = 0, 1
+print(f"{p} passed, {f} failed")
+PY
+exit $rc

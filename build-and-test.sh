@@ -2,6 +2,7 @@
 # Builds every part into build/ and runs the tests there under Mono (see README.md).
 set -uo pipefail
 cd "$(dirname "$0")"
+for s in stubs/*/build.sh; do [ -f "$s" ] && { bash "$s" || { echo "0 passed, 1 failed"; exit 1; }; }; done
 dotnet build Octopus.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
 cp -f "$runner"/* build/

@@ -36,6 +36,7 @@ Public Enum ComandoDragon
     EsoSubrayado
     AnularSeleccion
     ATrabajar
+    deshacer
 End Enum
 
 <TypeConverter(GetType(LocalizedEnumConverter))> _

@@ -136,26 +136,18 @@ Public Class ConfiguracionTecla
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Stores the manual configuration but sets the mode to Transcripcion, so toString describes
-    ''' the transcription field, not this one.
-    ''' </summary>
     Public Sub New(ByVal ConfTranscripcionManual As ConfiguracionManual)
         Try
-            m_TipoIndividual = Modo.Transcripcion
+            m_TipoIndividual = Modo.Manual
             m_ConfTranscripcionManual = ConfTranscripcionManual
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Stores the text configuration under mode Transcripcion; toString reads the transcription
-    ''' field, which this constructor leaves Nothing.
-    ''' </summary>
     Public Sub New(ByVal ConfTexto As ConfiguracionTexto)
         Try
-            m_TipoIndividual = Modo.Transcripcion
+            m_TipoIndividual = Modo.Texto
             m_ConfTexto = ConfTexto
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
@@ -164,7 +156,7 @@ Public Class ConfiguracionTecla
 
     Public Sub New(ByVal ConfScript As ConfiguracionScript)
         Try
-            m_TipoIndividual = Modo.Transcripcion
+            m_TipoIndividual = Modo.Script
             m_ConfScript = ConfScript
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
@@ -173,7 +165,7 @@ Public Class ConfiguracionTecla
 
     Public Sub New(ByVal ConfLanzarAplicacion As ConfiguracionLanzarAplicacion)
         Try
-            m_TipoIndividual = Modo.Transcripcion
+            m_TipoIndividual = Modo.LanzarAplicacion
             m_ConfLanzarAplicacion = ConfLanzarAplicacion
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)

@@ -225,7 +225,11 @@ Public Class CDatosLicencia
     Public Sub MeterCodigoRegistro()
         'Guardamos los datos en el registro
         Try
-            My.Computer.Registry.SetValue(RUTA_REGISTRO & m_NombreAplicacion, CODIGO_REG, m_CodigoActivacionReg)
+            If CUtilidades.sistemaOperativo64Bits Then
+                My.Computer.Registry.SetValue(RUTA_REGISTRO_64 & m_NombreAplicacion, CODIGO_REG, m_CodigoActivacionReg)
+            Else
+                My.Computer.Registry.SetValue(RUTA_REGISTRO & m_NombreAplicacion, CODIGO_REG, m_CodigoActivacionReg)
+            End If
         Catch ex As Exception
             addError(ex)
         End Try
@@ -384,7 +388,7 @@ Public Class CDatosLicencia
                             Proceso.StartInfo.Arguments = ArgumentoLinea(m_diskSerialReg) & " " & ArgumentoLinea(m_CodigoActivacionReg) & " " & ArgumentoLinea(m_CodigoTelefonicoReg) & " " & ArgumentoLinea(m_Version)
                             Proceso.Start()
                             If Proceso.WaitForExit(10000) Then 'Esperamos 10 segundos
-                                licenciaValida = (Proceso.ExitCode <> 0)
+                                licenciaValida = (Proceso.ExitCode = 1)
                             End If
                         End If
                     ElseIf m_volSerial = m_volSerialReg Then 'Miramos si tenemos volSerial
@@ -527,9 +531,9 @@ Public Class CDatosLicencia
         Dim codigoDesencriptado As String = ""
         Try
             If CUtilidades.sistemaOperativo64Bits Then
-                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO_64 & m_NombreAplicacion, DISK_SERIAL, "")
+                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO_64 & m_NombreAplicacion, DISK_SERIAL_REG, "")
             Else
-                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO & m_NombreAplicacion, DISK_SERIAL, "")
+                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO & m_NombreAplicacion, DISK_SERIAL_REG, "")
             End If
         Catch ex As Exception
             addError(ex)
@@ -544,9 +548,9 @@ Public Class CDatosLicencia
         Dim codigoDesencriptado As String = ""
         Try
             If CUtilidades.sistemaOperativo64Bits Then
-                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO_64 & m_NombreAplicacion, VOL_SERIAL, "")
+                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO_64 & m_NombreAplicacion, VOLUMEN_SERIAL_REG, "")
             Else
-                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO & m_NombreAplicacion, VOL_SERIAL, "")
+                codigoDesencriptado = My.Computer.Registry.GetValue(RUTA_REGISTRO & m_NombreAplicacion, VOLUMEN_SERIAL_REG, "")
             End If
         Catch ex As Exception
             addError(ex)

@@ -44,7 +44,7 @@ Public Class CFechaSaaS
     ''' <param name="nombreAplicacion">nombre de la aplicación</param>
     ''' <remarks></remarks>
     Public Sub New(ByVal codigo As String, ByVal nombreAplicacion As String)
-        m_DatosLicencia = New CDatosLicencia(codigo, Nothing)
+        m_DatosLicencia = New CDatosLicencia(nombreAplicacion, codigo)
         m_NombreFichero = m_DatosLicencia.CalcularCodigoActivacionTelefonica()
         m_RutaFichero = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & System.IO.Path.DirectorySeparatorChar & _
                         My.Application.Info.CompanyName & System.IO.Path.DirectorySeparatorChar & _

@@ -51,12 +51,13 @@ Public Class frmActivacion
                 m_Version = My.Application.CommandLineArgs(3)
             End If
 
+            If My.Application.CommandLineArgs.Count > 1 Then Globales.lengua = My.Application.CommandLineArgs(1)
             If (String.IsNullOrEmpty(m_NombreAplicacion)) Then
                 m_Version = "100"
                 m_NombreAplicacion = "Octopus"
             End If
 
-            datosLicencia = New CDatosLicencia(m_NombreAplicacion, Nothing)
+            datosLicencia = New CDatosLicencia(m_NombreAplicacion)
 
             'Saber si viene con codigo de activación o no.
             If My.Application.CommandLineArgs.Count > 4 Then
@@ -127,7 +128,7 @@ Public Class frmActivacion
 
         If gbxOnline.Visible Then
             Dim re As CActivacion.RespuestaActivacion = ActivarOnline()
-            If re = CActivacion.RespuestaActivacion.ActivadoCorrectamente Then
+            If re = CActivacion.RespuestaActivacion.EXITO Then
                 If (datosLicencia.ObtenerCodigoReg = String.Empty) Then
                     CContador.IniciarContador(datosLicencia.CodigoActivacionReg, m_Version)
                 End If
@@ -143,7 +144,7 @@ Public Class frmActivacion
                 ejecuciones.CrearEjecucionesDePrueba(txtCodigo.Text)
                 Environment.Exit(1)
                 Application.Exit()
-            ElseIf re = CActivacion.RespuestaActivacion.NoTelefonos Then
+            ElseIf re = CActivacion.RespuestaActivacion.NingunTelefono Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.ningunTelefono, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                     MessageBoxDefaultButton.Button1)
                 If Me.txtOnlineTelefono.Text = "" Then
@@ -151,7 +152,7 @@ Public Class frmActivacion
                 ElseIf Me.txtOnlineMovil.Text = "" Then
                     Me.txtOnlineMovil.Focus()
                 End If
-            ElseIf re = CActivacion.RespuestaActivacion.CampoVacio Then
+            ElseIf re = CActivacion.RespuestaActivacion.CamposIncompletos Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.debeRellenarTodosCampos, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                     MessageBoxDefaultButton.Button1)
                 If Me.txtCodigo.Text = "" Then
@@ -195,33 +196,33 @@ Public Class frmActivacion
                     MessageBoxDefaultButton.Button1)
                 Me.txtOnlineRepetirEmail.Focus()
                 Me.txtOnlineRepetirEmail.SelectAll()
-            ElseIf re = CActivacion.RespuestaActivacion.FALLO_CONEXION_TELEFONO Then
+            ElseIf re = CActivacion.RespuestaActivacion.ErrorDeConexion Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.errorDeConexion, My.Resources.TerrorDeConexion, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                      MessageBoxDefaultButton.Button1)
-            ElseIf re = CActivacion.RespuestaActivacion.VERSION_INCORRECTA Then
+            ElseIf re = CActivacion.RespuestaActivacion.VersionIncorrecta Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.versionIncorrecta, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                      MessageBoxDefaultButton.Button1)
-            ElseIf re = CActivacion.RespuestaActivacion.ERROR_CONTRASEÑA Then
+            ElseIf re = CActivacion.RespuestaActivacion.LaFirmaNoCoincide Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.laFirmaNoCoincide, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                      MessageBoxDefaultButton.Button1)
-            ElseIf re = CActivacion.RespuestaActivacion.SUPERADO_NUM_INSTALACIONES Then
+            ElseIf re = CActivacion.RespuestaActivacion.NumeroMaximoDeInstalaciones Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.numMaxDeInstalaciones, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                      MessageBoxDefaultButton.Button1)
-            ElseIf re = CActivacion.RespuestaActivacion.CodigoNoCorrecto Then
+            ElseIf re = CActivacion.RespuestaActivacion.CodigoNoExistente Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.CodNoCorr, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                      MessageBoxDefaultButton.Button1)
                 Me.txtCodigo.Focus()
             ElseIf re = CActivacion.RespuestaActivacion.firewall Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.firewall, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                          MessageBoxDefaultButton.Button1)
-            ElseIf re = CActivacion.RespuestaActivacion.INDETERMINADO Then
+            ElseIf re = CActivacion.RespuestaActivacion.CausaDesconocida Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.causaDesconocida, My.Resources.activProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                      MessageBoxDefaultButton.Button1)
             End If
 
         Else
             Dim re As CActivacion.RespuestaActivacion = ActivarTel()
-            If re = CActivacion.RespuestaActivacion.ActivadoCorrectamente Then
+            If re = CActivacion.RespuestaActivacion.EXITO Then
                 If (datosLicencia.ObtenerCodigoReg = String.Empty) Then
                     CContador.IniciarContador(datosLicencia.CodigoActivacionReg, m_Version)
                 End If
@@ -238,7 +239,7 @@ Public Class frmActivacion
                   MessageBoxDefaultButton.Button1)
                 Environment.Exit(1)
                 Application.Exit()
-            ElseIf re = CActivacion.RespuestaActivacion.CampoVacio Then
+            ElseIf re = CActivacion.RespuestaActivacion.CamposIncompletos Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.debeRellenarTodosCampos, My.Resources.activProgramTele, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                   MessageBoxDefaultButton.Button1)
 
@@ -247,7 +248,7 @@ Public Class frmActivacion
                 ElseIf Me.txtTelCodigo.Text = "" Then
                     Me.txtTelCodigo.Focus()
                 End If
-            ElseIf re = CActivacion.RespuestaActivacion.ClaveNoCorrecta Then
+            ElseIf re = CActivacion.RespuestaActivacion.ActivacionTelefonicaFallida Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.algunCodNoCorrecto, My.Resources.activProgramTele, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                            MessageBoxDefaultButton.Button1)
             End If

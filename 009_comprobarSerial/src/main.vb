@@ -44,7 +44,7 @@ Module Main
                 respuesta = activacion.Activar
 
                 ' Tratamiento si fallan las activaciones...
-                If respuesta = Activacion.CActivacion.RespuestaActivacion.ActivacionCorrecta Then
+                If respuesta = Global.Activacion.CActivacion.RespuestaActivacion.EXITO Then
                     exitCode = 1
                 Else
                     exitCode = -1

@@ -745,7 +745,7 @@ Public Class DragonInterface
                 buscarCampo()
             End If
 
-            o = New ConfiguracionComandos(ComandoDragon.siguiente_campo)
+            o = New ConfiguracionComandos(ComandoDragon.CampoSiguiente)
             If o.ComandoString(GetCultureDragon()) = comando Then
                 buscarCampo(False)
             End If

@@ -147,10 +147,9 @@ Public Class frmOptions
                         'guardamos todos los datos en el fichero <<filename>>.ini
                         'antes nos aseguramos de que el directorio para las learnings existe!
                         Try
-                            ' "USB" is a relative path, so it resolves against the current working
-                            ' directory, not the executable's folder.
-                            If (Not (IO.Directory.Exists("USB"))) Then
-                                IO.Directory.CreateDirectory("USB")
+                            ' "USB" is in the program's folder, where AnnadirTodosDispositivos reads it.
+                            If (Not (IO.Directory.Exists(IO.Path.Combine(My.Application.Info.DirectoryPath, "USB")))) Then
+                                IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "USB"))
                             End If
                         Catch ex As Exception
                             addError(ex.ToString)
@@ -160,7 +159,7 @@ Public Class frmOptions
                             ' The file holds seven lines in this order: vid, pid, name, key count,
                             ' byte indexes, key values, MI code. False overwrites any earlier
                             ' learning for the same vid/pid.
-                            Dim fic As New IO.StreamWriter("USB" & IO.Path.DirectorySeparatorChar & m_FileName & ".ini", False)
+                            Dim fic As New IO.StreamWriter(IO.Path.Combine(My.Application.Info.DirectoryPath, "USB", m_FileName & ".ini"), False)
                             fic.WriteLine(vid)
                             fic.WriteLine(pid)
                             fic.WriteLine(m_FileName)

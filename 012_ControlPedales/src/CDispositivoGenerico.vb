@@ -49,13 +49,13 @@ Public Class CDispositivoGenerico
             Dim informacion As String
             informacion = 0
             ' Pedal i matches when the byte at index m_poscionByte(i) equals m_posicionBIT(i) as a
-            ' whole value. A match sets 2^i instead of adding it, so the highest matching index
-            ' wins. With positions {1,1} and values {4,8}, byte 1 = 8 gives 2. A position past the
+            ' whole value. Each match adds 2^i, so pedals held together add up. With positions
+            ' {1,2} and values {4,8}, byte 1 = 4 and byte 2 = 8 give 3. A position past the
             ' buffer end never matches.
             For i As Integer = 0 To m_posicionBIT.Count - 1
                 For h As Integer = 0 To bufferRecibido.Length - 1
                     If bufferRecibido(h) = m_posicionBIT(i) And h = m_poscionByte(i) Then
-                        informacion = Math.Pow(2, i)
+                        informacion += Math.Pow(2, i)
                     End If
                 Next
             Next

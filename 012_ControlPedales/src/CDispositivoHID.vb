@@ -313,10 +313,10 @@ Public MustInherit Class CDispositivoHID
                     ' the read completes.
                     Marshal.Copy(unManagedBuffer, inputReportBuffer, 0, longitud)
                     señal = ConvertirSeñal(inputReportBuffer)
-                    ' SpeechWare devices get single, double and long press detection; others get
+                    ' JalvaRio devices get single, double and long press detection; others get
                     ' plain press and release. A -1 from ConvertirSeñal skips the report and
                     ' leaves SeñalAntigua untouched.
-                    If m_Nombre.StartsWith("SpeechWare") Then
+                    If m_tipoUSB = TipoUSB.JalvaRio Then
                         LanzarEventosJalvaRio(señal, SeñalAntigua)
                         SeñalAntigua = señal
                     ElseIf señal <> -1 Then
@@ -399,7 +399,7 @@ Public MustInherit Class CDispositivoHID
         Try
             Dim i As Integer
             Dim Change As Integer = oldmax Xor signal
-            For i = 0 To m_NumeroTeclas
+            For i = 0 To m_NumeroTeclas - 1
                 If (BTF(Change, i) <> 0) Then 'Si hubo cambio en ese botón
                     If BTF(oldmax, i) = 1 Then 'Si el botón que ha cambiado estaba a 1
                         If boolPulsacionLarga Then
@@ -463,7 +463,7 @@ Public MustInherit Class CDispositivoHID
         Try
             Dim i As Integer
             Dim Change As Integer = oldmax Xor signal
-            For i = 0 To m_NumeroTeclas
+            For i = 0 To m_NumeroTeclas - 1
                 If (BTF(Change, i) <> 0) Then 'Si hubo cambio en ese botón
                     If BTF(oldmax, i) = 1 Then 'Si el botón que ha cambiado estaba a 1
                         RaiseEvent PUp(Me, CInt(2 ^ i), signal)

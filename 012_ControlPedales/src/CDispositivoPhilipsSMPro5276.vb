@@ -8,7 +8,7 @@ Public Class CDispositivoPhilipsSMPro5276
         m_Nombre = "Philips SpeechMike Pro 5276"
         m_tipoUSB = TipoUSB.SpeechMikePro5276
         ' Matching is limited to the device path containing interface MI_04.
-        DevicePathContains = "PID_149a&MI_04"
+        DevicePathContains = "PID_149A&MI_04"
         NumeroTeclas = 10
         NombreTeclas = New String() {"EOL", "Record", "INS/OVR", "F.RWD", "Play/Stop", "F.FWD", "F1", "F2", "F3", "F4"}
     End Sub

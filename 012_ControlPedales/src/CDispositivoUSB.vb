@@ -34,6 +34,7 @@ Public Class CDispositivoUSB
         Pedal = 0
         Grabadora = 1
         JalvaRio = 2
+        HID = 3
     End Enum
 
     '------------------------------------------------------

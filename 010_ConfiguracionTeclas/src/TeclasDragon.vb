@@ -166,7 +166,7 @@ Public Class TeclasDragon
                 If (resultado.Success AndAlso resultado.Groups.Count > 1) Then
                     Me.m_PresionarParaHablar = ConvertirKey(resultado.Groups(1).ToString)
                 End If
-                resultado = RegularExpressions.Regex.Match(textoFichero, TEXTO_REPRODUCIR + "=(.*)")
+                resultado = RegularExpressions.Regex.Match(textoFichero, "(?m)^" + TEXTO_REPRODUCIR + "=(.*)")
                 If (resultado.Success AndAlso resultado.Groups.Count > 1) Then
                     Me.m_Reproducir = ConvertirKey(resultado.Groups(1).ToString)
                 End If

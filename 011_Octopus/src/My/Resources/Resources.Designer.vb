@@ -1281,6 +1281,16 @@ Namespace My.Resources
         '''<summary>
         '''  Busca un recurso adaptado de tipo System.Drawing.Icon similar a (Icono).
         '''</summary>
+        Friend ReadOnly Property QuickTypist_icono() As System.Drawing.Icon
+            Get
+                Dim obj As Object = ResourceManager.GetObject("QuickTypist_icono", resourceCulture)
+                Return CType(obj,System.Drawing.Icon)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Busca un recurso adaptado de tipo System.Drawing.Icon similar a (Icono).
+        '''</summary>
         Friend ReadOnly Property SolsaNo_icono() As System.Drawing.Icon
             Get
                 Dim obj As Object = ResourceManager.GetObject("SolsaNo_icono", resourceCulture)

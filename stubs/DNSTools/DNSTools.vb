@@ -1,5 +1,5 @@
 ' Stand-in for the Dragon NaturallySpeaking SDK type library DNSTools: the engine control, the voice
-' commands and the microphone button, with only the members Octopus calls. There is no speech engine
+' commands and the microphone button, with only the members the program calls. There is no speech engine
 ' here. One engine per process keeps its state in memory (loaded speaker, microphone state, hotkey
 ' options) and raises the events of the registered controls when that state changes. The engine counts
 ' as running while a process named natspeak exists. ExecuteScript and RecognitionMimic write what they
@@ -112,7 +112,9 @@ Namespace DNSTools
         Private Shared ModoReconocimiento As Short = 0 ' normal mode; nothing here changes it
         Private Shared ReadOnly Registrados As New List(Of DgnEngineControlClass)
         Private Shared Vigilante As Timer
-        Private Shared EstabaEnMarcha As Boolean
+        ' Ids of the natspeak process that holds the loaded speaker and of the one the watcher follows.
+        Private Shared s_ProcesoUsuario As Integer
+        Private Shared s_ProcesoVigilado As Integer
 
         Private m_Contexto As SynchronizationContext
         Private m_Hilo As Thread
@@ -123,19 +125,50 @@ Namespace DNSTools
         Public Event DialogClosed(ByRef Dialog As DgnDialogConstants, ByRef ExitCode As Integer) Implements DgnEngineControl_Event.DialogClosed
         Public Event DragonBarStatusChanged(ByRef Status As DragonBarStatusConstants) Implements DgnEngineControl_Event.DragonBarStatusChanged
 
-        Friend Shared Function MotorEnMarcha() As Boolean
-            Dim procesos As Process() = Process.GetProcessesByName("natspeak")
-            For Each p As Process In procesos
+        ''' <summary>
+        ''' Id of a running natspeak process, 0 when there is none.
+        ''' </summary>
+        Private Shared Function ProcesoMotor() As Integer
+            Dim id As Integer = 0
+            For Each p As Process In Process.GetProcessesByName("natspeak")
+                If id = 0 Then id = p.Id
                 p.Dispose()
             Next
-            Return procesos.Length > 0
+            Return id
+        End Function
+
+        Private Shared Function Vivo(ByVal id As Integer) As Boolean
+            Try
+                Using p As Process = Process.GetProcessById(id)
+                    Return p.ProcessName = "natspeak"
+                End Using
+            Catch
+                Return False
+            End Try
         End Function
 
         Friend Shared ReadOnly Property HayUsuario As Boolean
             Get
-                Return Actual IsNot Nothing
+                Return Cargado() IsNot Nothing
             End Get
         End Property
+
+        ''' <summary>
+        ''' The loaded speaker; once natspeak has gone, the engine's speaker and options are gone too.
+        ''' </summary>
+        Private Shared Function Cargado() As Perfil
+            If Actual IsNot Nothing AndAlso Not Vivo(s_ProcesoUsuario) Then Olvidar()
+            Return Actual
+        End Function
+
+        Private Shared Sub Olvidar()
+            SyncLock Cerrojo
+                Actual = Nothing
+                Opciones.Clear()
+                Modificado = False
+            End SyncLock
+            DgnMicBtnClass.CambiarEstado(DgnMicStateConstants.DgnMicState_Off)
+        End Sub
 
         Friend Shared Sub Anotar(ByVal que As String, ByVal texto As String)
             LogFile.CLogFile.addDebug("DNSTools " & que & ": " & texto)
@@ -164,24 +197,22 @@ Namespace DNSTools
         End Sub
 
         ''' <summary>
-        ''' Polls for the natspeak process; when it has gone, the engine closes its speaker and tells
+        ''' Follows the natspeak process; when it has gone, the engine closes its speaker and tells
         ''' its clients, then forgets them.
         ''' </summary>
         Private Shared Sub Vigilar(ByVal estado As Object)
-            Dim enMarcha As Boolean = MotorEnMarcha()
-            If EstabaEnMarcha AndAlso Not enMarcha Then
+            If s_ProcesoVigilado = 0 Then
+                s_ProcesoVigilado = ProcesoMotor()
+            ElseIf Not Vivo(s_ProcesoVigilado) Then
                 Avisar(Sub(e) e.AvisarCierre())
+                Olvidar()
                 SyncLock Cerrojo
-                    Actual = Nothing
-                    Opciones.Clear()
-                    Modificado = False
                     Registrados.Clear()
-                    Vigilante.Dispose()
+                    If Vigilante IsNot Nothing Then Vigilante.Dispose()
                     Vigilante = Nothing
+                    s_ProcesoVigilado = 0
                 End SyncLock
-                DgnMicBtnClass.CambiarEstado(DgnMicStateConstants.DgnMicState_Off)
             End If
-            EstabaEnMarcha = enMarcha
         End Sub
 
         Private Sub AvisarCierre()
@@ -199,7 +230,7 @@ Namespace DNSTools
         End Sub
 
         Private Shared Sub ExigirUsuario()
-            If Actual Is Nothing Then Throw New COMException("No speaker is loaded.")
+            If Cargado() Is Nothing Then Throw New COMException("No speaker is loaded.")
         End Sub
 
         Public Sub Register(Optional ByVal Flags As Integer = 0) Implements IDgnEngineControl.Register
@@ -208,7 +239,7 @@ Namespace DNSTools
                 m_Contexto = SynchronizationContext.Current
                 m_Hilo = Thread.CurrentThread
                 If Vigilante Is Nothing Then
-                    EstabaEnMarcha = MotorEnMarcha()
+                    s_ProcesoVigilado = ProcesoMotor()
                     Vigilante = New Timer(AddressOf Vigilar, Nothing, 1000, 1000)
                 End If
             End SyncLock
@@ -226,7 +257,7 @@ Namespace DNSTools
 
         Public ReadOnly Property EngineRunning As Boolean Implements IDgnEngineControl.EngineRunning
             Get
-                Return MotorEnMarcha()
+                Return ProcesoMotor() <> 0
             End Get
         End Property
 
@@ -236,15 +267,16 @@ Namespace DNSTools
         ''' </summary>
         Public Property Speaker As String Implements IDgnEngineControl.Speaker
             Get
-                SyncLock Cerrojo
-                    Return If(Actual Is Nothing, "", Actual.Nombre)
-                End SyncLock
+                Dim p As Perfil = Cargado()
+                Return If(p Is Nothing, "", p.Nombre)
             End Get
             Set(ByVal value As String)
                 SpeakerClose()
                 If String.IsNullOrEmpty(value) Then Return
-                If Not MotorEnMarcha() Then Throw New COMException("The speech engine is not running.")
+                Dim motor As Integer = ProcesoMotor()
+                If motor = 0 Then Throw New COMException("The speech engine is not running.")
                 SyncLock Cerrojo
+                    s_ProcesoUsuario = motor
                     Dim p As Perfil = Nothing
                     If Not Perfiles.TryGetValue(value, p) Then
                         p = New Perfil With {.Nombre = value, .Lengua = LenguaDe(CultureInfo.CurrentCulture)}
@@ -287,14 +319,9 @@ Namespace DNSTools
         ''' Tells the clients first, then drops the speaker, its unsaved options, and turns the mic off.
         ''' </summary>
         Public Sub SpeakerClose() Implements IDgnEngineControl.SpeakerClose
-            If Actual Is Nothing Then Return
+            If Cargado() Is Nothing Then Return
             Avisar(Sub(e) e.AvisarCierreUsuario())
-            SyncLock Cerrojo
-                Actual = Nothing
-                Opciones.Clear()
-                Modificado = False
-            End SyncLock
-            DgnMicBtnClass.CambiarEstado(DgnMicStateConstants.DgnMicState_Off)
+            Olvidar()
         End Sub
 
         Public ReadOnly Property SpeakerModified As Boolean Implements IDgnEngineControl.SpeakerModified
@@ -305,7 +332,7 @@ Namespace DNSTools
 
         Public Function SpeakerLanguage(Optional ByVal SpeakerName As String = "") As DgnLanguageConstants Implements IDgnEngineControl.SpeakerLanguage
             SyncLock Cerrojo
-                Dim p As Perfil = Actual
+                Dim p As Perfil = Cargado()
                 If Not String.IsNullOrEmpty(SpeakerName) AndAlso Not Perfiles.TryGetValue(SpeakerName, p) Then p = Nothing
                 If p Is Nothing Then Throw New COMException("Unknown speaker.")
                 Return p.Lengua
@@ -317,7 +344,7 @@ Namespace DNSTools
         ''' </summary>
         Public ReadOnly Property SpeakerLMECompleted As Boolean Implements IDgnEngineControl.SpeakerLMECompleted
             Get
-                Return Actual IsNot Nothing
+                Return Cargado() IsNot Nothing
             End Get
         End Property
 

@@ -313,7 +313,7 @@ int WaitForSingleObject(intptr_t h, int ms)
         for (f = NULL, i = 0; i < 64 && !f; i++)
             if (files[i].used && files[i].pending && files[i].ev == h)
                 f = &files[i];
-        if (f && listed(f->dev.path) && next_report(f, rep)) {
+        if (f && next_report(f, rep) && listed(f->dev.path)) {
             memcpy(f->buf, rep, f->blen);
             f->pending = 0;
             pthread_mutex_unlock(&mu);

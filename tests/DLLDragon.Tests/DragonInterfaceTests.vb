@@ -51,7 +51,8 @@ Public Class DragonInterfaceTests
 
     Private Shared Function LogDesde(ByVal inicio As Long) As String
         Using f As New FileStream(CLogFile.fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            f.Seek(inicio, SeekOrigin.Begin)
+            ' A log that has rotated meanwhile is read from its start.
+            If f.Length >= inicio Then f.Seek(inicio, SeekOrigin.Begin)
             Return New StreamReader(f).ReadToEnd()
         End Using
     End Function

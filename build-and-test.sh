@@ -9,17 +9,20 @@ cp -f "$runner"/* build/
 export MONO_IOMAP=all HOME="$(mktemp -d)"
 export XDG_CONFIG_HOME="$HOME/.config" MONO_REGISTRY_PATH="$HOME/registry"
 cd build
-xvfb-run -a mono xunit.console.exe $(ls *.Tests.dll) -noshadow -xml ../test-results.xml
-rc=$?
+rc=0; rm -f ../test-results-*.xml
+for t in *.Tests.dll; do
+  xvfb-run -a mono xunit.console.exe "$t" -noshadow -xml "../test-results-${t%.dll}.xml" || rc=1
+done
 cd ..
 python3 - <<'PY'
-import xml.etree.ElementTree as ET
-try:
-    r = ET.parse("test-results.xml").getroot()
-    p = sum(int(a.get("passed", 0)) for a in r.iter("assembly"))
-    f = sum(int(a.get("failed", 0)) + int(a.get("errors", 0) or 0) for a in r.iter("assembly"))
-except Exception:
-    p, f = 0, 1
+import glob, xml.etree.ElementTree as ET
+p = f = 0
+for x in glob.glob("test-results-*.xml"):
+    try:
+        for a in ET.parse(x).getroot().iter("assembly"):
+            p += int(a.get("passed", 0)); f += int(a.get("failed", 0)) + int(a.get("errors", 0) or 0)
+    except Exception:
+        f += 1
 print(f"{p} passed, {f} failed")
 PY
 exit $rc

@@ -16,6 +16,9 @@ Public Class CServidorLicencias
         m_Escucha = New TcpListener(IPAddress.Loopback, puerto)
     End Sub
 
+    ''' <summary>Si escribe cada petición y su respuesta en la consola.</summary>
+    Public Property Eco() As Boolean
+
     Public ReadOnly Property Puerto() As Integer
         Get
             Return CType(m_Escucha.LocalEndpoint, IPEndPoint).Port
@@ -96,7 +99,7 @@ Public Class CServidorLicencias
                 SyncLock m_Peticiones
                     m_Peticiones.Add(destino)
                 End SyncLock
-                Console.WriteLine(partes(0) & " " & destino & " -> " & If(cuerpo, "404").Replace(vbCrLf, "|"))
+                If Eco Then Console.WriteLine(partes(0) & " " & destino & " -> " & If(cuerpo, "404").Replace(vbCrLf, "|"))
                 Dim datos() As Byte = Encoding.UTF8.GetBytes(If(cuerpo, ""))
                 Dim texto As String = "HTTP/1.1 " & If(cuerpo Is Nothing, "404 Not Found", "200 OK") & vbCrLf & _
                     "Content-Type: text/plain; charset=utf-8" & vbCrLf & "Content-Length: " & datos.Length & vbCrLf & _

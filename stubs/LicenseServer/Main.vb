@@ -6,6 +6,7 @@ Module Main
         Dim puerto As Integer = 8642
         If args.Length > 0 Then puerto = CInt(args(0))
         Dim servidor As New CServidorLicencias(puerto)
+        servidor.Eco = True
         servidor.Iniciar()
         Console.WriteLine("Licence server stand-in listening on 127.0.0.1:" & servidor.Puerto & " (refuses every licence)")
         System.Threading.Thread.Sleep(System.Threading.Timeout.Infinite)

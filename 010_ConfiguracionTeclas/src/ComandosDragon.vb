@@ -37,6 +37,16 @@ Public Enum ComandoDragon
     AnularSeleccion
     ATrabajar
     deshacer
+    IniciarTranscripción
+    FinalizarTranscripción
+    RetrocederCorreccion
+    AvanzarCorreccion
+    Intro
+    Escape
+    Dictar
+    Detener
+    NextMicrophone
+    StopVoice
 End Enum
 
 <TypeConverter(GetType(LocalizedEnumConverter))> _

@@ -46,6 +46,7 @@ Public Enum ModoTranscripcionCorreccionRapida
     IrIzquierda
     Cerrar
     Aceptar
+    AbrirMenu
 End Enum
 
 ''' <summary>
@@ -69,6 +70,14 @@ Public Enum ModoTranscripcion
     SeleccionarAtras
     CorrectionAdelante
     CorrectionAtras
+    MostrarSugerencias
+    pulsar_3_veces
+    Gestion_Ventanas
+    cambiar_autoscroll
+    dictar_direccion
+    pulsar_Lateral
+    reconocimiento_micro_toggle
+    Yes_No
 End Enum
 
 ''' <summary>
@@ -93,6 +102,13 @@ Public Enum Modo
     Wait
     Windows
     Avanzado
+    Inicialization
+    Mouse
+    Macro
+    Sonidos
+    Accion_Compuesta
+    Deshabilitada
+    Arpegiador
 End Enum
 
 <Serializable()> _
@@ -119,6 +135,7 @@ Public Enum ModoFuncionesDragonHotKeys
     CampoSiguiente
     Reproducir
     PresionarParaHablar
+    Cursor
 End Enum
 
 <TypeConverter(GetType(LocalizedEnumConverter))> _

@@ -33,7 +33,7 @@ Partial Public Class Octopus
                 Dim dispositivo As CDispositivoHID = Nothing
                 Try
                     For Each dispositivoActual As CDispositivoHID In m_DispositivosConectados.ListaDispositivos
-                        If dispositivoActual.TipoUSBHid = TipoUSB.TecladoTeclas Then
+                        If dispositivoActual.TipoUSBHid = TipoUSB.Keyboard Then
                             dispositivo = dispositivoActual
                             Exit For
                         End If
@@ -102,8 +102,8 @@ Partial Public Class Octopus
 
     Private Sub NotifyIcon_MouseDoubleClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon.MouseDoubleClick
         Try
-            If My.Settings.ModoVista = ModoVista.NotifyMode Then
-                cambiarModoVista(ModoVista.FullMode)
+            If My.Settings.ModoVista = ModoVista.SoloIcono Then
+                cambiarModoVista(ModoVista.Flotante)
             Else
                 If Me.Visible And Me.WindowState = FormWindowState.Minimized Then
                     Me.WindowState = FormWindowState.Normal
@@ -131,7 +131,7 @@ Partial Public Class Octopus
 
     Private Sub CambiarImagenPedal(ByVal tipo As TipoUSB, ByVal numeroPedales As Integer, ByVal pedalActual As Integer)
         Try
-            If Not tipo = TipoUSB.TecladoTeclas And Not tipo = TipoUSB.Teclado Then
+            If Not tipo = TipoUSB.Keyboard And Not tipo = TipoUSB.Keyboard Then
                 If tipo = TipoUSB.BuddyBarra Then
                     Select Case pedalActual
                         Case -1

@@ -427,12 +427,12 @@ Partial Public Class Octopus
             listaModosMenu.Add(MenuModosManual)
 
             listaModosVista.Clear()
-            listaModosVista.Add(ConfiguracionTeclas.ModoVista.SóloIcono, SóloIconoToolStripMenuItem)
-            listaModosVista.Add(ConfiguracionTeclas.ModoVista.Síguemé, SíguemeToolStripMenuItem)
-            listaModosVista.Add(ConfiguracionTeclas.ModoVista.Ventana, ModoFlotanteToolStripMenuItem)
+            listaModosVista.Add(ConfiguracionTeclas.ModoVista.SoloIcono, SóloIconoToolStripMenuItem)
+            listaModosVista.Add(ConfiguracionTeclas.ModoVista.Sigueme, SíguemeToolStripMenuItem)
+            listaModosVista.Add(ConfiguracionTeclas.ModoVista.Flotante, ModoFlotanteToolStripMenuItem)
             listaModosVista.Add(ConfiguracionTeclas.ModoVista.AcopladaArriba, AcoplarAlBordeSuperiorToolStripMenuItem)
             listaModosVista.Add(ConfiguracionTeclas.ModoVista.AcopladaAbajo, AcoplarAlBordeInferiorToolStripMenuItem)
-            listaModosVista.Add(ConfiguracionTeclas.ModoVista.Reducido, MenuViewReducedToolStripMenuItem)
+            listaModosVista.Add(ConfiguracionTeclas.ModoVista.Reducida, MenuViewReducedToolStripMenuItem)
 
             ' Barra de titulo
 
@@ -469,7 +469,7 @@ Partial Public Class Octopus
 
                     If m_Configuraciones(dispositivoConectado.FormatString) IsNot Nothing Then
 
-                        If dispositivoConectado.TipoUSBHid = ControlPedales.TipoUSB.CONFIGURABLE Then
+                        If dispositivoConectado.TipoUSBHid = ControlPedales.TipoUSB.Keyboard Then
                             ' Only CONFIGURABLE devices with a saved configuration are hooked.
                             ' The configuration must hold at least NumeroTeclas entries, and
                             ' keys set to None are not hooked.
@@ -498,8 +498,8 @@ Partial Public Class Octopus
             recargar()
 
             ' Reducido is never restored at start; the window opens as Ventana instead.
-            If My.Settings.ModoVista = ConfiguracionTeclas.ModoVista.Reducido Then
-                cambiarModoVista(ConfiguracionTeclas.ModoVista.Ventana)
+            If My.Settings.ModoVista = ConfiguracionTeclas.ModoVista.Reducida Then
+                cambiarModoVista(ConfiguracionTeclas.ModoVista.Flotante)
             Else
                 cambiarModoVista(My.Settings.ModoVista)
             End If
@@ -548,7 +548,7 @@ Partial Public Class Octopus
             If (e.CloseReason And CloseReason.UserClosing) <> 0 And NotifyIcon.Visible Then
                 e.Cancel = True
 
-                cambiarModoVista(ConfiguracionTeclas.ModoVista.SóloIcono)
+                cambiarModoVista(ConfiguracionTeclas.ModoVista.SoloIcono)
             Else
                 cargandoUsuario(False)
                 Cursor = Cursors.WaitCursor

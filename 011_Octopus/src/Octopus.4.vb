@@ -48,7 +48,7 @@ Partial Public Class Octopus
         Case ModoFlotanteToolStripMenuItem.Name
           cambiarModoVista(ModoVista.Flotante)
         Case MenuViewReducedToolStripMenuItem.Name
-          cambiarModoVista(ModoVista.VistaReducida)
+          cambiarModoVista(ModoVista.Reducida)
       End Select
     Catch ex As Exception
       CLogFile.addError(ex)
@@ -69,11 +69,11 @@ Partial Public Class Octopus
       o = sender
       Select Case o.Name
         Case PedalIzToolStripMenuItem.Name
-          elegirTeclaPedal(Pedales.pedal1)
+          elegirTeclaPedal(Pedales.Izquierdo)
         Case PedalCentralToolStripMenuItem.Name
-          elegirTeclaPedal(Pedales.pedal2)
+          elegirTeclaPedal(Pedales.Central)
         Case PedalDerechoToolStripMenuItem.Name
-          elegirTeclaPedal(Pedales.pedal3)
+          elegirTeclaPedal(Pedales.Derecho)
       End Select
     Catch ex As Exception
       CLogFile.addError(ex)
@@ -89,13 +89,13 @@ Partial Public Class Octopus
         Case MenuModosManual.Name
           cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.Manual)
         Case MenuModosComandosDragon.Name
-          cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.ComandosDragon)
+          cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.Comandos)
         Case MenuModosTeclasRápidasDragon.Name
-          cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.tecla_rápida_Dragon)
+          cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.DragonHotKey)
         Case MenuModosTeclado.Name
           cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.Teclado)
         Case MenuModosPersonalizado.Name
-          cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.Personalizada)
+          cambiarModoFuncionamiento(ConfiguracionTeclas.Modo.Personalizado)
       End Select
     Catch ex As Exception
       CLogFile.addError(ex)
@@ -165,9 +165,9 @@ Partial Public Class Octopus
         Me.AccionesPulsarPedal(tipo, conf, pedal)
       End If
 
-      If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizada AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso (CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = Modo.Script Or CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = ConfiguracionTeclas.Modo.Entrada_Dos_Pasos) Then
+      If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizado AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso (CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = Modo.Script Or CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = ConfiguracionTeclas.Modo.Avanzado) Then
         conf = conf.ConfTeclaPersonalizada
-        If conf.TipoIndividual = ConfiguracionTeclas.Modo.Entrada_Dos_Pasos AndAlso conf.ConfAvanzada.PressTecla IsNot Nothing Then
+        If conf.TipoIndividual = ConfiguracionTeclas.Modo.Avanzado AndAlso conf.ConfAvanzada.PressTecla IsNot Nothing Then
           If conf.ConfAvanzada.PressTecla.TipoIndividual = ConfiguracionTeclas.Modo.Script Then
             conf.ConfScript = conf.ConfAvanzada.PressTecla.ConfScript
           Else
@@ -205,7 +205,7 @@ Partial Public Class Octopus
     Catch ex As Exception
       CLogFile.addError(ex.ToString)
       ' After a failure the mode falls back to Personalizada.
-      My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizada
+      My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizado
 
     End Try
   End Sub
@@ -219,11 +219,11 @@ Partial Public Class Octopus
       ' entry resolves both levels. A Window entry that points to Personalizada reaches the
       ' Personalizada case and does nothing.
       Dim confOriginal As ConfiguracionTeclas.Modo = My.Settings.ModoFuncionamiento
-      If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizada Then
+      If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizado Then
         confOriginal = CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
         conf = conf.ConfTeclaPersonalizada
       End If
-      If confOriginal = ConfiguracionTeclas.Modo.Window Then
+      If confOriginal = ConfiguracionTeclas.Modo.Windows Then
         confOriginal = CType(conf.ConfWindows, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
         conf = conf.ConfWindows
       End If
@@ -231,13 +231,13 @@ Partial Public Class Octopus
       ' Without an active user, only the speech-engine and mouse/macro modes are skipped.
       ' Keyboard, paste, launch and wait still run.
       If m_HayUsuarioActivo = False AndAlso
-        (confOriginal = ConfiguracionTeclas.Modo.Transcripcion OrElse confOriginal = ConfiguracionTeclas.Modo.tecla_rápida_Dragon OrElse confOriginal = ConfiguracionTeclas.Modo.ComandosDragon OrElse confOriginal = ConfiguracionTeclas.Modo.Mouse OrElse confOriginal = ConfiguracionTeclas.Modo.Macro) Then
+        (confOriginal = ConfiguracionTeclas.Modo.Transcripcion OrElse confOriginal = ConfiguracionTeclas.Modo.DragonHotKey OrElse confOriginal = ConfiguracionTeclas.Modo.Comandos OrElse confOriginal = ConfiguracionTeclas.Modo.Mouse OrElse confOriginal = ConfiguracionTeclas.Modo.Macro) Then
         Exit Sub
       End If
 
 
       Select Case confOriginal
-        Case ConfiguracionTeclas.Modo.Personalizada
+        Case ConfiguracionTeclas.Modo.Personalizado
           Exit Sub
           'No hacer nada
         Case ConfiguracionTeclas.Modo.Teclado
@@ -251,7 +251,7 @@ Partial Public Class Octopus
               simularKeypress(.Pulsada, .ModificadorTeclaWin)
             End If
           End With
-        Case ConfiguracionTeclas.Modo.ComandosDragon
+        Case ConfiguracionTeclas.Modo.Comandos
           ' The engine's recognition mode is saved before the command can change it.
           m_CurrentRecognitionMode = dragon.Engine.RecognitionMode
           With conf.ConfTeclaComandos
@@ -264,13 +264,13 @@ Partial Public Class Octopus
             If .Mantenida.Count > 0 Then Me.crearHiloTeclaMantenida(tipo, pedal)
           End With
         Case ConfiguracionTeclas.Modo.Mouse
-        Case ConfiguracionTeclas.Modo.tecla_rápida_Dragon
+        Case ConfiguracionTeclas.Modo.DragonHotKey
           With conf.ConfDragonHotKey
             Dim tecla As Keys = ConfFuncionDragonHotKey(.DragonHotKey)
             Select Case .DragonHotKey
-              Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.eng_toggle_mouse, ConfiguracionTeclas.ModoFuncionesDragonHotKeys.eng_toggle_numeros
+              Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerComandos, ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerDictado
                 simularTeclasPulsadas(tecla)
-              Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Microfono_On
+              Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.PresionarParaHablar
                 ' Microphone on runs on its own background thread, so the pedal handler does not
                 ' wait for it.
                 Me.hiloMicrofonoOn = New Thread(AddressOf Me.hiloMicrofonoOnRunning)
@@ -283,7 +283,7 @@ Partial Public Class Octopus
           End With
         Case ConfiguracionTeclas.Modo.Manual
           Exit Sub
-        Case ConfiguracionTeclas.Modo.Copiar_portapapeles
+        Case ConfiguracionTeclas.Modo.Texto
           Dim confTexto As ConfiguracionTeclas.ConfiguracionTexto = conf.ConfTexto
           ' Only one paste thread runs at a time, and a press while one is alive is dropped. The
           ' field must already hold a thread before the first paste, or this line throws and the
@@ -305,7 +305,7 @@ Partial Public Class Octopus
           hiloLanzarAplicacion.IsBackground = True
           hiloLanzarAplicacion.Name = "hiloLanzarAplicacion"
           hiloLanzarAplicacion.Start(New Object() {confLanzar})
-        Case ConfiguracionTeclas.Modo.Espera
+        Case ConfiguracionTeclas.Modo.Wait
           With conf.ConfWait
             ' Tiempo is in seconds, so 1.5 waits 1500 ms. The wait blocks the thread running the
             ' pedal event.
@@ -528,7 +528,7 @@ Partial Public Class Octopus
 
         ' On release, only two-step entries expand into a script. Script entries run completely on
         ' the press.
-        If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizada AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = ConfiguracionTeclas.Modo.Entrada_Dos_Pasos Then
+        If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizado AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = ConfiguracionTeclas.Modo.Avanzado Then
           conf = conf.ConfTeclaPersonalizada
           If conf.ConfAvanzada.ReleaseTecla IsNot Nothing Then
             If conf.ConfAvanzada.ReleaseTecla.TipoIndividual = ConfiguracionTeclas.Modo.Script Then

@@ -19,12 +19,12 @@ Partial Public Class Octopus
             Dim pedalTemp As Integer = CDispositivoHID.BitMasAlto(pedal)
 
             Dim modoFuncionamientoTemp As ConfiguracionTeclas.Modo = My.Settings.ModoFuncionamiento
-            If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizada Then
+            If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizado Then
                 ' Each level's TipoIndividual is read before conf is replaced, because the type
                 ' belongs to that level's entry.
                 modoFuncionamientoTemp = conf.ConfTeclaPersonalizada.TipoIndividual
                 conf = conf.ConfTeclaPersonalizada
-                If modoFuncionamientoTemp = ConfiguracionTeclas.Modo.Teclas_de_Windows Then
+                If modoFuncionamientoTemp = ConfiguracionTeclas.Modo.Windows Then
                     modoFuncionamientoTemp = conf.ConfWindows.TipoIndividual
                     conf = conf.ConfWindows
                 End If
@@ -33,14 +33,14 @@ Partial Public Class Octopus
             ' release action is skipped, while the other modes still go on.
             If Not m_HayUsuarioActivo Then
                 Select Case modoFuncionamientoTemp
-                    Case ConfiguracionTeclas.Modo.Dragon_HotKey, ConfiguracionTeclas.Modo.Transcripcion, ConfiguracionTeclas.Modo.Comandos_de_teclas, ConfiguracionTeclas.Modo.Accion, ConfiguracionTeclas.Modo.Grabar_y_Reproducir
+                    Case ConfiguracionTeclas.Modo.DragonHotKey, ConfiguracionTeclas.Modo.Transcripcion, ConfiguracionTeclas.Modo.Comandos, ConfiguracionTeclas.Modo.Mouse, ConfiguracionTeclas.Modo.Macro
                         Return
                 End Select
 
             End If
 
             Select Case modoFuncionamientoTemp
-                Case ConfiguracionTeclas.Modo.Pulsacion_de_teclas
+                Case ConfiguracionTeclas.Modo.Teclado
 
                     Dim confTemp As ConfiguracionTeclas.ConfiguracionTeclaSimple = conf.ConfTeclaSimple
 
@@ -49,14 +49,14 @@ Partial Public Class Octopus
                     If confTemp.PulsacionLarga Then
                         tipo.HiloKeyDown(pedalTemp).Suspend()
                     End If
-                Case ConfiguracionTeclas.Modo.Comandos_de_teclas
-                Case ConfiguracionTeclas.Modo.Dragon_HotKey
+                Case ConfiguracionTeclas.Modo.Comandos
+                Case ConfiguracionTeclas.Modo.DragonHotKey
                     Dim confTemp As ConfiguracionTeclas.ConfiguracionDragonHotKey = conf.ConfDragonHotKey
                     Dim teclas As Keys = ConfFuncionDragonHotKey(confTemp.DragonHotKey)
                     Select Case confTemp.DragonHotKey()
-                        Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DragonModoDictado, ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DragonModoDesactivado
+                        Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerDictado, ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerComandos
                             simularTeclasSoltadas(teclas)
-                        Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DragonModoMicrofonoToggle
+                        Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.PresionarParaHablar
 
                             ' The microphone-off step runs on its own background thread, so the
                             ' release handler returns without waiting for it.
@@ -78,12 +78,12 @@ Partial Public Class Octopus
 
                     End If
                 Case ConfiguracionTeclas.Modo.Sonidos
-                Case ConfiguracionTeclas.Modo.Accion
+                Case ConfiguracionTeclas.Modo.Mouse
                 Case ConfiguracionTeclas.Modo.Accion_Compuesta
-                Case ConfiguracionTeclas.Modo.Personalizada
-                Case ConfiguracionTeclas.Modo.Teclas_de_Windows
+                Case ConfiguracionTeclas.Modo.Personalizado
+                Case ConfiguracionTeclas.Modo.Windows
                 Case ConfiguracionTeclas.Modo.Deshabilitada
-                Case ConfiguracionTeclas.Modo.Grabar_y_Reproducir
+                Case ConfiguracionTeclas.Modo.Macro
                 Case ConfiguracionTeclas.Modo.Arpegiador
             End Select
         Catch ex As Exception
@@ -254,7 +254,7 @@ Partial Public Class Octopus
         Dim modoFuncionamientoTemp As ConfiguracionTeclas.Modo = My.Settings.ModoFuncionamiento
         ' Only one level of Personalizada is unwrapped here, while the release path also steps
         ' into Teclas_de_Windows.
-        If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizada Then
+        If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizado Then
             modoFuncionamientoTemp = confTecla.ConfTeclaPersonalizada.TipoIndividual
             confTecla = confTecla.ConfTeclaPersonalizada
         End If
@@ -266,10 +266,10 @@ Partial Public Class Octopus
                 Dim confSimple As ConfiguracionTeclas.ConfiguracionTeclaSimple
                 Dim confMacro As ConfiguracionTeclas.ConfiguracionComandos
                 Select Case modoFuncionamientoTemp
-                    Case ConfiguracionTeclas.Modo.Pulsacion_de_teclas
+                    Case ConfiguracionTeclas.Modo.Teclado
                         confSimple = confTecla.ConfTeclaSimple
                         simularTeclasPulsadas(confSimple.Pulsada)
-                    Case ConfiguracionTeclas.Modo.Comandos_de_teclas
+                    Case ConfiguracionTeclas.Modo.Comandos
                         confMacro = confTecla.ConfTeclaComandos
                         dragon.ejecutarComandoHeardword(confMacro.ComandoString(m_CultureDragon))
                     Case ConfiguracionTeclas.Modo.Transcripcion

@@ -183,7 +183,7 @@ Partial Public Class Octopus
                 Dim dispositivo As CDispositivoHID
                 Try
                     dispositivo = m_DispositivosConectados.ListaDispositivos(indiceCombo)
-                    If dispositivo.TipoUSBHid = TipoUSB.Teclado Then
+                    If dispositivo.TipoUSBHid = TipoUSB.Keyboard Then
                         KeyPedalButton.HeaderText = "Key"
                     ElseIf dispositivo.TipoUSBHid = TipoUSB.Pedal Then
                         KeyPedalButton.HeaderText = "Pedal"
@@ -204,7 +204,7 @@ Partial Public Class Octopus
                     If m_Configuraciones(dispositivo.FormatString) IsNot Nothing Then
 
                         ' Only this model allows several rows to be selected.
-                        dgvAcciones.MultiSelect = dispositivo.TipoUSBHid = TipoUSB.SpeechMikeLFH3500
+                        dgvAcciones.MultiSelect = dispositivo.TipoUSBHid = TipoUSB.Speechmike3500
 
                         Dim conf As ConfiguracionTeclas.ConfiguracionTecla
                         Dim textoTecla As String
@@ -226,15 +226,15 @@ Partial Public Class Octopus
                                 conf = m_Configuraciones(dispositivo.FormatString)(conta)
                             Catch ex As Exception
                                 conf = New ConfiguracionTeclas.ConfiguracionTecla(My.Settings.ModoFuncionamiento, 0)
-                                conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Simple
+                                conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Teclado
                                 conf.ConfTeclaPersonalizada.ConfTeclaSimple = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.None)
                                 Dim listaTeclas As List(Of ConfiguracionTeclas.ConfiguracionTecla) = m_Configuraciones(dispositivo.FormatString)
                                 listaTeclas.Add(conf)
                             End Try
 
-                            If dispositivo.TipoUSBHid = TipoUSB.Teclado And Not conf.TeclaAsociada = Keys.None Then
+                            If dispositivo.TipoUSBHid = TipoUSB.Keyboard And Not conf.TeclaAsociada = Keys.None Then
                                 dgvAcciones.Rows.Add(conf.TeclaAsociada, conf.ToString())
-                            ElseIf dispositivo.TipoUSBHid <> TipoUSB.Teclado Then
+                            ElseIf dispositivo.TipoUSBHid <> TipoUSB.Keyboard Then
                                 dgvAcciones.Rows.Add(textoTecla & "", conf.ToString())
                             Else
                                 conf.TeclaAsociada = Keys.None
@@ -249,7 +249,7 @@ Partial Public Class Octopus
                             ' row.
                             If m_HayUsuarioActivo Then
                                 dgvAcciones.Rows(conta).DefaultCellStyle.ForeColor = Color.Black
-                            ElseIf conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Macro_Dragon Or conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Combinada Then
+                            ElseIf conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.DragonHotKey Or conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Comandos Then
                                 dgvAcciones.Rows(conta).DefaultCellStyle.ForeColor = Color.Gray
                             End If
 
@@ -262,9 +262,9 @@ Partial Public Class Octopus
 
                 If m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.JalvaRio Then
                     picPedalImage.Image = My.Resources.jalvario3in1
-                ElseIf dispositivo.TipoUSBHid = TipoUSB.BuddyElbow Then
+                ElseIf dispositivo.TipoUSBHid = TipoUSB.BuddyElbowSwitch Then
                     picPedalImage.Image = My.Resources.buddyelbow
-                ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.StylusMic Then
+                ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.BuddyStylusMic Then
                     picPedalImage.Image = My.Resources.stylusmic
                 ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).NumeroTeclas < 4 Then
                     picPedalImage.Image = My.Resources.pedales3
@@ -274,21 +274,21 @@ Partial Public Class Octopus
 
                 Try
                     ' Runs after the pedal-count choice above, so for these types this image wins.
-                    If m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.SpeechMikeLFH3500 Then
+                    If m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.Speechmike3500 Then
                         SetInvokeImagePbox(picPedalImage, My.Resources.speechmikeLFH3500)
                     ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.SpeechMikeClassic Then
                         picPedalImage.Image = My.Resources.speechmike_classic
-                    ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.PowerMicII Then
+                    ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.NuancePowerMicII Then
                         picPedalImage.Image = My.Resources.NuancePowerMicII
-                    ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.SpeechMikePro5274 Then
+                    ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.SpeechMikePro5276 Then
                         picPedalImage.Image = My.Resources.speechmikepro5274
                     ElseIf m_DispositivosConectados.ListaDispositivos(indiceCombo).TipoUSBHid = TipoUSB.OlympusDR1200 Then
                         picPedalImage.Image = My.Resources.OlympusDR1200_200
-                    ElseIf dispositivo.TipoUSBHid = TipoUSB.Teclado Then
+                    ElseIf dispositivo.TipoUSBHid = TipoUSB.Keyboard Then
                         picPedalImage.Image = My.Resources.keyboardmain
                     ElseIf dispositivo.TipoUSBHid = TipoUSB.SpeechMikePro6274 Then
                         picPedalImage.Image = My.Resources.speechmikepro6274
-                    ElseIf dispositivo.TipoUSBHid = TipoUSB.SpeechMikeLFH3000 Then
+                    ElseIf dispositivo.TipoUSBHid = TipoUSB.SpeechMikeAirLFH3000 Then
                         picPedalImage.Image = My.Resources.speechmikeLFH3000
                     ElseIf dispositivo.TipoUSBHid = TipoUSB.Generico Then
                         picPedalImage.Image = My.Resources.genericdevice
@@ -296,7 +296,7 @@ Partial Public Class Octopus
 
                     ' A keyboard shows the button panel, with the image placed under it and
                     ' shortened by its height. Other devices put the image where the panel was.
-                    If dispositivo.TipoUSBHid = TipoUSB.Teclado Then
+                    If dispositivo.TipoUSBHid = TipoUSB.Keyboard Then
                         tlpBotones.Visible = True
                         picPedalImage.Height = dgvAcciones.Height - tlpBotones.Height
                         picPedalImage.Location = New Point(picPedalImage.Location.X, tlpBotones.Location.Y + tlpBotones.Height)
@@ -391,32 +391,32 @@ Partial Public Class Octopus
                 End If
 
                 ' Keys beyond the six cases keep this default configuration.
-                conf = New ConfiguracionTeclas.ConfiguracionTecla(ConfiguracionTeclas.Modo.Personalizada, 0)
+                conf = New ConfiguracionTeclas.ConfiguracionTecla(ConfiguracionTeclas.Modo.Personalizado, 0)
 
                 Select Case conta
                     Case 0
-                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Combinada
+                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Comandos
                         conf.ConfTeclaPersonalizada.ConfTeclaComandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.IniciarTranscripción)
                     Case 1
 
-                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Combinada
+                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Comandos
                         conf.ConfTeclaPersonalizada.ConfTeclaComandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.FinalizarTranscripción)
                     Case 2
 
-                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Avanzada
+                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Avanzado
                         Dim confRaton1 = New ConfiguracionTeclas.ConfiguracionTecla(New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.RetrocederCorreccion))
                         Dim confRaton2 = New ConfiguracionTeclas.ConfiguracionTecla(New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.AvanzarCorreccion))
                         conf.ConfTeclaPersonalizada.ConfAvanzada = New ConfiguracionTeclas.ConfiguracionAvanzada(confRaton1, confRaton2)
                     Case 3
 
-                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Macro_Dragon
-                        conf.ConfTeclaPersonalizada.ConfDragonHotKey = New ConfiguracionTeclas.ConfiguracionDragonHotKey(ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DictadoUsuario_Comandos)
+                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.DragonHotKey
+                        conf.ConfTeclaPersonalizada.ConfDragonHotKey = New ConfiguracionTeclas.ConfiguracionDragonHotKey(ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerComandos)
                     Case 4
-                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Macro_Dragon
-                        conf.ConfTeclaPersonalizada.ConfDragonHotKey = New ConfiguracionTeclas.ConfiguracionDragonHotKey(ConfiguracionTeclas.ModoFuncionesDragonHotKeys.MicrofonoEncendido)
+                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.DragonHotKey
+                        conf.ConfTeclaPersonalizada.ConfDragonHotKey = New ConfiguracionTeclas.ConfiguracionDragonHotKey(ConfiguracionTeclas.ModoFuncionesDragonHotKeys.MicOnOff)
                     Case 5
 
-                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Avanzada
+                        conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Avanzado
                         Dim tecla1 = New ConfiguracionTeclas.ConfiguracionTecla(New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.Intro))
                         Dim tecla2 = New ConfiguracionTeclas.ConfiguracionTecla(New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.Escape))
                         conf.ConfTeclaPersonalizada.ConfAvanzada = New ConfiguracionTeclas.ConfiguracionAvanzada(tecla1, tecla2)
@@ -533,7 +533,7 @@ Partial Public Class Octopus
                     Dim listaTeclas As New List(Of ConfiguracionTeclas.ConfiguracionTecla)
 
                     If m_Configuraciones(dispositivo.FormatString) IsNot Nothing Then
-                        If dispositivo.TipoUSBHid = TipoUSB.Teclado Then
+                        If dispositivo.TipoUSBHid = TipoUSB.Keyboard Then
 
                             For conta As Integer = 0 To dispositivo.NumeroTeclas - 1
                                 Dim config As ConfiguracionTeclas.ConfiguracionTecla = m_Configuraciones(dispositivo.FormatString)(conta)

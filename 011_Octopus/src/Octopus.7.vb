@@ -18,7 +18,7 @@ Partial Public Class Octopus
                     Dim listaAcciones As New List(Of ConfiguracionTeclas.ConfiguracionTecla)
                     ' Only UsbHid devices with a stored configuration take part. Other device
                     ' types are ignored here.
-                    If m_Configuraciones(dispositivo.FormatString) IsNot Nothing AndAlso dispositivo.TipoUSBHid = ControlPedales.TipoUSB.UsbHid Then
+                    If m_Configuraciones(dispositivo.FormatString) IsNot Nothing AndAlso dispositivo.TipoUSBHid = ControlPedales.TipoUSB.Keyboard Then
                         For t = 0 To dispositivo.NumeroTeclas - 1
                             Dim c As ConfiguracionTeclas.ConfiguracionTecla = m_Configuraciones(dispositivo.FormatString)(t)
 
@@ -75,12 +75,12 @@ Partial Public Class Octopus
         Try
             For Each config As ConfiguracionTeclas.Configuracion In listaAcciones
                 Select Case config.Accion.TipoAccion
-                    Case ConfiguracionTeclas.Modo.Tecla
+                    Case ConfiguracionTeclas.Modo.Teclado
                         ' The cast needs the concrete type to agree with TipoAccion. Any exception
                         ' is logged and the remaining actions in the list are dropped.
                         Dim confTeclaSimple As ConfiguracionTeclas.ConfiguracionTeclaSimple = CType(config, ConfiguracionTeclas.ConfiguracionTeclaSimple)
                         Me.simularKeypress(confTeclaSimple.Pulsada, False)
-                    Case ConfiguracionTeclas.Modo.comandoDragon
+                    Case ConfiguracionTeclas.Modo.Comandos
                         Dim confComandoDragon As ConfiguracionTeclas.ConfiguracionComandos = CType(config, ConfiguracionTeclas.ConfiguracionComandos)
                         dragon.ejecutarComandoHeardword(confComandoDragon.ComandoString(m_CultureDragon))
                     Case ConfiguracionTeclas.Modo.Espera
@@ -107,13 +107,13 @@ Partial Public Class Octopus
         If dragon.MenuCorreccionActivo Then
             Select Case ConfTranscripcion.FuncionCorreccionRapida
                 Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.AbrirMenu
-                    comandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.MenuCorreccionRapida)
+                    comandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.CorregirEso)
                     ConfMultiple.Pulsada.Add(comandos)
-                Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.AbrirCorreccion
+                Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.AbrirCuadroDeletreo
                     CorrectionKey = dragon.CorrectionHotKey
                     teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(CorrectionKey)
                     ConfMultiple.Pulsada.Add(teclas)
-                Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.MoverLista
+                Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.IrAbajo
                     teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Down)
                     ConfMultiple.Pulsada.Add(teclas)
                     ' The same Down key goes in both lists, so holding the key keeps moving
@@ -124,9 +124,9 @@ Partial Public Class Octopus
             If DLLDragon.CVentana.EstaCuadroDeletreo Then
                 Select Case ConfTranscripcion.FuncionCorreccionRapida
                     Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.AbrirMenu
-                        comandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.MenuCorreccionRapida)
+                        comandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.CorregirEso)
                         ConfMultiple.Pulsada.Add(comandos)
-                    Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.AbrirCorreccion
+                    Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.AbrirCuadroDeletreo
                         ' Escape, a 200 ms pause and then Right. FuncionPrincipal is cleared so
                         ' the matching release does not send the correction hotkey.
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Escape)
@@ -136,14 +136,14 @@ Partial Public Class Octopus
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right)
                         ConfMultiple.Pulsada.Add(teclas)
                         Me.FuncionPrincipal = False
-                    Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.MoverLista
+                    Case ConfiguracionTeclas.ModoTranscripcionCorreccionRapida.IrAbajo
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Down)
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
                 End Select
             Else
                 Select Case ConfTranscripcion.Funcion
-                    Case ConfiguracionTeclas.ModoTranscripcion.MostrarCorreccion
+                    Case ConfiguracionTeclas.ModoTranscripcion.Correccion
                         CorrectionKey = dragon.CorrectionHotKey
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(CorrectionKey)
                         ConfMultiple.Pulsada.Add(teclas)
@@ -153,7 +153,7 @@ Partial Public Class Octopus
                         ' which is sent only when ConfMultiple is executed.
                         InputSimulator2.SimulateModifiedKeyStroke(VirtualKeyCode.CONTROL, VirtualKeyCode.VK_C)
 
-                    Case ConfiguracionTeclas.ModoTranscripcion.DictateVariable
+                    Case ConfiguracionTeclas.ModoTranscripcion.CorrectionAtras
                         ' Three keystrokes on press; only the last, Ctrl+Shift+Left, repeats while
                         ' held.
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Control)
@@ -164,7 +164,7 @@ Partial Public Class Octopus
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
 
-                    Case ConfiguracionTeclas.ModoTranscripcion.Dictado
+                    Case ConfiguracionTeclas.ModoTranscripcion.CorrectionAdelante
                         ' Same pattern as DictateVariable in the opposite direction, ending with
                         ' Ctrl+Shift+Right held.
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Control)
@@ -174,34 +174,34 @@ Partial Public Class Octopus
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Shift Or Keys.Control)
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.MicOnStopVariable
+                    Case ConfiguracionTeclas.ModoTranscripcion.SeleccionarAtras
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Shift Or Keys.Control)
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.MicOn
+                    Case ConfiguracionTeclas.ModoTranscripcion.SeleccionarAdelante
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Shift Or Keys.Control)
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.Comando
+                    Case ConfiguracionTeclas.ModoTranscripcion.MoverIzquierda
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Control)
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.SoloDictado
+                    Case ConfiguracionTeclas.ModoTranscripcion.MoverDerecha
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Control)
                         ConfMultiple.Pulsada.Add(teclas)
                         ConfMultiple.Mantenida.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.MoverSugerenciaArriba
+                    Case ConfiguracionTeclas.ModoTranscripcion.PararReproduccion
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Escape)
                         ConfMultiple.Pulsada.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.PlayBack
+                    Case ConfiguracionTeclas.ModoTranscripcion.Reproducir_PararReproduccion
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(dragon.PlaybackHotKey)
                         ConfMultiple.Pulsada.Add(teclas)
 
-                    Case ConfiguracionTeclas.ModoTranscripcion.PlayRepetirPalabras
+                    Case ConfiguracionTeclas.ModoTranscripcion.Reproducir_RetrocecerXPalabras
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(dragon.PlaybackHotKey)
                         ConfMultiple.Pulsada.Add(teclas)
 
-                    Case ConfiguracionTeclas.ModoTranscripcion.RepetirPalabras
+                    Case ConfiguracionTeclas.ModoTranscripcion.Rebobinar_Reproducir
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Control)
                         ' One Ctrl+Left per word, then playback. For example, NumeroPalabras = 3
                         ' gives four entries. With 0 or less, only playback is sent. The same
@@ -211,18 +211,18 @@ Partial Public Class Octopus
                         Next
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(dragon.PlaybackHotKey)
                         ConfMultiple.Pulsada.Add(teclas)
-                    Case ConfiguracionTeclas.ModoTranscripcion.RepetirFast
+                    Case ConfiguracionTeclas.ModoTranscripcion.ReproducirRapido_PararReproduccion
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(dragon.FastPlaybackHotKey)
                         ConfMultiple.Pulsada.Add(teclas)
                     Case ConfiguracionTeclas.ModoTranscripcion.MostrarSugerencias
-                        comandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.MenuCorreccionRapida)
+                        comandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.CorregirEso)
                         ConfMultiple.Pulsada.Add(comandos)
 
-                    Case ConfiguracionTeclas.ModoTranscripcion.PlayFast
+                    Case ConfiguracionTeclas.ModoTranscripcion.Reproducir
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(dragon.PlaybackHotKey)
                         ConfMultiple.Pulsada.Add(teclas)
 
-                    Case ConfiguracionTeclas.ModoTranscripcion.PlayBackFast
+                    Case ConfiguracionTeclas.ModoTranscripcion.SoloReproducirRapido
                         teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(dragon.FastPlaybackHotKey)
                         ConfMultiple.Pulsada.Add(teclas)
                 End Select
@@ -241,34 +241,34 @@ Partial Public Class Octopus
         Dim comandos As ConfiguracionTeclas.ConfiguracionComandos = Nothing
 
         Select Case ConfTranscripcion.Funcion
-            Case ConfiguracionTeclas.ModoTranscripcion.PlayBack
+            Case ConfiguracionTeclas.ModoTranscripcion.Reproducir_PararReproduccion
 
-            Case ConfiguracionTeclas.ModoTranscripcion.Comando
+            Case ConfiguracionTeclas.ModoTranscripcion.MoverIzquierda
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Control)
                 ConfMultiple.Mantenida.Add(teclas)
-            Case ConfiguracionTeclas.ModoTranscripcion.SoloDictado
+            Case ConfiguracionTeclas.ModoTranscripcion.MoverDerecha
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Control)
                 ConfMultiple.Mantenida.Add(teclas)
 
             Case ConfiguracionTeclas.ModoTranscripcion.MostrarSugerencias
-            Case ConfiguracionTeclas.ModoTranscripcion.MostrarCorreccion
-            Case ConfiguracionTeclas.ModoTranscripcion.DictateVariable
+            Case ConfiguracionTeclas.ModoTranscripcion.Correccion
+            Case ConfiguracionTeclas.ModoTranscripcion.CorrectionAtras
                 ' Skipped while FuncionPrincipal is False, so no hold keys are sent after a
                 ' spelling-box AbrirCorreccion.
                 If Me.FuncionPrincipal Then
                     teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Shift Or Keys.Control)
                     ConfMultiple.Mantenida.Add(teclas)
                 End If
-            Case ConfiguracionTeclas.ModoTranscripcion.Dictado
+            Case ConfiguracionTeclas.ModoTranscripcion.CorrectionAdelante
                 If Me.FuncionPrincipal Then
                     teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Shift Or Keys.Control)
                     ConfMultiple.Mantenida.Add(teclas)
                 End If
 
-            Case ConfiguracionTeclas.ModoTranscripcion.MicOnStopVariable
+            Case ConfiguracionTeclas.ModoTranscripcion.SeleccionarAtras
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Left Or Keys.Shift Or Keys.Control)
                 ConfMultiple.Mantenida.Add(teclas)
-            Case ConfiguracionTeclas.ModoTranscripcion.MicOn
+            Case ConfiguracionTeclas.ModoTranscripcion.SeleccionarAdelante
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right Or Keys.Shift Or Keys.Control)
                 ConfMultiple.Mantenida.Add(teclas)
 
@@ -285,8 +285,8 @@ Partial Public Class Octopus
         Dim comandos As ConfiguracionTeclas.ConfiguracionComandos = Nothing
         Dim esperar As ConfiguracionTeclas.ConfiguracionEspera
         Select Case ConfTranscripcion.Funcion
-            Case ConfiguracionTeclas.ModoTranscripcion.MostrarCorreccion
-            Case ConfiguracionTeclas.ModoTranscripcion.DictateVariable
+            Case ConfiguracionTeclas.ModoTranscripcion.Correccion
+            Case ConfiguracionTeclas.ModoTranscripcion.CorrectionAtras
                 If Me.FuncionPrincipal Then
                     Dim CorrectionKey As Keys
                     CorrectionKey = dragon.CorrectionHotKey
@@ -298,7 +298,7 @@ Partial Public Class Octopus
                     Me.FuncionPrincipal = True
                 End If
 
-            Case ConfiguracionTeclas.ModoTranscripcion.Dictado
+            Case ConfiguracionTeclas.ModoTranscripcion.CorrectionAdelante
                 If Me.FuncionPrincipal Then
                     Dim CorrectionKey As Keys
                     CorrectionKey = dragon.CorrectionHotKey
@@ -308,9 +308,9 @@ Partial Public Class Octopus
                     Me.FuncionPrincipal = True
                 End If
 
-            Case ConfiguracionTeclas.ModoTranscripcion.Comando
+            Case ConfiguracionTeclas.ModoTranscripcion.MoverIzquierda
 
-            Case ConfiguracionTeclas.ModoTranscripcion.PlayBack
+            Case ConfiguracionTeclas.ModoTranscripcion.Reproducir_PararReproduccion
                 ' Escape, a 100 ms pause and then Right.
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Escape)
                 ConfMultiple.Soltada.Add(teclas)
@@ -319,7 +319,7 @@ Partial Public Class Octopus
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Right)
                 ConfMultiple.Soltada.Add(teclas)
 
-            Case ConfiguracionTeclas.ModoTranscripcion.PlayRepetirPalabras
+            Case ConfiguracionTeclas.ModoTranscripcion.Reproducir_RetrocecerXPalabras
                 esperar = New ConfiguracionTeclas.ConfiguracionEspera(500)
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Escape)
                 ' Escape, a 100 ms pause and then NumeroPalabras times Ctrl+Left. For example, 3
@@ -332,12 +332,12 @@ Partial Public Class Octopus
                     ConfMultiple.Soltada.Add(teclas)
                 Next
 
-            Case ConfiguracionTeclas.ModoTranscripcion.RepetirPalabras
+            Case ConfiguracionTeclas.ModoTranscripcion.Rebobinar_Reproducir
                 esperar = New ConfiguracionTeclas.ConfiguracionEspera(500)
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Escape)
                 ConfMultiple.Soltada.Add(teclas)
 
-            Case ConfiguracionTeclas.ModoTranscripcion.RepetirFast
+            Case ConfiguracionTeclas.ModoTranscripcion.ReproducirRapido_PararReproduccion
                 esperar = New ConfiguracionTeclas.ConfiguracionEspera(500)
                 teclas = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.Escape)
                 ConfMultiple.Soltada.Add(teclas)
@@ -355,27 +355,27 @@ Partial Public Class Octopus
         Dim teclas As Keys
         Try
             Select Case funcion
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.SeleccionarSiguienteVariable
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.CampoSiguiente
                     teclas = dragon.SelectNextVariableHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Correccion
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Correction
                     teclas = dragon.CorrectionHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.CommandsOnly
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerComandos
                     teclas = dragon.CommandsOnlyHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DictationOnly
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ImponerDictado
                     teclas = dragon.DictationOnlyHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DragonBar
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.MenuDragonBar
                     teclas = dragon.DragonBarHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.MicHotkeyMicOnOff
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.MicOnOff
                     teclas = dragon.MicHotkeyMicOnOff
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Sleep
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.MicOnSleep
                     teclas = dragon.SleepHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.PressToTalk
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.PresionarParaHablar
                     teclas = dragon.PressToTalkHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Play
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Reproducir
                     teclas = dragon.PlaybackHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.FastPlay
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.ReproducirRapido
                     teclas = dragon.FastPlaybackHotKey
-                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.DictationBox
+                Case ConfiguracionTeclas.ModoFuncionesDragonHotKeys.VentanaDictado
                     teclas = dragon.DictationBoxHotKey
                 Case Else
                     teclas = Keys.None
@@ -436,7 +436,7 @@ Partial Public Class Octopus
             My.Settings.ModoVista = m
             My.Settings.Save()
             Select Case m
-                Case ConfiguracionTeclas.ModoVista.Minimizar
+                Case ConfiguracionTeclas.ModoVista.SoloIcono
                     ShowInTaskbar = False
                     Me.Visible = False
                     NotifyIconActual.BalloonTipTitle = My.Resources.tituloTrayIcon
@@ -445,7 +445,7 @@ Partial Public Class Octopus
                     ' Balloon timeout is in milliseconds.
                     NotifyIconActual.ShowBalloonTip(5000)
 
-                Case ConfiguracionTeclas.ModoVista.Normal
+                Case ConfiguracionTeclas.ModoVista.Flotante
                     WindowState = FormWindowState.Normal
                     ShowInTaskbar = True
                     Me.Visible = True
@@ -459,7 +459,7 @@ Partial Public Class Octopus
                     ' compact mode resizes the grid.
                     dgvAcciones.Size = m_InicialGridSizeV
                     dgvAcciones.Location = m_InicialGridLocationV
-                Case ConfiguracionTeclas.ModoVista.Compacto
+                Case ConfiguracionTeclas.ModoVista.Reducida
 
                     ShowInTaskbar = True
                     Me.Visible = True

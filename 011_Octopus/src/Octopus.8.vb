@@ -432,7 +432,7 @@ Partial Public Class Octopus
 
     Public Sub openDragonUsersWindows()
         Try
-            dragon.Engine.DlgShow(DNSTools.DgnDialogConstants.dgnDlgUsers, Me.Handle.ToInt32)
+            dragon.Engine.DlgShow(DNSTools.DgnDialogConstants.DgnDialog_Users, Me.Handle.ToInt32)
         Catch ex As Exception
             addError("Exception in form1.openDragonUsersWindows", ex)
         End Try
@@ -470,7 +470,7 @@ Partial Public Class Octopus
 
     Private Sub MenuPerfilNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuPerfilNuevo.Click
         Try
-            dragon.Engine.DlgShow(DNSTools.DgnDialogConstants.dgnDlgAddUser, Me.Handle.ToInt32)
+            dragon.Engine.DlgShow(DNSTools.DgnDialogConstants.DgnDialog_AddUser, Me.Handle.ToInt32)
         Catch ex As Exception
             addError(ex)
         End Try

@@ -61,7 +61,7 @@ Partial Public Class Octopus
 
                 ' The prompt starts from the key currently assigned at this index. The modifier
                 ' keys in listaTeclasExcep are given to it as exceptions.
-                Dim pulsarteclas As New frmPulsarTecla(CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).TeclaAsociada, listaTeclasExcep)
+                Dim pulsarteclas As New frmElegirTecla(CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).TeclaAsociada, listaTeclasExcep)
 
                 If pulsarteclas.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).TeclaAsociada = pulsarteclas.Tecla
@@ -70,7 +70,7 @@ Partial Public Class Octopus
                     ' without opening the editor. Only the in-memory table changes here; settings
                     ' are written only when the editor is accepted.
                     If pulsarteclas.Tecla = Keys.None Then
-                        CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.ModoTecla
+                        CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Teclado
                         CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).ConfTeclaPersonalizada.confTeclaSimple.Pulsada = Keys.None
 
                         'Actualización minimización llamada a estas tres funciones
@@ -185,19 +185,19 @@ Partial Public Class Octopus
                             ' CDispositivoJalvaRio instance.
                             If disp.NombreDispositivo = (New CDispositivoJalvaRio).NombreDispositivo Then
                                 'Por defecto todas las teclas estarán en modo Dragon.
-                                confDef = New ConfiguracionTeclas.ConfiguracionTecla(My.Settings.ModoFuncionamiento, AccionTeclas.Teclas.None)
+                                confDef = New ConfiguracionTeclas.ConfiguracionTecla(My.Settings.ModoFuncionamiento, 0)
                                 ' Only keys 0 to 5 get a preset. A new confDef is created for each
                                 ' key, so keys from 6 upward keep just the constructor values.
                                 Select Case i
                                     Case 0
                                         'Configuración comando Detener Dragon 
-                                        confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Dragon
-                                        confDef.confTeclaPersonalizada.ConfTeclaComandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.SwitchOff)
+                                        confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Comandos
+                                        confDef.confTeclaPersonalizada.ConfTeclaComandos = New ConfiguracionTeclas.ConfiguracionComandos(ConfiguracionTeclas.ComandoDragon.ADormir)
                                         Exit Select
                                     Case 1
                                         'Configuración comando Iniciar Dragon
-                                        confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Dragon
-                                        confDef.confTeclaPersonalizada.ConfTeclaComandos = New ConfiguracionTeclas.ConfiguracionComandos((ConfiguracionTeclas.ComandoDragon.SwitchOn))
+                                        confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Comandos
+                                        confDef.confTeclaPersonalizada.ConfTeclaComandos = New ConfiguracionTeclas.ConfiguracionComandos((ConfiguracionTeclas.ComandoDragon.ATrabajar))
                                         Exit Select
                                     Case 2
                                         'Configuración comando Play Stop para pedal central
@@ -214,7 +214,7 @@ Partial Public Class Octopus
                                     Case 4
                                         'Corrección
                                         confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.DragonHotKey
-                                        confDef.confTeclaPersonalizada.confDragonHotKey = New ConfiguracionTeclas.ConfiguracionDragonHotKey(ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Correccion)
+                                        confDef.confTeclaPersonalizada.confDragonHotKey = New ConfiguracionTeclas.ConfiguracionDragonHotKey(ConfiguracionTeclas.ModoFuncionesDragonHotKeys.Correction)
                                         Exit Select
                                     ' Advanced key pairing NextMicrophone with StopVoice.
                                     Case 5
@@ -227,8 +227,8 @@ Partial Public Class Octopus
                             Else
                                 ' Every other device gets simple key mode with no key on all its
                                 ' keys.
-                                confDef = New ConfiguracionTeclas.ConfiguracionTecla(My.Settings.ModoFuncionamiento, AccionTeclas.Teclas.None)
-                                confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.ModoTecla
+                                confDef = New ConfiguracionTeclas.ConfiguracionTecla(My.Settings.ModoFuncionamiento, 0)
+                                confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Teclado
                                 confDef.confTeclaPersonalizada.ConfTeclaSimple = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.None)
                             End If
                             aux.Add(confDef)
@@ -326,7 +326,7 @@ Partial Public Class Octopus
     Private Sub dragon_DragonCerrado(status As DNSTools.DragonBarStatusConstants) Handles dragon.DragonCerrado
         Try
             'Si es 2 es que se ha salido de Dragon
-            If status = DragonBarStatusConstants.dgnedsNotActive Then
+            If status = DragonBarStatusConstants.DragonBarStatus_NotActive Then
                 TmrCerrarDragon.Enabled = True
 
                 'Se implementa este temporizador porque si se cierra Dragon quedan colgados procesos y el guardar no se realiza
@@ -380,7 +380,7 @@ Partial Public Class Octopus
         Try
             ' Must only run while dragon is set. Otherwise the error is logged and the state is
             ' left unchanged.
-            dragon.Mic.MicState = DgnMicStateConstants.dgnmsOn
+            dragon.Mic.MicState = DgnMicStateConstants.DgnMicState_On
         Catch ex As Exception
             CLogFile.addError(ex.ToString)
         End Try
@@ -388,7 +388,7 @@ Partial Public Class Octopus
 
     Private Sub hiloMicrofonoOffRunning()
         Try
-            dragon.Mic.MicState = DgnMicStateConstants.dgnmsOff
+            dragon.Mic.MicState = DgnMicStateConstants.DgnMicState_Off
         Catch ex As Exception
             CLogFile.addError(ex.ToString)
         End Try
@@ -470,13 +470,13 @@ Partial Public Class Octopus
                 frmTransparente.MenuIcono = MenuIcono
             End If
             Select Case estado
-                Case DgnMicStateConstants.dgnmsOn
+                Case DgnMicStateConstants.DgnMicState_On
                     icono = My.Resources.icon_green
                     imagen = My.Resources.MicOn
-                Case DgnMicStateConstants.dgnmsSleeping
+                Case DgnMicStateConstants.DgnMicState_Asleep
                     icono = My.Resources.icon_yellow
                     imagen = My.Resources.MicSleep
-                Case DgnMicStateConstants.dgnmsOff
+                Case DgnMicStateConstants.DgnMicState_Off
                     icono = My.Resources.QuickTypist_icono
                     imagen = My.Resources.MicOff
             End Select

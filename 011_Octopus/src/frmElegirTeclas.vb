@@ -85,8 +85,8 @@ Public Class frmElegirTeclas
         m_Configuracion = CopiarObjetos.Copiadora(Of ConfiguracionTecla).Copiar(item)
 
         'Trasladamos el modo de funcionamiento a la configuración individual
-        If modoFuncionamiento = Modo.Acciones_Avanzadas Then
-          m_Configuracion.TipoIndividual = Modo.Acciones_Avanzadas
+        If modoFuncionamiento = Modo.Personalizado Then
+          m_Configuracion.TipoIndividual = Modo.Personalizado
         End If
 
         m_ListaConfiguracion.Add(m_Configuracion)
@@ -114,7 +114,7 @@ Public Class frmElegirTeclas
 
         ' A script step being added to an empty script has no entry to load. Only the tab set is
         ' prepared, and the dialog opens on Keys.
-        If m_ModoFuncionamiento = Modo.ScriptMode And m_ListaConfiguracion.Count < 1 Then
+        If m_ModoFuncionamiento = Modo.Script And m_ListaConfiguracion.Count < 1 Then
           'Ocultar las pestañas no válidas
           TabGroup.TabPages.Remove(Me.TabManual)
           TabGroup.TabPages.Remove(Me.TabScript)
@@ -151,27 +151,27 @@ Public Class frmElegirTeclas
 
         'Indicamos la pestaña activa
         Select Case m_ModoFuncionamiento
-          Case Modo.Dragon_Commands
+          Case Modo.Comandos
             ' Single-purpose modes keep only their own page, so btnAceptar can only store that
             ' type.
             TabGroup.TabPages.Clear()
             TabGroup.TabPages.Add(TabDragonCommands)
             'poner el foco
             Me.cmbElegirComando.Select()
-          Case Modo.Dragon_HotKeys
+          Case Modo.DragonHotKey
             TabGroup.TabPages.Clear()
             TabGroup.TabPages.Add(TabDragonHotKeys)
             'poner el foco
             Me.cmdFuncionesDragonHotKeys.Select()
-          Case Modo.Plain_Keys
+          Case Modo.Teclado
             TabGroup.TabPages.Clear()
             TabGroup.TabPages.Add(TabKeys)
             btnChange.Select()
-          Case Modo.Transcription
+          Case Modo.Transcripcion
             TabGroup.TabPages.Clear()
             TabGroup.TabPages.Add(TabTranscription)
             Me.cmbTranscription.Select()
-          Case Modo.ManualTranscription
+          Case Modo.Manual
             TabGroup.TabPages.Clear()
             TabGroup.TabPages.Add(Me.TabManual)
             'poner el foco
@@ -183,48 +183,48 @@ Public Class frmElegirTeclas
             Me.cmbElegirAccionWindows.Select()
           ' Advanced and script modes keep several pages and open on the one matching the entry's
           ' own TipoIndividual.
-          Case Modo.Acciones_Avanzadas
+          Case Modo.Personalizado
             TabGroup.TabPages.Remove(Me.TabManual)
             'En este caso, ignoramos el modo y miramos en el tipo individual
             Select Case Me.m_Configuracion.TipoIndividual
-              Case Modo.Plain_Keys
+              Case Modo.Teclado
                 TabGroup.SelectedTab = Me.TabKeys
-              Case Modo.Dragon_HotKeys
+              Case Modo.DragonHotKey
                 TabGroup.SelectedTab = Me.TabDragonHotKeys
-              Case Modo.Dragon_Commands
+              Case Modo.Comandos
                 TabGroup.SelectedTab = Me.TabDragonCommands
-              Case Modo.Transcription
+              Case Modo.Transcripcion
                 TabGroup.SelectedTab = Me.TabTranscription
               Case Modo.Texto
                 TabGroup.SelectedTab = Me.TabText
-              Case Modo.ScriptMode
+              Case Modo.Script
                 TabGroup.SelectedTab = Me.TabScript
-              Case Modo.Application
+              Case Modo.LanzarAplicacion
                 TabGroup.SelectedTab = Me.TabApplication
               Case Modo.Windows
                 TabGroup.SelectedTab = Me.TabWindows
-              Case Modo.Simple
+              Case Modo.Avanzado
                 TabGroup.SelectedTab = Me.TabAdvanced
             End Select
-          Case Modo.ScriptMode 'Para el ScriptMode en acciones del script sólo se ofrecen K,C, THK y T
+          Case Modo.Script 'Para el ScriptMode en acciones del script sólo se ofrecen K,C, THK y T
             TabGroup.TabPages.Remove(Me.TabManual)
             TabGroup.TabPages.Remove(Me.TabScript)
 
             Select Case Me.m_Configuracion.TipoIndividual
-              Case Modo.Plain_Keys
+              Case Modo.Teclado
                 TabGroup.SelectedTab = Me.TabKeys
-              Case Modo.Dragon_HotKeys
+              Case Modo.DragonHotKey
                 TabGroup.SelectedTab = Me.TabDragonHotKeys
-              Case Modo.Dragon_Commands
+              Case Modo.Comandos
                 TabGroup.SelectedTab = Me.TabDragonCommands
-              Case Modo.Transcription
+              Case Modo.Transcripcion
                 TabGroup.SelectedTab = Me.TabTranscription
               Case Modo.Texto
                 TabGroup.SelectedTab = Me.TabText
             End Select
-          ' A press or release action is edited with Modo.Simple. Removing TabAdvanced here stops
+          ' A press or release action is edited with Modo.Avanzado. Removing TabAdvanced here stops
           ' a press/release action from containing another one.
-          Case Modo.Simple
+          Case Modo.Avanzado
             TabGroup.TabPages.Remove(Me.TabManual)
             TabGroup.TabPages.Remove(Me.TabAdvanced)
         End Select
@@ -272,7 +272,7 @@ Public Class frmElegirTeclas
         Try
           ' A dialog opened in ScriptMode edits a single script step, so it does not load or show
           ' a nested script.
-          If m_ModoFuncionamiento <> Modo.ScriptMode Then
+          If m_ModoFuncionamiento <> Modo.Script Then
             ' This is a reference to the configuration's own list. Add, wait, move and delete
             ' change ConfScript.ListaConfiguraciones directly until modificarScript replaces
             ' m_ListaScript with the sub-dialog's list.
@@ -325,7 +325,7 @@ Public Class frmElegirTeclas
           End If
 
           ' Entries whose type is Transcription are shown as "None" rather than by their ToString.
-          If m_ArrayPressRelease(0).TipoIndividual = Modo.Transcription Then
+          If m_ArrayPressRelease(0).TipoIndividual = Modo.Transcripcion Then
             tbPress.Text = "None"
           Else
             tbPress.Text = m_ArrayPressRelease(0).ToString
@@ -338,7 +338,7 @@ Public Class frmElegirTeclas
             m_Configuracion.ConfAvanzada.ReleaseTecla = m_ArrayPressRelease(1)
           End If
 
-          If m_ArrayPressRelease(1).TipoIndividual = Modo.Transcription Then
+          If m_ArrayPressRelease(1).TipoIndividual = Modo.Transcripcion Then
             tbRelease.Text = "None"
           Else
             tbRelease.Text = m_ArrayPressRelease(1).ToString
@@ -406,7 +406,7 @@ Public Class frmElegirTeclas
       If m_ListaConfiguracion IsNot Nothing Then
         If m_ListaConfiguracion(numero) IsNot Nothing Then
           'Poner el foco en un sitio
-          If Me.m_ModoFuncionamiento = Modo.Acciones_Avanzadas Then
+          If Me.m_ModoFuncionamiento = Modo.Personalizado Then
             ' In advanced mode the dialog edits the entry's nested ConfTeclaPersonalizada, not the
             ' entry itself. Every handler that writes to m_Configuracion therefore lands in that
             ' nested object.
@@ -571,15 +571,15 @@ Public Class frmElegirTeclas
       Dim selectedTab As String = Me.TabGroup.SelectedTab.Name
       Select Case selectedTab
         Case TabKeys.Name
-          m_Configuracion.TipoIndividual = Modo.Plain_Keys
+          m_Configuracion.TipoIndividual = Modo.Teclado
         Case TabDragonCommands.Name
-          m_Configuracion.TipoIndividual = Modo.Dragon_Commands
+          m_Configuracion.TipoIndividual = Modo.Comandos
         Case TabTranscription.Name
-          m_Configuracion.TipoIndividual = Modo.Transcription
+          m_Configuracion.TipoIndividual = Modo.Transcripcion
         Case TabManual.Name
-          m_Configuracion.TipoIndividual = Modo.ManualTranscription
+          m_Configuracion.TipoIndividual = Modo.Manual
         Case TabDragonHotKeys.Name
-          m_Configuracion.TipoIndividual = Modo.Dragon_HotKeys
+          m_Configuracion.TipoIndividual = Modo.DragonHotKey
           Dim c As ModoFuncionesDragonHotKeys = CType(Me.cmdFuncionesDragonHotKeys.SelectedItem, ModoFuncionesDragonHotKeys)
           m_Configuracion.ConfDragonHotKey = New ConfiguracionDragonHotKey(c)
         Case TabText.Name
@@ -601,11 +601,11 @@ Public Class frmElegirTeclas
           End If
 
         Case TabScript.Name
-          m_Configuracion.TipoIndividual = Modo.ScriptMode
+          m_Configuracion.TipoIndividual = Modo.Script
           m_Configuracion.ConfScript = New ConfiguracionScript(m_ListaScript)
 
         Case TabApplication.Name
-          m_Configuracion.TipoIndividual = Modo.Application
+          m_Configuracion.TipoIndividual = Modo.LanzarAplicacion
 
           m_Configuracion.ConfLanzarAplicacion = _
               New ConfiguracionLanzarAplicacion("", txtRutaEjecutable.Text, txtArguments.Text, rbEjecutable.Checked, cmbExecMode.SelectedIndex)
@@ -614,7 +614,7 @@ Public Class frmElegirTeclas
           Dim c As ModoWindows = CType(Me.cmbElegirAccionWindows.SelectedItem, ModoWindows)
           m_Configuracion.ConfWindows = New ConfiguracionWindows(c)
         Case TabAdvanced.Name
-          m_Configuracion.TipoIndividual = Modo.Simple
+          m_Configuracion.TipoIndividual = Modo.Avanzado
           m_Configuracion.ConfAvanzada = New ConfiguracionAvanzada(Me.m_ArrayPressRelease(0), Me.m_ArrayPressRelease(1))
       End Select
 
@@ -663,7 +663,7 @@ Public Class frmElegirTeclas
         lblDescripcionTranscripcion.Text = ResourceEnumConverter.ConvertToString(m_Configuracion.ConfTranscripcion.Funcion, True)
         ' The word-count controls are shown only for the two sequence functions that use
         ' m_NumeroPalabras.
-        If m_Configuracion.ConfTranscripcion.Funcion = ConfiguracionTeclas.ModoTranscripcion.ANClaveSecuencia_Next_S Or m_Configuracion.ConfTranscripcion.Funcion = ConfiguracionTeclas.ModoTranscripcion.ANClaveSecuencia_Previous_S Then
+        If m_Configuracion.ConfTranscripcion.Funcion = ConfiguracionTeclas.ModoTranscripcion.Reproducir_RetrocecerXPalabras Or m_Configuracion.ConfTranscripcion.Funcion = ConfiguracionTeclas.ModoTranscripcion.Rebobinar_Reproducir Then
           Me.lblNumeroPalabras.Visible = True
           Me.cmbNumeroPalabras.Visible = True
         Else
@@ -838,7 +838,7 @@ Public Class frmElegirTeclas
 
         txtDescripcionComando.Text = ResourceEnumConverter.ConvertToString(selectedItem, True)
 
-        If selectedItem = ComandoDragon.Comando_Personalizado Then
+        If selectedItem = ComandoDragon.Personalizado Then
           txtComandoPersonalizado.ReadOnly = False
           'Ponemos un mensaje de aviso
           txtComandoPersonalizado.Text = My.Resources.comandoPersonalizado
@@ -854,7 +854,7 @@ Public Class frmElegirTeclas
 
         ' While changes are ignored, only the edit permission for the custom command is updated.
         ' The text is left as loaded.
-        If cmbElegirComando.SelectedIndex = ComandoDragon.Comando_Personalizado Then
+        If cmbElegirComando.SelectedIndex = ComandoDragon.Personalizado Then
           txtComandoPersonalizado.ReadOnly = False
         End If
       End If
@@ -1003,7 +1003,7 @@ Public Class frmElegirTeclas
 
         ' The list index is passed as the pedal number. The sub-dialog uses it as the index into
         ' its own copy of m_ListaScript.
-        Dim frmElegirTeclaScript As New frmElegirTeclas(CType(pedal, Pedales), Me.m_ListaScript, Modo.ScriptMode, Nothing, m_CultureDragon, My.Settings.NumeroPalabras)
+        Dim frmElegirTeclaScript As New frmElegirTeclas(CType(pedal, Pedales), Me.m_ListaScript, Modo.Script, Nothing, m_CultureDragon, My.Settings.NumeroPalabras)
 
         frmElegirTeclaScript.Text = Me.TabScript.Text
 
@@ -1339,9 +1339,9 @@ Public Class frmElegirTeclas
       End If
 
 
-      ' Opened in Modo.Simple with a one-entry list, so pedal 0 is that entry and the Advanced
+      ' Opened in Modo.Avanzado with a one-entry list, so pedal 0 is that entry and the Advanced
       ' page is hidden.
-      Dim frmElegirTeclaAvanzado As New frmElegirTeclas(0, listaAvanzada, Modo.Simple, Nothing, m_CultureDragon, My.Settings.NumeroPalabras)
+      Dim frmElegirTeclaAvanzado As New frmElegirTeclas(0, listaAvanzada, Modo.Avanzado, Nothing, m_CultureDragon, My.Settings.NumeroPalabras)
 
       frmElegirTeclaAvanzado.Text = Me.TabAdvanced.Text
 

@@ -83,7 +83,7 @@ Public NotInheritable Class frmSplashIXTEVEL
 
     Private Sub lnkHWHardware_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkHWHardware.LinkClicked
         Try
-            goToWebpage("http://www.hardware-vendor.example")
+            Octopus.goToWebpage("http://www.hardware-vendor.example")
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         End Try
@@ -91,7 +91,7 @@ Public NotInheritable Class frmSplashIXTEVEL
 
     Private Sub lnkSWHardware_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkSWHardware.LinkClicked
         Try
-            goToWebpage("http://www.software-vendor.example")
+            Octopus.goToWebpage("http://www.software-vendor.example")
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         End Try
@@ -101,7 +101,7 @@ Public NotInheritable Class frmSplashIXTEVEL
         Try
             ' The first entry of the returned list is used as the seller address, as in
             ' PictureBox1_Click.
-            goToWebpage(Utilidades.CUtilidades.infoVARFichero()(0))
+            Octopus.goToWebpage(Utilidades.CUtilidades.infoVARFichero()(0))
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         End Try
@@ -109,7 +109,7 @@ Public NotInheritable Class frmSplashIXTEVEL
 
     Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         Try
-            goToWebpage(Utilidades.CUtilidades.infoVARFichero()(0))
+            Octopus.goToWebpage(Utilidades.CUtilidades.infoVARFichero()(0))
 
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
@@ -118,7 +118,7 @@ Public NotInheritable Class frmSplashIXTEVEL
 
     Private Sub pbSyreRa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbSyreRa.Click
         Try
-            goToWebpage("http://www.hardware-vendor.example")
+            Octopus.goToWebpage("http://www.hardware-vendor.example")
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         End Try

@@ -515,7 +515,7 @@ Partial Class MyApplication
                         Try
 
 
-                            datFechaLimite = New Date(dia, mes, anyo)
+                            datFechaLimite = New Date(anyo, mes, dia)
 
                             If Date.Compare(datFechaLimite, getFechaActualServidor) < 0 Or Not GlobalesQuickTypist.HayConexion Then
                                 Return False
@@ -679,7 +679,7 @@ Partial Class MyApplication
 
                 Try
 
-                    getFechaActualServidor = New Date(dia, mes, anyo)
+                    getFechaActualServidor = New Date(anyo, mes, dia)
 
 
                 Catch ex As Exception

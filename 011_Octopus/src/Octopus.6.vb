@@ -459,7 +459,8 @@ Partial Public Class Octopus
 
         Try
 
-            Dim frm = New frmElegirTeclas(pedal, m_ListaConfiguracion, My.Settings.ModoFuncionamiento, gkh, m_CultureDragon, My.Settings.NumeroPalabras)
+            ' The editor takes the pedal's list index (0, 1, 2); Pedales values are the bits 1, 2, 4.
+            Dim frm = New frmElegirTeclas(CType(CDispositivoHID.BitMasAlto(pedal), ConfiguracionTeclas.Pedales), m_ListaConfiguracion, My.Settings.ModoFuncionamiento, gkh, m_CultureDragon, My.Settings.NumeroPalabras)
 
             ' Drops the menu's mnemonic markers from the dialog title.
             frm.Text = Me.ConfiguraciónTeclasToolStripMenuItem.Text.Replace("&", "")

@@ -1,0 +1,111 @@
+Imports System.Threading
+Imports ConfiguracionTeclas
+Imports DNSTools
+Imports Xunit
+
+''' <summary>
+''' The main window's speech-engine jobs, with the Dragon SDK stand-in and a natspeak process.
+''' </summary>
+Public Class DragonTests
+
+    <Fact>
+    Public Sub DetectionFindsTheEngineWithItsUserAndTheOptionStartsAndStopsPolling()
+        Using ventana As New Entorno
+            Dim sondeo As System.Windows.Forms.Timer = ventana.Temporizador("TmrDragonEjecutado")
+            Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
+            Assert.True(sondeo.Enabled)
+            Assert.Equal(15000, sondeo.Interval)
+
+            ventana.Pulsar("MenuOptionsNaturally")
+            Assert.False(sondeo.Enabled)
+            Assert.Equal("Dragon detection is off", ventana.Texto("tslNombreUsuario"))
+            ventana.Pulsar("MenuOptionsNaturally")
+            Assert.True(sondeo.Enabled)
+            Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
+
+            Using New Natspeak
+                Natspeak.AbrirUsuario("Ana")
+                sondeo.Interval = 100
+                Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Ana"))
+                Assert.Equal("Microphone", ventana.Texto("tslFuenteDictado"))
+                Assert.Equal("General", ventana.Texto("tslVocabulario"))
+                Assert.False(sondeo.Enabled)
+                Assert.True(CType(ventana.Miembro("MenuPerfilCerrar"), ToolStripItem).Enabled)
+            End Using
+        End Using
+    End Sub
+    ''' <summary>
+    ''' Pedal 1 (report byte 4) set to a Dragon command, pedal 2 (byte 2) to the mic on/off hotkey, pedal 4 (byte 1) to the
+    ''' transcription function "play / stop playing".
+    ''' </summary>
+    <Fact>
+    Public Sub PedalsSendTheCommandTheEnginesHotkeyAndTheTranscriptionKeys()
+        Using motorEnMarcha As New Natspeak, pedal As New Pedal, ventana As New Entorno
+            Natspeak.AbrirUsuario("Pedro")
+            Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro")
+            Assert.Equal("Pedro", ventana.Texto("tslNombreUsuario"))
+            Dim motor As New DgnEngineControlClass
+            motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_MicOnOff) = Keys.F11
+            Dim conectados = CType(ventana.Miembro("m_DispositivosConectados"), ControlPedales.CDispositivosConectados)
+            Assert.True(Entorno.Esperar(Function() conectados.ListaDispositivos.Count = 2))
+            Dim acciones = CType(CType(ventana.Miembro("m_Configuraciones"), Hashtable)("vid_0911&pid_1844"), List(Of ConfiguracionTecla))
+            acciones(0) = Personalizada(Modo.Comandos, New ConfiguracionComandos(ComandoDragon.CorregirEso), Nothing, Nothing)
+            acciones(1) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.MicOnOff), Nothing)
+            acciones(2) = Personalizada(Modo.Transcripcion, Nothing, Nothing, New ConfiguracionTranscripcion(ModoTranscripcion.Reproducir_PararReproduccion))
+
+            Using destino As New Destino
+                pedal.Pisar(4)
+                Assert.True(Entorno.Esperar(Function() ventana.Log().Contains("DNSTools ExecuteScript: heardword ""Correct"", ""That""")))
+                pedal.Pisar(2)
+                Assert.True(Entorno.Esperar(Function() destino.Teclas.Count = 1))
+                pedal.Pisar(1)
+                Assert.True(Entorno.Esperar(Function() destino.Teclas.Count = 4))
+                Assert.Equal(New Keys() {Keys.F11, Keys.F6, Keys.Escape, Keys.Right}, destino.Teclas.ToArray())
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The engine's mic state shows in the tray icon and the floating icon; a pedal set to
+    ''' press-to-talk turns the mic on while it is down and off when it is let go.
+    ''' </summary>
+    <Fact>
+    Public Sub MicStateShowsInTheTrayAndFloatingIconsAndPressToTalkSetsIt()
+        Using motorEnMarcha As New Natspeak, pedal As New Pedal, ventana As New Entorno
+            Natspeak.AbrirUsuario("Luisa")
+            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Luisa"))
+            Dim bandeja = CType(ventana.Miembro("NotifyIcon"), NotifyIcon)
+            Dim flotante = CType(ventana.Miembro("frmTransparente"), Form)
+            Dim imagen = CType(flotante.Controls(0), PictureBox)
+            Dim boton As New DgnMicBtnClass
+
+            boton.MicState = DgnMicStateConstants.DgnMicState_On
+            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is Entorno.Recurso("icon_green")))
+            Assert.True(flotante.Visible)
+            Assert.Same(Entorno.Recurso("MicOn"), imagen.Image)
+            boton.MicState = DgnMicStateConstants.DgnMicState_Asleep
+            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is Entorno.Recurso("icon_yellow")))
+            Assert.Same(Entorno.Recurso("MicSleep"), imagen.Image)
+            Assert.Same(bandeja.Icon, ventana.Principal.Icon)
+
+            Dim acciones = CType(CType(ventana.Miembro("m_Configuraciones"), Hashtable)("vid_0911&pid_1844"), List(Of ConfiguracionTecla))
+            acciones(0) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.PresionarParaHablar), Nothing)
+            Dim estados As New List(Of DgnMicStateConstants)
+            AddHandler ventana.Dragon.CambioEstadoMic, Sub(e) estados.Add(e)
+            pedal.Enviar("00 04")
+            Assert.True(Entorno.Esperar(Function() estados.Count = 1))
+            pedal.Enviar("00 00")
+            Assert.True(Entorno.Esperar(Function() estados.Count = 2))
+            Assert.Equal(New DgnMicStateConstants() {DgnMicStateConstants.DgnMicState_On, DgnMicStateConstants.DgnMicState_Off}, estados.ToArray())
+            Assert.Same(Entorno.Recurso("QuickTypist_icono"), bandeja.Icon)
+            Assert.Same(Entorno.Recurso("MicOff"), imagen.Image)
+        End Using
+    End Sub
+
+    Private Shared Function Personalizada(ByVal modo As Modo, ByVal comando As ConfiguracionComandos, ByVal hotkey As ConfiguracionDragonHotKey, ByVal transcripcion As ConfiguracionTranscripcion) As ConfiguracionTecla
+        Dim c As New ConfiguracionTecla(Modo.Personalizado)
+        c.ConfTeclaPersonalizada = New ConfiguracionPersonalizada(modo, hotkey, comando, Nothing, transcripcion)
+        Return c
+    End Function
+
+End Class

@@ -1,0 +1,191 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The speech engine's process: a copy of /bin/sleep named natspeak, killed at the end.
+''' </summary>
+Friend NotInheritable Class Natspeak
+    Implements IDisposable
+
+    Private ReadOnly m_Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Carpeta)
+        Dim ejecutable As String = Path.Combine(m_Carpeta, "natspeak")
+        File.Copy("/bin/sleep", ejecutable)
+        Process.Start(New ProcessStartInfo(ejecutable, "120") With {.UseShellExecute = False}).Dispose()
+        Entorno.Esperar(Function() DLLDragon.DragonInterface.HayProcesoDragon())
+    End Sub
+
+    ''' <summary>Dragon opened with that user, as the engine's own users dialog would load it.</summary>
+    Public Shared Sub AbrirUsuario(ByVal usuario As String)
+        Dim motor As New DNSTools.DgnEngineControlClass
+        motor.Speaker = usuario
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each p As Process In Process.GetProcessesByName("natspeak")
+            Try
+                p.Kill()
+                p.WaitForExit(2000)
+            Catch
+            End Try
+        Next
+        Directory.Delete(m_Carpeta, True)
+    End Sub
+End Class
+
+''' <summary>
+''' The main window, created directly as its start-up does behind the licence check, and closed
+''' for good at the end (not to the tray).
+''' </summary>
+Friend NotInheritable Class Entorno
+    Implements IDisposable
+
+    Public ReadOnly Principal As Octopus.Octopus
+    Private ReadOnly m_InicioLog As Long
+
+    Public Sub New()
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+        Dim fijos As FieldInfo = Recursos.GetField("resourceMan", BindingFlags.Static Or BindingFlags.NonPublic)
+        If Not TypeOf fijos.GetValue(Nothing) Is RecursosFijos Then fijos.SetValue(Nothing, New RecursosFijos)
+        m_InicioLog = If(File.Exists(LogFile.CLogFile.fileName), New FileInfo(LogFile.CLogFile.fileName).Length, 0)
+        Principal = New Octopus.Octopus
+        Principal.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A private or Friend member (control, timer, field) of the main window.</summary>
+    Public Function Miembro(ByVal nombre As String) As Object
+        Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p As PropertyInfo = GetType(Octopus.Octopus).GetProperty(nombre, B)
+        If p IsNot Nothing Then Return p.GetValue(Principal)
+        Return GetType(Octopus.Octopus).GetField(nombre, B).GetValue(Principal)
+    End Function
+
+    Public Function Texto(ByVal etiqueta As String) As String
+        Return CType(Miembro(etiqueta), ToolStripItem).Text
+    End Function
+
+    Public Sub Pulsar(ByVal menu As String)
+        CType(Miembro(menu), ToolStripItem).PerformClick()
+    End Sub
+
+    Public Function Temporizador(ByVal nombre As String) As System.Windows.Forms.Timer
+        Return CType(Miembro(nombre), System.Windows.Forms.Timer)
+    End Function
+
+    Public ReadOnly Property Dragon As DLLDragon.DragonInterface
+        Get
+            Return CType(Miembro("dragon"), DLLDragon.DragonInterface)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A picture of the program's resources (My.Resources). The placeholder pictures are all alike,
+    ''' so the resources hand out one object per name, to tell them apart by reference.
+    ''' </summary>
+    Public Shared Function Recurso(ByVal nombre As String) As Object
+        Return Recursos.GetProperty(nombre, BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+    End Function
+
+    Private Shared ReadOnly Recursos As Type = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.Resources.Resources")
+
+    Private NotInheritable Class RecursosFijos
+        Inherits Resources.ResourceManager
+
+        Private ReadOnly m_Vistos As New Dictionary(Of String, Object)
+
+        Public Sub New()
+            MyBase.New("Octopus.Resources", GetType(Octopus.Octopus).Assembly)
+        End Sub
+
+        Public Overrides Function GetObject(ByVal name As String, ByVal culture As Globalization.CultureInfo) As Object
+            SyncLock m_Vistos
+                If Not m_Vistos.ContainsKey(name) Then m_Vistos(name) = MyBase.GetObject(name, culture)
+                Return m_Vistos(name)
+            End SyncLock
+        End Function
+    End Class
+
+    ''' <summary>What the program has logged since this window was created.</summary>
+    Public Function Log() As String
+        Using f As New FileStream(LogFile.CLogFile.fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+            If f.Length >= m_InicioLog Then f.Seek(m_InicioLog, SeekOrigin.Begin)
+            Return New StreamReader(f).ReadToEnd()
+        End Using
+    End Function
+
+    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Integer = 5) As Boolean
+        Dim limite As Date = Now.AddSeconds(segundos)
+        While Not condicion() AndAlso Now < limite
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+        Return condicion()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CType(Miembro("NotifyIcon"), NotifyIcon).Visible = False
+        Principal.Close()
+        Principal.Dispose()
+        Application.DoEvents()
+    End Sub
+End Class
+
+''' <summary>
+''' A three-pedal device of the HID stand-in (stubs/hid): the list file named by OCTOPUS_HID_DEVICES
+''' and its input reports in "&lt;list&gt;.1".
+''' </summary>
+Friend NotInheritable Class Pedal
+    Implements IDisposable
+
+    Private ReadOnly m_Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly m_Lista As String = Path.Combine(m_Carpeta, "devices")
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Carpeta)
+        File.WriteAllText(m_Lista, "\\?\hid#vid_0911&pid_1844#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} 2" & vbLf)
+        Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", m_Lista)
+    End Sub
+
+    ''' <summary>Presses and releases the pedal of that bit (1, 2 or 4).</summary>
+    Public Sub Pisar(ByVal bit As Integer)
+        Enviar("00 0" & bit, "00 00")
+    End Sub
+
+    Public Sub Enviar(ParamArray ByVal informes() As String)
+        File.AppendAllLines(m_Lista & ".1", informes)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.WriteAllText(m_Lista, "")
+        Thread.Sleep(300)
+        Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", Nothing)
+        Directory.Delete(m_Carpeta, True)
+    End Sub
+End Class
+
+''' <summary>A window in front that records the keys it gets.</summary>
+Friend NotInheritable Class Destino
+    Inherits Form
+
+    Public ReadOnly Teclas As New List(Of Keys)
+
+    Public Sub New()
+        KeyPreview = True
+        Controls.Add(New TextBox)
+        Show()
+        Activate()
+        Entorno.Esperar(Function() ContainsFocus, 2)
+    End Sub
+
+    Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+        Teclas.Add(e.KeyCode)
+        MyBase.OnKeyDown(e)
+    End Sub
+End Class

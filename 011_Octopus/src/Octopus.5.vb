@@ -169,6 +169,7 @@ Partial Public Class Octopus
     End Sub
     Private Sub dragon_Descargado() Handles dragon.Descargado
         Try
+            m_UsuarioDragon = String.Empty
             m_HayUsuarioActivo = m_UsuarioDragon.Length > 0
 
             ActualizarTextoUsuario(True)

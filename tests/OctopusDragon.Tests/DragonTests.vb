@@ -102,6 +102,47 @@ Public Class DragonTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' New and Open ask the engine's users dialog for a name and load that user; Close saves and
+    ''' closes it; Launch starts the natspeak.exe that the engine's nssystem.ini names.
+    ''' </summary>
+    <Fact>
+    Public Sub ProfileMenuLoadsSavesClosesAndLaunchesTheEngine()
+        Using motorEnMarcha As New Natspeak, ventana As New Entorno
+            Assert.Equal("No Dragon user profile is open", ventana.Texto("tslNombreUsuario"))
+            ventana.Menu("MenuPerfilNuevo", "Marta")
+            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Marta"))
+            ventana.Menu("MenuPerfilAbrir", "Juan")
+            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Juan"))
+            Dim motor As New DgnEngineControlClass
+            motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Sleep) = Keys.F12
+
+            ventana.Pulsar("MenuPerfilCerrar")
+            Assert.Equal("No Dragon user profile is open", ventana.Texto("tslNombreUsuario"))
+            Assert.False(CType(ventana.Miembro("MenuPerfilCerrar"), ToolStripItem).Enabled)
+            motor.Speaker = "Juan"
+            Assert.Equal(Keys.F12, CType(motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Sleep), Keys))
+
+            Dim nuance As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Nuance")
+            Dim programa As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+            Dim marca As String = IO.Path.Combine(programa, "arrancado")
+            Assert.False(IO.Directory.Exists(nuance))
+            Try
+                IO.Directory.CreateDirectory(IO.Path.Combine(nuance, "NaturallySpeaking"))
+                IO.File.WriteAllLines(IO.Path.Combine(nuance, "NaturallySpeaking", "nssystem.ini"), {"[Options]", "Code Directory=" & programa, ""})
+                IO.Directory.CreateDirectory(programa)
+                IO.File.WriteAllText(IO.Path.Combine(programa, "natspeak.exe"), "#!/bin/sh" & vbLf & "touch """ & marca & """" & vbLf)
+                Process.Start("chmod", "+x " & IO.Path.Combine(programa, "natspeak.exe")).WaitForExit()
+
+                ventana.Pulsar("MenuPerfilLaunch")
+                Assert.True(Entorno.Esperar(Function() IO.File.Exists(marca)))
+            Finally
+                IO.Directory.Delete(nuance, True)
+                IO.Directory.Delete(programa, True)
+            End Try
+        End Using
+    End Sub
+
     Private Shared Function Personalizada(ByVal modo As Modo, ByVal comando As ConfiguracionComandos, ByVal hotkey As ConfiguracionDragonHotKey, ByVal transcripcion As ConfiguracionTranscripcion) As ConfiguracionTecla
         Dim c As New ConfiguracionTecla(Modo.Personalizado)
         c.ConfTeclaPersonalizada = New ConfiguracionPersonalizada(modo, hotkey, comando, Nothing, transcripcion)

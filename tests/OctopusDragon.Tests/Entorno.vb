@@ -75,6 +75,37 @@ Friend NotInheritable Class Entorno
         CType(Miembro(menu), ToolStripItem).PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Clicks the menu item and answers the dialog it opens with that text and its OK button (a
+    ''' dialog still open after 10 seconds is closed).
+    ''' </summary>
+    Public Sub Menu(ByVal nombre As String, ByVal respuesta As String)
+        Dim antes As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        Dim limite As Date = Now.AddSeconds(10)
+        Dim reloj As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler reloj.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(v) v.Visible AndAlso Not antes.Contains(v)).ToList()
+                    If Now > limite Then
+                        f.Close()
+                    Else
+                        Todos(f).OfType(Of TextBox).First().Text = respuesta
+                        Todos(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                    End If
+                Next
+            End Sub
+        reloj.Start()
+        Try
+            Pulsar(nombre)
+        Finally
+            reloj.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function Todos(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(h) {h}.Concat(Todos(h)))
+    End Function
+
     Public Function Temporizador(ByVal nombre As String) As System.Windows.Forms.Timer
         Return CType(Miembro(nombre), System.Windows.Forms.Timer)
     End Function

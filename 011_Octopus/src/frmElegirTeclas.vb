@@ -1214,19 +1214,19 @@ Public Class frmElegirTeclas
         openFile = New OpenFileDialog
         openFile.Multiselect = False
         ' Root of the system drive. For example, "C:\Windows\system32" gives "C:\".
-        openFile.InitialDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System).Substring(0, 3)
+        openFile.InitialDirectory = IO.Path.GetPathRoot(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & IO.Path.DirectorySeparatorChar)
 
         openFile.Filter = My.Resources.FiltroAperturaExec
 
       ElseIf rbCarpeta.Checked = True Then
         openFolder = New FolderBrowserDialog
-        openFolder.SelectedPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System).Substring(0, 3)
+        openFolder.SelectedPath = IO.Path.GetPathRoot(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & IO.Path.DirectorySeparatorChar)
 
       ElseIf rbOther.Checked = True Then
         'Estamos buscando un archivo que no sea un ejecutable
         openFile = New OpenFileDialog
         openFile.Multiselect = False
-        openFile.InitialDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System).Substring(0, 3)
+        openFile.InitialDirectory = IO.Path.GetPathRoot(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & IO.Path.DirectorySeparatorChar)
         openFile.Filter = My.Resources.FiltroAperturaDocs
         ' FilterIndex is 1-based, so this preselects the sixth filter pair in FiltroAperturaDocs.
         openFile.FilterIndex = 6

@@ -9,20 +9,20 @@ Public Class AplicacionTests
         Using p As New Principal
             p.Editar(0,
                 Sub(ed)
-                    Principal.Pestana(ed, "TabApplication")
-                    Principal.Ctl(Of RadioButton)(ed, "rbEjecutable").Checked = True
-                    Principal.Cuando("DialogForm",
+                    Pestana(ed, "TabApplication")
+                    Ctl(Of RadioButton)(ed, "rbEjecutable").Checked = True
+                    Cuando("DialogForm",
                         Sub(abrir)
                             Process.Start("xdotool", "type --delay 20 /bin/ls").WaitForExit()
                             Process.Start("xdotool", "key Return").WaitForExit()
                         End Sub)
-                    Principal.Pulsar(ed, "btnBuscarApli")
-                    Principal.Ctl(Of TextBox)(ed, "txtArguments").Text = "-l /tmp"
-                    Principal.Ctl(Of ComboBox)(ed, "cmbExecMode").SelectedIndex = 1
-                    Principal.Pulsar(ed, "btnAceptar")
+                    Pulsar(ed, "btnBuscarApli")
+                    Ctl(Of TextBox)(ed, "txtArguments").Text = "-l /tmp"
+                    Ctl(Of ComboBox)(ed, "cmbExecMode").SelectedIndex = 1
+                    Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal("/bin/ls", p.Accion(0))
-            Dim g = Principal.Guardada(0).ConfTeclaPersonalizada
+            Dim g = Guardada(0).ConfTeclaPersonalizada
             Assert.Equal(Modo.LanzarAplicacion, g.TipoIndividual)
             Assert.Equal({"-l /tmp", "True", "1"}, {g.ConfLanzarAplicacion.Argumentos, g.ConfLanzarAplicacion.EjecutableBool.ToString(), g.ConfLanzarAplicacion.ExecMode.ToString()})
         End Using

@@ -9,25 +9,25 @@ Public Class AvanzadoTests
             Dim vistos As New List(Of String)
             p.Editar(1,
                 Sub(ed)
-                    Principal.Pestana(ed, "TabAdvanced")
-                    Principal.Cuando("frmElegirTeclas",
-                        Sub(pulsar)
-                            vistos.Add(String.Join(",", Principal.Ctl(Of TabControl)(pulsar, "TabGroup").TabPages.Cast(Of TabPage).Select(Function(t) t.Name)))
-                            Principal.Pestana(pulsar, "TabKeys")
-                            Principal.Capturar(Keys.F2)
-                            Principal.Pulsar(pulsar, "btnChange")
-                            Principal.Pulsar(pulsar, "btnAceptar")
+                    Pestana(ed, "TabAdvanced")
+                    Cuando("frmElegirTeclas",
+                        Sub(ep)
+                            vistos.Add(String.Join(",", Ctl(Of TabControl)(ep, "TabGroup").TabPages.Cast(Of TabPage).Select(Function(t) t.Name)))
+                            Pestana(ep, "TabKeys")
+                            Capturar(Keys.F2)
+                            Pulsar(ep, "btnChange")
+                            Pulsar(ep, "btnAceptar")
                         End Sub)
-                    Principal.Pulsar(ed, "btnPress")
-                    Principal.Cuando("frmElegirTeclas",
-                        Sub(soltar)
-                            Principal.Pestana(soltar, "TabWindows")
-                            Principal.Ctl(Of ComboBox)(soltar, "cmbElegirAccionWindows").SelectedItem = ConfiguracionTeclas.ModoWindows.OpenCalculator
-                            Principal.Pulsar(soltar, "btnAceptar")
+                    Pulsar(ed, "btnPress")
+                    Cuando("frmElegirTeclas",
+                        Sub(es)
+                            Pestana(es, "TabWindows")
+                            Ctl(Of ComboBox)(es, "cmbElegirAccionWindows").SelectedItem = ConfiguracionTeclas.ModoWindows.OpenCalculator
+                            Pulsar(es, "btnAceptar")
                         End Sub)
-                    Principal.Pulsar(ed, "btnRelease")
-                    vistos.Add(Principal.Ctl(Of TextBox)(ed, "tbPress").Text & " / " & Principal.Ctl(Of TextBox)(ed, "tbRelease").Text)
-                    Principal.Pulsar(ed, "btnAceptar")
+                    Pulsar(ed, "btnRelease")
+                    vistos.Add(Ctl(Of TextBox)(ed, "tbPress").Text & " / " & Ctl(Of TextBox)(ed, "tbRelease").Text)
+                    Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal({"TabText,TabDragonCommands,TabDragonHotKeys,TabKeys,TabApplication,TabWindows,TabScript", "F2 / Open Calculator"}, vistos)
             Assert.Equal("Single Press: F2 - Release: Open Calculator", p.Accion(1))

@@ -9,20 +9,20 @@ Public Class EnlacesTests
     <Fact>
     Public Sub ElEnlaceDelPedalCambiaSuTeclaEnganchada()
         Using p As New Principal(teclado:={Keys.F6, Keys.F7, Keys.F9})
-            Dim enganchadas = Principal.Ctl(Of List(Of Keys))(Principal.Miembro(p.Ventana, "gkh"), "HookedKeys")
+            Dim enganchadas = Ctl(Of List(Of Keys))(Miembro(p.Ventana, "gkh"), "HookedKeys")
             Dim vistos As New List(Of String)
             p.Editar(0,
                 Sub(ed)
-                    Dim enlace = Principal.Ctl(Of LinkLabel)(ed, "lblTeclaAsociadaCentral")
+                    Dim enlace = Ctl(Of LinkLabel)(ed, "lblTeclaAsociadaCentral")
                     vistos.Add(enlace.Text)
-                    Principal.Capturar(Keys.F8)
-                    Principal.Llamar(ed, "LinkLabel1_LinkClicked", enlace, New LinkLabelLinkClickedEventArgs(enlace.Links(0)))
+                    Capturar(Keys.F8)
+                    Llamar(ed, "LinkLabel1_LinkClicked", enlace, New LinkLabelLinkClickedEventArgs(enlace.Links(0)))
                     vistos.Add(enlace.Text)
                     vistos.Add(String.Join(",", enganchadas.Distinct()))
-                    Principal.Pulsar(ed, "btnAceptar")
+                    Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal({"{F7}", "{F8}", "F6,F8,F9"}, vistos)
-            Assert.Equal(Keys.F8, Principal.Guardada(1, Principal.ID_TECLADO).TeclaAsociada)
+            Assert.Equal(Keys.F8, Guardada(1, ID_TECLADO).TeclaAsociada)
             Assert.Equal("F8", CStr(p.Grid.Rows(1).Cells(0).FormattedValue))
         End Using
     End Sub

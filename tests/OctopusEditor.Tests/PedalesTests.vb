@@ -12,17 +12,17 @@ Public Class PedalesTests
         Using p As New Principal
             Dim abiertas As New List(Of Boolean)
             For Each menu In {"PedalIzToolStripMenuItem", "PedalDerechoToolStripMenuItem"}
-                Principal.Cuando("frmElegirTeclas",
+                Cuando("frmElegirTeclas",
                     Sub(f)
                         Dim ed = CType(f, Octopus.frmElegirTeclas)
                         abiertas.Add(ed.Configuracion Is ed.ListaConfiguracion(If(abiertas.Count = 0, 0, 2)).ConfTeclaPersonalizada)
                         ed.Configuracion.ConfTeclaSimple.Pulsada = If(abiertas.Count = 1, Keys.F7, Keys.F9)
-                        Principal.Pulsar(ed, "btnAceptar")
+                        Pulsar(ed, "btnAceptar")
                     End Sub)
-                CType(Principal.Miembro(p.Ventana, menu), ToolStripItem).PerformClick()
+                CType(Miembro(p.Ventana, menu), ToolStripItem).PerformClick()
             Next
             Assert.Equal({True, True}, abiertas)
-            Dim guardada = CType(Principal.Miembro(Principal.Ajustes(), "ListaConfiguracion"), List(Of ConfiguracionTecla))
+            Dim guardada = CType(Miembro(Ajustes(), "ListaConfiguracion"), List(Of ConfiguracionTecla))
             Assert.Equal(New Keys() {Keys.F7, Keys.None, Keys.F9}, guardada.Select(Function(c) c.ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada).ToArray())
         End Using
     End Sub

@@ -1,22 +1,20 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Threading
 Imports ConfiguracionTeclas
 Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The main window behind the licence check, with an Olympus RS27 foot pedal (three pedals) plugged in
-''' through the HID stand-in and picked in its device list. The action editor is opened as the grid
-''' opens it; the windows it opens are answered from timers, and every window left open is closed.
+''' The main window behind the licence check, with an Olympus RS27 pedal plugged in through the HID
+''' stand-in and picked in its device list. The editor opens as the grid opens it; the windows it opens
+''' are answered from timers, and any window left open is closed.
 ''' </summary>
 Friend Class Principal
     Implements IDisposable
 
     Private Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-    Public Const ID_TECLADO As String = "vid_0000&pid_0000"
-    Public Const ID_PEDAL As String = "vid_07b4&pid_0218"
+    Public Const ID_TECLADO As String = "vid_0000&pid_0000", ID_PEDAL As String = "vid_07b4&pid_0218"
     Private ReadOnly m_Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly m_Motor As Process
     Public ReadOnly Ventana As Octopus.Octopus
@@ -24,9 +22,8 @@ Friend Class Principal
 
     ''' <summary>
     ''' conDragon: the speech engine runs (the Dragon stand-in takes a process named natspeak for it)
-    ''' with a speaker loaded, so the editor gets the speaker's culture.
-    ''' teclado: the keyboard device has these keys stored for its first entries and is the device
-    ''' shown, instead of the pedal.
+    ''' with a speaker loaded. teclado: the keyboard device, shown instead of the pedal, has these keys
+    ''' stored for its first entries.
     ''' </summary>
     Public Sub New(Optional ByVal conDragon As Boolean = False, Optional ByVal teclado() As Keys = Nothing)
         Directory.CreateDirectory(m_Carpeta)
@@ -34,23 +31,20 @@ Friend Class Principal
             File.Copy("/bin/sleep", Path.Combine(m_Carpeta, "natspeak"))
             m_Motor = Process.Start(New ProcessStartInfo(Path.Combine(m_Carpeta, "natspeak"), "120") With {.UseShellExecute = False})
         End If
-        Dim lista As String = Path.Combine(m_Carpeta, "devices")
-        File.WriteAllText(lista, "\\?\hid#vid_07b4&pid_0218#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} 5" & vbLf)
-        Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", lista)
-        ' Each test starts as on a fresh machine: no stored configurations.
+        File.WriteAllText(Path.Combine(m_Carpeta, "devices"), "\\?\hid#vid_07b4&pid_0218#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} 5" & vbLf)
+        Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", Path.Combine(m_Carpeta, "devices"))
         Ajustes().Reset()
         If teclado IsNot Nothing Then
-            Dim entradas = Enumerable.Range(0, 30).Select(Function(i) New ConfiguracionTecla(Modo.Personalizado, 0) With {.TeclaAsociada = If(i < teclado.Length, teclado(i), Keys.None)})
             ' As a session leaves them: every device stored, no single list.
+            Dim entradas = Enumerable.Range(0, 30).Select(Function(i) New ConfiguracionTecla(Modo.Personalizado, 0) With {.TeclaAsociada = If(i < teclado.Length, teclado(i), Keys.None)}).ToList()
             Ajustes()("ConfiguracionesDispositivos") = New List(Of Octopus.CListaConfiguracionTeclas) From {
-                New Octopus.CListaConfiguracionTeclas With {.Id = ID_TECLADO, .Lista = entradas.ToList()},
+                New Octopus.CListaConfiguracionTeclas With {.Id = ID_TECLADO, .Lista = entradas},
                 New Octopus.CListaConfiguracionTeclas With {.Id = ID_PEDAL, .Lista = entradas.Take(3).Select(Function(e) New ConfiguracionTecla(Modo.Personalizado, 0)).ToList()}}
         End If
         Ventana = New Octopus.Octopus
         Ventana.Show()
         Dim combo = Ctl(Of ComboBox)(Ventana, "cmbDevices")
         Esperar(Function() combo.Items.Contains("Olympus RS27 USB"))
-        ' The user picks the device in the list.
         combo.SelectedIndex = If(teclado Is Nothing, combo.Items.IndexOf("Olympus RS27 USB"), 0)
         Llamar(Ventana, "cmbDevices_SelectionChangeCommitted", combo, EventArgs.Empty)
         Grid = Ctl(Of DataGridView)(Ventana, "dgvAcciones")
@@ -60,29 +54,24 @@ Friend Class Principal
         End If
     End Sub
 
-    ''' <summary>Double-clicks a row of the grid: the editor opens on that entry and paso answers it.</summary>
+    ''' <summary>Double-clicks a row of the grid; paso answers the editor. Windows still open after 30 s are closed.</summary>
     Public Sub Editar(ByVal fila As Integer, ByVal paso As Action(Of Form))
-        ' Should a step hang on a window nobody answers, every window is closed after 30 s.
-        Dim guarda As New System.Windows.Forms.Timer With {.Interval = 30000}
-        AddHandler guarda.Tick,
-            Sub()
-                guarda.Stop()
-                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Ventana).Reverse().ToList()
-                    f.Close()
-                Next
-            End Sub
+        Dim guarda As New Timer With {.Interval = 30000}
+        AddHandler guarda.Tick, Sub()
+                                    guarda.Stop()
+                                    Cerrar()
+                                End Sub
         guarda.Start()
         Cuando("frmElegirTeclas", paso)
         Llamar(Ventana, "dgvAcciones_CellMouseDoubleClick", Grid, New DataGridViewCellMouseEventArgs(1, fila, 5, 5, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)))
         guarda.Stop()
     End Sub
 
-    ''' <summary>The action shown in the grid for that row.</summary>
     Public Function Accion(ByVal fila As Integer) As String
         Return CStr(Grid.Rows(fila).Cells(1).Value)
     End Function
 
-    ''' <summary>The program's settings (My.Settings of Octopus.exe).</summary>
+    ''' <summary>My.Settings of Octopus.exe.</summary>
     Public Shared Function Ajustes() As Global.System.Configuration.ApplicationSettingsBase
         Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Global.System.Configuration.ApplicationSettingsBase)
     End Function
@@ -95,8 +84,7 @@ Friend Class Principal
 
     Public Shared Function Miembro(ByVal objeto As Object, ByVal nombre As String) As Object
         Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
-        If p IsNot Nothing Then Return p.GetValue(objeto)
-        Return objeto.GetType().GetField(nombre, B).GetValue(objeto)
+        Return If(p IsNot Nothing, p.GetValue(objeto), objeto.GetType().GetField(nombre, B).GetValue(objeto))
     End Function
 
     Public Shared Function Ctl(Of T)(ByVal objeto As Object, ByVal nombre As String) As T
@@ -112,67 +100,56 @@ Friend Class Principal
         Ctl(Of TabControl)(ed, "TabGroup").SelectedTab = Ctl(Of TabPage)(ed, pagina)
     End Sub
 
-    ''' <summary>Clicks a button of the window by its name.</summary>
     Public Shared Sub Pulsar(ByVal f As Form, ByVal boton As String)
         Ctl(Of Button)(f, boton).PerformClick()
     End Sub
 
     ''' <summary>The key-capture dialog that opens next takes that key and is closed with OK.</summary>
     Public Shared Sub Capturar(ByVal tecla As Keys)
-        Cuando("frmElegirTecla",
-            Sub(k)
-                CType(k, OurKeysLibrary.frmElegirTecla).Tecla = tecla
-                Pulsar(k, "btnOK")
-            End Sub)
+        Cuando("frmElegirTecla", Sub(k)
+                                     CType(k, OurKeysLibrary.frmElegirTecla).Tecla = tecla
+                                     Pulsar(k, "btnOK")
+                                 End Sub)
     End Sub
 
     ''' <summary>
     ''' Runs accion on the next window of that type that opens, from a timer of its own, so that it
-    ''' also runs while another window's modal loop waits. A window left open is closed after 15 s.
+    ''' also runs while another window's modal loop waits.
     ''' </summary>
     Public Shared Sub Cuando(ByVal tipo As String, ByVal accion As Action(Of Form))
         Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim limite As Date = Now.AddSeconds(15)
-        Dim reloj As New System.Windows.Forms.Timer With {.Interval = 100}
-        Dim abierta As Form = Nothing
-        AddHandler reloj.Tick,
-            Sub()
-                If abierta Is Nothing Then
-                    abierta = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not antes.Contains(f) AndAlso f.GetType().Name = tipo)
-                    If abierta IsNot Nothing Then
-                        accion(abierta)
-                    ElseIf Now > limite Then
-                        reloj.Stop()
-                    End If
-                ElseIf Not abierta.Visible Then
-                    reloj.Stop()
-                ElseIf Now > limite Then
-                    reloj.Stop()
-                    abierta.Close()
-                End If
-            End Sub
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(v) v.Visible AndAlso Not antes.Contains(v) AndAlso v.GetType().Name = tipo)
+                                   If f IsNot Nothing OrElse Now > limite Then reloj.Stop()
+                                   If f IsNot Nothing Then accion(f)
+                               End Sub
         reloj.Start()
     End Sub
 
-    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Integer = 10) As Boolean
-        Dim limite As Date = Now.AddSeconds(segundos)
+    Public Shared Sub Esperar(ByVal condicion As Func(Of Boolean))
+        Dim limite As Date = Now.AddSeconds(10)
         While Not condicion() AndAlso Now < limite
             Application.DoEvents()
-            Thread.Sleep(10)
+            Threading.Thread.Sleep(10)
         End While
-        Return condicion()
-    End Function
+    End Sub
+
+    Private Sub Cerrar()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Ventana).Reverse().ToList()
+            f.Close()
+        Next
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Ctl(Of NotifyIcon)(Ventana, "NotifyIcon").Visible = False
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Ventana).ToList()
-            f.Close()
-        Next
+        Cerrar()
         Ventana.Close()
         Ventana.Dispose()
         If m_Motor IsNot Nothing AndAlso Not m_Motor.HasExited Then m_Motor.Kill()
         File.WriteAllText(Path.Combine(m_Carpeta, "devices"), "")
-        Thread.Sleep(300)
+        Threading.Thread.Sleep(300)
         Directory.Delete(m_Carpeta, True)
     End Sub
 End Class

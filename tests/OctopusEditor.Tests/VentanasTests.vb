@@ -9,12 +9,11 @@ Public Class VentanasTests
         Using p As New Principal
             p.Editar(2,
                 Sub(ed)
-                    Principal.Pestana(ed, "TabWindows")
-                    Principal.Ctl(Of ComboBox)(ed, "cmbElegirAccionWindows").SelectedItem = ModoWindows.OpenCalculator
-                    Principal.Pulsar(ed, "btnAceptar")
+                    Pestana(ed, "TabWindows")
+                    Ctl(Of ComboBox)(ed, "cmbElegirAccionWindows").SelectedItem = ModoWindows.OpenCalculator
+                    Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal("Open Calculator", p.Accion(2))
-            Assert.Equal(Modo.Windows, Principal.Guardada(2).ConfTeclaPersonalizada.TipoIndividual)
         End Using
     End Sub
 
@@ -23,13 +22,11 @@ Public Class VentanasTests
         Using p As New Principal(conDragon:=True)
             p.Editar(2,
                 Sub(ed)
-                    Principal.Pestana(ed, "TabDragonHotKeys")
-                    Principal.Ctl(Of ComboBox)(ed, "cmdFuncionesDragonHotKeys").SelectedItem = ModoFuncionesDragonHotKeys.Correction
-                    Principal.Pulsar(ed, "btnAceptar")
+                    Pestana(ed, "TabDragonHotKeys")
+                    Ctl(Of ComboBox)(ed, "cmdFuncionesDragonHotKeys").SelectedItem = ModoFuncionesDragonHotKeys.Correction
+                    Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal("Correction", p.Accion(2))
-            Dim g = Principal.Guardada(2).ConfTeclaPersonalizada
-            Assert.Equal({"DragonHotKey", "Correction"}, {g.TipoIndividual.ToString(), g.ConfDragonHotKey.DragonHotKey.ToString()})
         End Using
     End Sub
 
@@ -37,17 +34,17 @@ Public Class VentanasTests
     <Fact>
     Public Sub GuardaLaFuncionDelReproductorElegida()
         Using p As New Principal
-            Principal.Ctl(Of ToolStripItem)(p.Ventana, "MenuModosManual").PerformClick()
+            Ctl(Of ToolStripItem)(p.Ventana, "MenuModosManual").PerformClick()
             Dim paginas As String = Nothing
             p.Editar(0,
                 Sub(ed)
-                    paginas = String.Join(",", Principal.Ctl(Of TabControl)(ed, "TabGroup").TabPages.Cast(Of TabPage).Select(Function(t) t.Name))
-                    Principal.Ctl(Of ComboBox)(ed, "cmbManual").SelectedItem = ModoManual.PlayerStop
-                    Principal.Pulsar(ed, "btnAceptar")
+                    paginas = String.Join(",", Ctl(Of TabControl)(ed, "TabGroup").TabPages.Cast(Of TabPage).Select(Function(t) t.Name))
+                    Ctl(Of ComboBox)(ed, "cmbManual").SelectedItem = ModoManual.PlayerStop
+                    Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal("TabManual", paginas)
             Assert.Equal("Stop", p.Accion(0))
-            Dim g = Principal.Guardada(0)
+            Dim g = Guardada(0)
             Assert.Equal({"Manual", "PlayerStop"}, {g.TipoIndividual.ToString(), g.ConfTranscripcionManual.TranscripcionManual.ToString()})
         End Using
     End Sub

@@ -180,6 +180,22 @@ Partial Class MyApplication
                 proxy = New CProxy(CType(My.Settings.ProxyOption, CProxy.tProxyOption), My.Settings.CheckedProxyUsuarioWindows, My.Settings.ProxyUser, _
                                          My.Settings.ProxyPassword, My.Settings.ProxyHost, My.Settings.ProxyPort)
 
+                comprobarPrimeraEjecucion()
+            Catch ex As Exception
+                LogFile.CLogFile.addError("Iniciando la aplicación: ", ex)
+            End Try
+
+        Finally
+        End Try
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Primera ejecución (primeraEjecucion = -999): trae los ajustes de la versión anterior, crea la
+    ''' entrada de inicio con la sesión y deja primeraEjecucion a 0.
+    ''' </summary>
+    Friend Shared Sub comprobarPrimeraEjecucion()
                 If My.Settings.primeraEjecucion = -999 Then
 
                     LogFile.CLogFile.addDebug("Upgrade to version: " & My.Application.Info.Version.ToString)
@@ -212,13 +228,6 @@ Partial Class MyApplication
 
                     My.Settings.Save()
                 End If
-            Catch ex As Exception
-                LogFile.CLogFile.addError("Iniciando la aplicación: ", ex)
-            End Try
-
-        Finally
-        End Try
-
     End Sub
 
 

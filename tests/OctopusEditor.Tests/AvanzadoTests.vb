@@ -14,7 +14,7 @@ Public Class AvanzadoTests
                         Sub(ep)
                             vistos.Add(String.Join(",", Ctl(Of TabControl)(ep, "TabGroup").TabPages.Cast(Of TabPage).Select(Function(t) t.Name)))
                             Pestana(ep, "TabKeys")
-                            Capturar(Keys.F2)
+                            Capturar("F2")
                             Pulsar(ep, "btnChange")
                             Pulsar(ep, "btnAceptar")
                         End Sub)

@@ -15,7 +15,7 @@ Public Class EnlacesTests
                 Sub(ed)
                     Dim enlace = Ctl(Of LinkLabel)(ed, "lblTeclaAsociadaCentral")
                     vistos.Add(enlace.Text)
-                    Capturar(Keys.F8)
+                    Capturar("F8")
                     Llamar(ed, "LinkLabel1_LinkClicked", enlace, New LinkLabelLinkClickedEventArgs(enlace.Links(0)))
                     vistos.Add(enlace.Text)
                     vistos.Add(String.Join(",", enganchadas.Distinct()))

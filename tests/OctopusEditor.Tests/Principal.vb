@@ -104,12 +104,28 @@ Friend Class Principal
         Ctl(Of Button)(f, boton).PerformClick()
     End Sub
 
-    ''' <summary>The key-capture dialog that opens next takes that key and is closed with OK.</summary>
-    Public Shared Sub Capturar(ByVal tecla As Keys)
-        Cuando("frmElegirTecla", Sub(k)
-                                     CType(k, OurKeysLibrary.frmElegirTecla).Tecla = tecla
-                                     Pulsar(k, "btnOK")
-                                 End Sub)
+    ''' <summary>
+    ''' In the key-capture dialog that opens next, the keys (xdotool names) are pressed with the
+    ''' pointer on the new-key box (with no window manager keys go to the window under the pointer);
+    ''' once the dialog has taken them, OK. The dialog's own modal loop handles the keys.
+    ''' </summary>
+    Public Shared Sub Capturar(ByVal teclas As String)
+        Cuando("frmElegirTecla",
+            Sub(k)
+                Dim dialogo = CType(k, OurKeysLibrary.frmElegirTecla)
+                Dim antes As Keys = dialogo.Tecla
+                Dim caja = Ctl(Of TextBox)(k, "txtNueva")
+                Dim centro As Point = caja.PointToScreen(New Point(caja.Width \ 2, caja.Height \ 2))
+                Process.Start("xdotool", "mousemove " & centro.X & " " & centro.Y & " click 1 key --delay 50 " & teclas)
+                Dim limite As Date = Now.AddSeconds(10)
+                Dim reloj As New Timer With {.Interval = 100}
+                AddHandler reloj.Tick, Sub()
+                                           If dialogo.Tecla = antes AndAlso Now < limite Then Return
+                                           reloj.Stop()
+                                           Pulsar(k, "btnOK")
+                                       End Sub
+                reloj.Start()
+            End Sub)
     End Sub
 
     ''' <summary>

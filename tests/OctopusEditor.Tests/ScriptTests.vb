@@ -31,7 +31,7 @@ Public Class ScriptTests
                     Cuando("frmElegirTeclas",
                         Sub(paso)
                             Pestana(paso, "TabKeys")
-                            Capturar(Keys.F5)
+                            Capturar("F5")
                             Pulsar(paso, "btnChange")
                             Pulsar(paso, "btnAceptar")
                         End Sub)

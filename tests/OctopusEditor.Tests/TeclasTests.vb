@@ -12,7 +12,7 @@ Public Class TeclasTests
             Dim vistos As New List(Of String)
             p.Editar(0,
                 Sub(ed)
-                    Capturar(Keys.Control Or Keys.F5)
+                    Capturar("ctrl+F5")
                     Pulsar(ed, "btnChange")
                     vistos.Add(Ctl(Of Label)(ed, "txtTeclas").Text)
                     Ctl(Of CheckBox)(ed, "chkPulsacionLarga").Checked = True

@@ -1,0 +1,68 @@
+Imports System.IO
+Imports Xunit
+
+Public Class OpcionesTests
+
+    Private Shared Function EntradaInicio() As String
+        Dim carpeta As String = Environment.GetFolderPath(Environment.SpecialFolder.Startup)
+        If carpeta = "" Then carpeta = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "autostart")
+        Return Path.Combine(carpeta, "Octopus USB Controller.desktop")
+    End Function
+
+    <Fact>
+    Public Sub GeneralGuardaElInicioConLaSesionYLosIconos()
+        Dim ajustes = Ventana.Ajustes()
+        ajustes("IniciarConWindows") = False
+        Using v As New Ventana
+            Dim titulo As String = Nothing
+            Assert.Equal(0, v.Menu("MenuToolsOptions",
+                   Sub(f)
+                       titulo = f.Text
+                       CType(Ventana.Miembro(f, "cbRunStartWindows"), CheckBox).Checked = True
+                       CType(Ventana.Miembro(f, "cbIconoBarra"), CheckBox).Checked = False
+                       CType(Ventana.Miembro(f, "numericSize"), NumericUpDown).Value = 7
+                       CType(Ventana.Miembro(f, "numericOpacity"), NumericUpDown).Value = 3
+                       Ventana.Pulsar(f, "OK")
+                   End Sub))
+            Assert.Equal("Options", titulo)
+        End Using
+        Try
+            Assert.Contains("Octopus.exe", File.ReadAllText(EntradaInicio()))
+            ajustes.Reload()
+            Assert.Equal({True, False, True, 7, 3}, {ajustes("IniciarConWindows"), ajustes("statusIconBar"), ajustes("statusIconBig"), ajustes("tamanoIcono"), ajustes("opacidadIcono")})
+        Finally
+            File.Delete(EntradaInicio())
+        End Try
+    End Sub
+End Class
+
+Public Class AutoaprendizajeTests
+    <Fact>
+    Public Sub AutolearnGuardaElDispositivoGenericoYLaVentanaLoUsa()
+        Dim fichero As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "USB", "Generic Device (vid_1234&pid_5678).ini")
+        Using pedales As New Pedales, v As New Ventana
+            pedales.Enchufar("1234", "5678", 2)
+            Try
+                Assert.Equal(0, v.Menu("MenuToolsOptions",
+                       Sub(f)
+                           CType(Ventana.Miembro(f, "TabControl1"), TabControl).SelectedIndex = 1
+                           Ventana.Pulsar(f, "Start Configuration...")
+                           Ventana.Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any())
+                           pedales.Enviar("00 00", "00 04", "00 00", "00 08", "00 00")
+                           Ventana.Esperar(Function() CInt(Ventana.Miembro(f, "numeroTecla")) = 2)
+                           Ventana.Pulsar(f, "Finish Configuration...")
+                       End Sub))
+                Assert.Equal({"1234", "5678", "Generic Device (vid_1234&pid_5678)", "2", "1,1", "4,8", ""}, File.ReadAllLines(fichero))
+                Dim generico As ControlPedales.CDispositivoHID = Nothing
+                Assert.True(Ventana.Esperar(Function()
+                                                generico = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.FirstOrDefault(Function(d) d.FormatString = "vid_1234&pid_5678")
+                                                Return generico IsNot Nothing
+                                            End Function))
+                pedales.Enviar("00 08")
+                Assert.True(Ventana.Esperar(Function() generico.KeyDown(1)))
+            Finally
+                File.Delete(fichero)
+            End Try
+        End Using
+    End Sub
+End Class

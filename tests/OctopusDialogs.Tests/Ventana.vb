@@ -1,0 +1,128 @@
+Imports System.Configuration
+Imports System.Reflection
+Imports System.Threading
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The main window behind the licence check (created directly, as its start-up does once the licence
+''' is valid) and the modal windows its menus open, answered from a timer so that none stays open.
+''' </summary>
+Friend Class Ventana
+    Implements IDisposable
+
+    Public ReadOnly Principal As Octopus.Octopus
+
+    Public Sub New()
+        Principal = New Octopus.Octopus
+        Principal.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A Friend member (menu item, control, field) of a form.</summary>
+    Public Shared Function Miembro(ByVal objeto As Object, ByVal nombre As String) As Object
+        Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
+        If p IsNot Nothing Then Return p.GetValue(objeto)
+        Return objeto.GetType().GetField(nombre, B).GetValue(objeto)
+    End Function
+
+    ''' <summary>The program's settings (My.Settings of Octopus.exe).</summary>
+    Public Shared Function Ajustes() As ApplicationSettingsBase
+        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), ApplicationSettingsBase)
+    End Function
+
+    ''' <summary>
+    ''' Clicks the menu item; each window it opens (newest first) is handed to the next step, which
+    ''' answers it. Windows still open when the steps are done (or the click has returned and none is
+    ''' left), or after 20 seconds, are closed here. Returns how many had to be closed here.
+    ''' </summary>
+    Public Function Menu(ByVal nombre As String, ParamArray ByVal pasos() As Action(Of Form)) As Integer
+        Return Responder(Sub() CType(Miembro(Principal, nombre), ToolStripItem).PerformClick(), pasos)
+    End Function
+
+    Public Shared Function Responder(ByVal abrir As Action, ParamArray ByVal pasos() As Action(Of Form)) As Integer
+        Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim hechas As New List(Of Form)
+        Dim paso As Integer = 0, terminados As Integer = 0, cerradas As Integer = 0
+        Dim fallo As Exception = Nothing
+        Dim limite As Date = Now.AddSeconds(20)
+        Dim reloj As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler reloj.Tick,
+            Sub()
+                Dim nuevas = Application.OpenForms.Cast(Of Form).Where(Function(f) Mostrada(f) AndAlso Not antes.Contains(f) AndAlso Not hechas.Contains(f)).ToList()
+                If Now > limite OrElse terminados >= pasos.Length Then
+                    reloj.Stop()
+                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) Not antes.Contains(v)).ToList()
+                        f.Close()
+                        cerradas += 1
+                    Next
+                ElseIf nuevas.Count > 0 AndAlso paso < pasos.Length Then
+                    Dim f As Form = nuevas.Last()
+                    hechas.Add(f)
+                    paso += 1
+                    ' Run from the message queue, not inside Tick, so that the timer goes on ticking
+                    ' while the step waits in a modal window it opened.
+                    Dim accion As Action(Of Form) = pasos(paso - 1)
+                    f.BeginInvoke(New Action(Sub()
+                                                 Try
+                                                     accion(f)
+                                                 Catch ex As Exception
+                                                     If fallo Is Nothing Then fallo = ex
+                                                 End Try
+                                                 terminados += 1
+                                             End Sub))
+                End If
+            End Sub
+        reloj.Start()
+        Try
+            abrir()
+            Esperar(Function() terminados >= pasos.Length OrElse Now > limite OrElse Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso Not antes.Contains(f)), 25)
+        Finally
+            reloj.Stop()
+            For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) Not antes.Contains(v)).ToList()
+                f.Close()
+                cerradas += 1
+            Next
+        End Try
+        If fallo IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fallo).Throw()
+        Return cerradas
+    End Function
+
+    ''' <summary>Shown, its Load done (Mono makes a window visible before its Load runs).</summary>
+    Public Shared Function Mostrada(ByVal f As Form) As Boolean
+        Dim campo As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Return f.Visible AndAlso (campo Is Nothing OrElse CBool(campo.GetValue(f)))
+    End Function
+
+    ''' <summary>Clicks the button of that text (without mnemonic) on the form.</summary>
+    Public Shared Sub Pulsar(ByVal f As Form, ByVal texto As String)
+        Todos(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = texto).PerformClick()
+    End Sub
+
+    ''' <summary>The texts of a window: its title, a message box's message (Mono's), each control's text.</summary>
+    Public Shared Function Textos(ByVal f As Form) As String
+        Dim mensaje As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Return f.Text & vbLf & If(mensaje Is Nothing, "", mensaje.GetValue(f) & vbLf) & String.Join(vbLf, Todos(f).Select(Function(c) c.Text))
+    End Function
+
+    Public Shared Function Todos(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(h) {h}.Concat(Todos(h)))
+    End Function
+
+    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Integer = 10) As Boolean
+        Dim limite As Date = Now.AddSeconds(segundos)
+        While Not condicion() AndAlso Now < limite
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+        Return condicion()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CType(Miembro(Principal, "NotifyIcon"), NotifyIcon).Visible = False
+        Principal.Close()
+        Principal.Dispose()
+    End Sub
+End Class

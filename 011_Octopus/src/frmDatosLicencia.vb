@@ -186,7 +186,7 @@ Public Class frmDatosLicencia
             If exitCode = 1 Then 'Si ha activado con exito
 
                 Dim Proxy As New Utilidades.CProxy(My.Settings.ProxyOption, My.Settings.CheckedProxyUsuarioWindows, My.Settings.ProxyUser, My.Settings.ProxyPassword, My.Settings.ProxyHost, My.Settings.ProxyPort)
-                GlobalesQuickTypist.datosLicencia = New Activacion.CDatosLicencia("Octopus USB Controller", Proxy)
+                GlobalesQuickTypist.datosLicencia = New Activacion.CDatosLicencia("Octopus USB Controller".Split(" "c)(0), Proxy)
 
                 Me.Close()
             End If

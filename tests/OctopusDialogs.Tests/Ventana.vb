@@ -14,8 +14,11 @@ Friend Class Ventana
 
     Public ReadOnly Principal As Octopus.Octopus
 
+    ''' <summary>The main window as the program makes it: the default instance (My.Forms.Octopus) that its forms use.</summary>
     Public Sub New()
-        Principal = New Octopus.Octopus
+        Const B As BindingFlags = BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim formularios As Object = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MyProject").GetProperty("Forms", B).GetValue(Nothing)
+        Principal = CType(Miembro(formularios, "Octopus"), Octopus.Octopus)
         Principal.Show()
         Application.DoEvents()
     End Sub

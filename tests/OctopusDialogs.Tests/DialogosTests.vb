@@ -17,4 +17,39 @@ Public Class DialogosTests
             Assert.Contains("Version 100", textos)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ActualizacionesPidePermisoYDiceQueNoHayNinguna()
+        Using v As New Ventana
+            Dim textos As New List(Of String)
+            Dim responder As Action(Of Form) = Sub(m)
+                                                   textos.Add(Ventana.Textos(m))
+                                                   Ventana.Pulsar(m, "OK")
+                                               End Sub
+            Assert.Equal(0, v.Menu("ActualizacionesToolStripMenuItem", responder, responder))
+            Assert.Equal(2, textos.Count)
+            Assert.StartsWith("Updates" & vbLf & "Installing an update needs administrator rights", textos(0))
+            Assert.StartsWith("Update" & vbLf & "No update is available.", textos(1))
+            Assert.Equal(Date.Today.Date.ToString(), Ventana.Ajustes()("UltimaActualizacion"))
+            Assert.True(v.Principal.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>Mono can't hand a web address to the desktop here: each link's attempt is logged.</summary>
+    <Fact>
+    Public Sub LosEnlacesDeAyudaYElManualSePidenAlEscritorio()
+        Using v As New Ventana
+            For Each enlace In {"MenuHelpSyreRa", "SyreRaSoftwareInfoToolStripMenuItem", "InstructionsToolStripMenuItem"}
+                Dim antes As Long = New IO.FileInfo(LogFile.CLogFile.fileName).Length
+                Assert.Equal(0, v.Menu(enlace))
+                Dim nuevo As String
+                Using lector As New IO.FileStream(LogFile.CLogFile.fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+                    lector.Position = antes
+                    nuevo = New IO.StreamReader(lector).ReadToEnd()
+                End Using
+                Assert.Contains("Win32Exception", nuevo)
+                Assert.Contains(If(enlace.StartsWith("Instructions"), "InstructionsToolStripMenuItem_Click", "goToWebpage"), nuevo)
+            Next
+        End Using
+    End Sub
 End Class

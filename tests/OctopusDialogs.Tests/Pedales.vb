@@ -21,13 +21,17 @@ Friend Class Pedales
         File.WriteAllText(m_Lista, "\\?\hid#vid_" & vid & "&pid_" & pid & "#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} " & longitud & vbLf)
     End Sub
 
+    Public Sub Desenchufar()
+        File.WriteAllText(m_Lista, "")
+    End Sub
+
     ''' <summary>Input reports (hex bytes, report ID first) sent by the device.</summary>
     Public Sub Enviar(ParamArray ByVal informes() As String)
         File.AppendAllLines(m_Lista & ".1", informes)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        File.WriteAllText(m_Lista, "")
+        Desenchufar()
         Threading.Thread.Sleep(300)
         Directory.Delete(m_Carpeta, True)
     End Sub

@@ -1,0 +1,41 @@
+Imports Xunit
+
+Public Class OlympusTests
+
+    <Fact>
+    Public Sub AlEnchufarElRS27SePreguntaElModeloYSeCambiaLaDisposicion()
+        Dim ajustes = Ventana.Ajustes()
+        Try
+            Using pedales As New Pedales, v As New Ventana
+                Dim pregunta As Octopus.frmOlympusRS27_28 = Nothing
+                pedales.Enchufar("07b4", "0218", 5)
+                Assert.True(Ventana.Esperar(Function()
+                                                pregunta = Application.OpenForms.OfType(Of Octopus.frmOlympusRS27_28).FirstOrDefault()
+                                                Return pregunta IsNot Nothing AndAlso Ventana.Mostrada(pregunta)
+                                            End Function))
+                Try
+                    Assert.Equal("Olympus foot pedal", pregunta.Text)
+                    CType(Ventana.Miembro(pregunta, "chkRS28"), RadioButton).Checked = True
+                    CType(Ventana.Miembro(pregunta, "chkDontShow"), CheckBox).Checked = True
+                    Ventana.Pulsar(pregunta, "OK")
+                    Assert.True(Ventana.Esperar(Function() Not pregunta.Visible))
+                Finally
+                    pregunta.Close()
+                End Try
+                ajustes.Reload()
+                Assert.Equal({True, True}, {ajustes("olympusRS28"), ajustes("dontShowAgainOlympus")})
+                Dim olympus = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Single(Function(d) d.FormatString = "vid_07b4&pid_0218")
+                Assert.Equal("Olympus RS28 USB", olympus.NombreDispositivo)
+                pedales.Enviar("00 00 00 01 00")
+                Assert.True(Ventana.Esperar(Function() olympus.KeyDown(0)))
+                pedales.Desenchufar()
+                Ventana.Esperar(Function() False, 1)
+                pedales.Enchufar("07b4", "0218", 5)
+                Ventana.Esperar(Function() False, 2)
+                Assert.Empty(Application.OpenForms.OfType(Of Octopus.frmOlympusRS27_28))
+            End Using
+        Finally
+            ajustes.Reset()
+        End Try
+    End Sub
+End Class

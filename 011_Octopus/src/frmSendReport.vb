@@ -39,9 +39,10 @@ Namespace EnviarReportes
             btnInformeDispositivo = New Button With {.Text = "Device report...", .Location = New Point(12, 224), .Size = New Size(120, 25), .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
             btnEnviar = New Button With {.Text = "Send", .Location = New Point(266, 224), .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
             btnCancelar = New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel, .Location = New Point(347, 224), .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
+            ' The size comes first: anchored controls keep their distances to the edges they have when added.
+            ClientSize = New Size(434, 261)
             Controls.AddRange(New Control() {lblDescripcion, txtDescripcion, btnInformeDispositivo, btnEnviar, btnCancelar})
             CancelButton = btnCancelar
-            ClientSize = New Size(434, 261)
             MinimumSize = New Size(300, 200)
             ShowInTaskbar = False
             StartPosition = FormStartPosition.CenterParent

@@ -21,6 +21,7 @@ Public Class InformeTests
                 Assert.Equal(0, v.Menu("MenuOptionsReport",
                                        Sub(f)
                                            titulo = f.Text
+                                           Assert.All(f.Controls.OfType(Of Button), Sub(b) Assert.True(f.ClientRectangle.Contains(b.Bounds)))
                                            f.Controls.OfType(Of TextBox).Single().Text = "The left pedal does nothing."
                                            Ventana.Pulsar(f, "Device report...")
                                            Ventana.Pulsar(f, "Send")

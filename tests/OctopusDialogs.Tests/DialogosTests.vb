@@ -38,17 +38,13 @@ Public Class DialogosTests
     ''' <summary>Mono can't hand a web address to the desktop here: each link's attempt is logged.</summary>
     <Fact>
     Public Sub LosEnlacesDeAyudaYElManualSePidenAlEscritorio()
+        Dim errores = Function(metodo As String) Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(LogFile.CLogFile.fileName), "Win32Exception[^\n]*\n[^@]*\." & metodo & " ").Count
         Using v As New Ventana
             For Each enlace In {"MenuHelpSyreRa", "SyreRaSoftwareInfoToolStripMenuItem", "InstructionsToolStripMenuItem"}
-                Dim antes As Long = New IO.FileInfo(LogFile.CLogFile.fileName).Length
+                Dim metodo As String = If(enlace.StartsWith("Instructions"), "InstructionsToolStripMenuItem_Click", "goToWebpage")
+                Dim antes As Integer = errores(metodo)
                 Assert.Equal(0, v.Menu(enlace))
-                Dim nuevo As String
-                Using lector As New IO.FileStream(LogFile.CLogFile.fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-                    lector.Position = antes
-                    nuevo = New IO.StreamReader(lector).ReadToEnd()
-                End Using
-                Assert.Contains("Win32Exception", nuevo)
-                Assert.Contains(If(enlace.StartsWith("Instructions"), "InstructionsToolStripMenuItem_Click", "goToWebpage"), nuevo)
+                Assert.Equal(antes + 1, errores(metodo))
             Next
         End Using
     End Sub

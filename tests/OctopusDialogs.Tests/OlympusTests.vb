@@ -15,8 +15,7 @@ Public Class OlympusTests
                                             End Function))
                 Try
                     Assert.Equal("Olympus foot pedal", pregunta.Text)
-                    CType(Ventana.Miembro(pregunta, "chkRS28"), RadioButton).Checked = True
-                    CType(Ventana.Miembro(pregunta, "chkDontShow"), CheckBox).Checked = True
+                    Ventana.Poner(pregunta, "chkRS28", True, "chkDontShow", True)
                     Ventana.Pulsar(pregunta, "OK")
                     Assert.True(Ventana.Esperar(Function() Not pregunta.Visible))
                 Finally

@@ -3,35 +3,26 @@ Imports Xunit
 
 Public Class OpcionesTests
 
-    Private Shared Function EntradaInicio() As String
-        Dim carpeta As String = Environment.GetFolderPath(Environment.SpecialFolder.Startup)
-        If carpeta = "" Then carpeta = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "autostart")
-        Return Path.Combine(carpeta, "Octopus USB Controller.desktop")
-    End Function
-
     <Fact>
     Public Sub GeneralGuardaElInicioConLaSesionYLosIconos()
-        Dim ajustes = Ventana.Ajustes()
+        Dim ajustes = Ventana.Ajustes(), entrada = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "autostart", "Octopus USB Controller.desktop")
         ajustes("IniciarConWindows") = False
         Using v As New Ventana
             Dim titulo As String = Nothing
             Assert.Equal(0, v.Menu("MenuToolsOptions",
                    Sub(f)
                        titulo = f.Text
-                       CType(Ventana.Miembro(f, "cbRunStartWindows"), CheckBox).Checked = True
-                       CType(Ventana.Miembro(f, "cbIconoBarra"), CheckBox).Checked = False
-                       CType(Ventana.Miembro(f, "numericSize"), NumericUpDown).Value = 7
-                       CType(Ventana.Miembro(f, "numericOpacity"), NumericUpDown).Value = 3
+                       Ventana.Poner(f, "cbRunStartWindows", True, "cbIconoBarra", False, "numericSize", 7, "numericOpacity", 3)
                        Ventana.Pulsar(f, "OK")
                    End Sub))
             Assert.Equal("Options", titulo)
         End Using
         Try
-            Assert.Contains("Octopus.exe", File.ReadAllText(EntradaInicio()))
+            Assert.Contains("Octopus.exe", File.ReadAllText(entrada))
             ajustes.Reload()
             Assert.Equal({True, False, True, 7, 3}, {ajustes("IniciarConWindows"), ajustes("statusIconBar"), ajustes("statusIconBig"), ajustes("tamanoIcono"), ajustes("opacidadIcono")})
         Finally
-            File.Delete(EntradaInicio())
+            File.Delete(entrada)
         End Try
     End Sub
 End Class
@@ -45,7 +36,7 @@ Public Class AutoaprendizajeTests
             Try
                 Assert.Equal(0, v.Menu("MenuToolsOptions",
                        Sub(f)
-                           CType(Ventana.Miembro(f, "TabControl1"), TabControl).SelectedIndex = 1
+                           Ventana.Poner(f, "TabControl1", 1)
                            Ventana.Pulsar(f, "Start Configuration...")
                            Ventana.Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any())
                            pedales.Enviar("00 00", "00 04", "00 00", "00 08", "00 00")

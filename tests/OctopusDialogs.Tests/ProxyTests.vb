@@ -1,5 +1,4 @@
 Imports System.Net
-Imports System.Reflection
 Imports Xunit
 
 Public Class ProxyTests
@@ -14,12 +13,7 @@ Public Class ProxyTests
                    Sub(f)
                        titulo = f.Text
                        Assert.Equal({"localhost", "8080"}, {f.Controls.Find("txtHost", True)(0).Text, f.Controls.Find("txtPort", True)(0).Text})
-                       CType(Ventana.Miembro(f, "cboProxyOption"), ComboBox).SelectedIndex = 1
-                       CType(Ventana.Miembro(f, "chkDefaultAuth"), CheckBox).Checked = False
-                       f.Controls.Find("txtHost", True)(0).Text = "127.0.0.1"
-                       f.Controls.Find("txtPort", True)(0).Text = "3128"
-                       f.Controls.Find("txtUserName", True)(0).Text = "ana"
-                       f.Controls.Find("txtPassword", True)(0).Text = "secreto"
+                       Ventana.Poner(f, "cboProxyOption", 1, "chkDefaultAuth", False, "txtHost", "127.0.0.1", "txtPort", "3128", "txtUserName", "ana", "txtPassword", "secreto")
                        Ventana.Pulsar(f, "OK")
                    End Sub))
             Assert.Equal("Proxy settings", titulo)
@@ -47,9 +41,7 @@ Public Class ProxyTests
             Assert.Equal(1, v.Menu("ConfigProxyToolStripMenuItem",
                    Sub(f)
                        proxy = f
-                       CType(Ventana.Miembro(f, "cboProxyOption"), ComboBox).SelectedIndex = 1
-                       f.Controls.Find("txtHost", True)(0).Text = "proxy.local"
-                       f.Controls.Find("txtPort", True)(0).Text = "port"
+                       Ventana.Poner(f, "cboProxyOption", 1, "txtHost", "proxy.local", "txtPort", "port")
                        Ventana.Pulsar(f, "OK")
                    End Sub,
                    Sub(m)

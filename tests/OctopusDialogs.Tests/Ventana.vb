@@ -46,31 +46,31 @@ Friend Class Ventana
     End Function
 
     Public Shared Function Responder(ByVal abrir As Action, ParamArray ByVal pasos() As Action(Of Form)) As Integer
-        Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim hechas As New List(Of Form)
-        Dim paso As Integer = 0, terminados As Integer = 0, cerradas As Integer = 0
-        Dim fallo As Exception = Nothing
+        Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form)), hechas As New List(Of Form)
+        Dim terminados As Integer = 0, cerradas As Integer = 0, fallo As Exception = Nothing
         Dim limite As Date = Now.AddSeconds(20)
+        Dim nuevas = Function() Application.OpenForms.Cast(Of Form).Where(Function(f) Not antes.Contains(f)).ToList()
+        Dim cerrar = Sub()
+                         For Each f In nuevas()
+                             f.Close()
+                             cerradas += 1
+                         Next
+                     End Sub
         Dim reloj As New System.Windows.Forms.Timer With {.Interval = 200}
         AddHandler reloj.Tick,
             Sub()
-                Dim nuevas = Application.OpenForms.Cast(Of Form).Where(Function(f) Mostrada(f) AndAlso Not antes.Contains(f) AndAlso Not hechas.Contains(f)).ToList()
+                Dim f As Form = nuevas().LastOrDefault(Function(n) Mostrada(n) AndAlso Not hechas.Contains(n))
                 If Now > limite OrElse terminados >= pasos.Length Then
                     reloj.Stop()
-                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) Not antes.Contains(v)).ToList()
-                        f.Close()
-                        cerradas += 1
-                    Next
-                ElseIf nuevas.Count > 0 AndAlso paso < pasos.Length Then
-                    Dim f As Form = nuevas.Last()
+                    cerrar()
+                ElseIf f IsNot Nothing AndAlso hechas.Count < pasos.Length Then
+                    Dim paso As Action(Of Form) = pasos(hechas.Count)
                     hechas.Add(f)
-                    paso += 1
                     ' Run from the message queue, not inside Tick, so that the timer goes on ticking
                     ' while the step waits in a modal window it opened.
-                    Dim accion As Action(Of Form) = pasos(paso - 1)
                     f.BeginInvoke(New Action(Sub()
                                                  Try
-                                                     accion(f)
+                                                     paso(f)
                                                  Catch ex As Exception
                                                      If fallo Is Nothing Then fallo = ex
                                                  End Try
@@ -81,13 +81,10 @@ Friend Class Ventana
         reloj.Start()
         Try
             abrir()
-            Esperar(Function() terminados >= pasos.Length OrElse Now > limite OrElse Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso Not antes.Contains(f)), 25)
+            Esperar(Function() terminados >= pasos.Length OrElse Now > limite OrElse Not nuevas().Any(Function(f) f.Visible), 25)
         Finally
             reloj.Stop()
-            For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) Not antes.Contains(v)).ToList()
-                f.Close()
-                cerradas += 1
-            Next
+            cerrar()
         End Try
         If fallo IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fallo).Throw()
         Return cerradas
@@ -98,6 +95,22 @@ Friend Class Ventana
         Dim campo As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
         Return f.Visible AndAlso (campo Is Nothing OrElse CBool(campo.GetValue(f)))
     End Function
+
+    ''' <summary>Sets controls by name and value: Checked (Boolean), Text (String), else Value or SelectedIndex.</summary>
+    Public Shared Sub Poner(ByVal f As Form, ParamArray ByVal pares() As Object)
+        For i As Integer = 0 To pares.Length - 1 Step 2
+            Dim c As Object = f.Controls.Find(CStr(pares(i)), True)(0), valor As Object = pares(i + 1)
+            If TypeOf valor Is Boolean Then
+                c.Checked = valor
+            ElseIf TypeOf valor Is String Then
+                c.Text = valor
+            ElseIf TypeOf c Is NumericUpDown Then
+                c.Value = valor
+            Else
+                c.SelectedIndex = valor
+            End If
+        Next
+    End Sub
 
     ''' <summary>Clicks the button of that text (without mnemonic) on the form.</summary>
     Public Shared Sub Pulsar(ByVal f As Form, ByVal texto As String)

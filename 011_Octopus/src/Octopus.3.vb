@@ -445,8 +445,9 @@ Partial Public Class Octopus
 
             'Recargamos las configuraciones para los dispositivos USB disponibles
             cargarConfiguraciones()
-            ' Iniciamos las configuraciones activas
-            m_ListaConfiguracion = My.Settings.ListaConfiguracion
+            ' Iniciamos las configuraciones activas: the keyboard device's list, as cargarConfiguraciones
+            ' and guardarConfiguraciones take it.
+            m_ListaConfiguracion = m_Configuraciones(m_teclasFuncion.FormatString)
 
             ' Iniciamos una configuracion existente
             cambiarModoFuncionamiento(My.Settings.ModoFuncionamiento)
@@ -517,7 +518,7 @@ Partial Public Class Octopus
                         updateController1.ProxyAddress = My.Settings.ProxyHost
                         If My.Settings.ProxyDefaultAuthentification = False Then
                             updateController1.ProxyUserName = My.Settings.ProxyUser
-                            updateController1.ProxyPassword = My.Settings.ProxyUser
+                            updateController1.ProxyPassword = My.Settings.ProxyPassword
                         End If
                 End Select
 

@@ -199,7 +199,8 @@ Partial Public Class Octopus
           System.Threading.Thread.Sleep(TIEMPO_ESPERA_SCRIPT_MS)
           My.Settings.ModoFuncionamiento = modoAntiguo
         Next
-      Else
+      ElseIf conf.TipoIndividual <> ConfiguracionTeclas.Modo.Transcripcion Then
+        ' A transcription entry ran above, under its own conditions.
         Me.AccionesPulsarPedal(tipo, conf, pedal)
       End If
     Catch ex As Exception

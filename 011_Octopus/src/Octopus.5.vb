@@ -45,9 +45,9 @@ Partial Public Class Octopus
                     Dim confTemp As ConfiguracionTeclas.ConfiguracionTeclaSimple = conf.ConfTeclaSimple
 
                     ' Only a long press has a repeat thread in HiloKeyDown for this pedal, so only
-                    ' then is there one to pause.
+                    ' then is there one to wait for: it sees the release and lets its keys go.
                     If confTemp.PulsacionLarga Then
-                        tipo.HiloKeyDown(pedalTemp).Suspend()
+                        tipo.HiloKeyDown(pedalTemp).Join(TIEMPO_PRIMERA_REPETICION_MS)
                     End If
                 Case ConfiguracionTeclas.Modo.Comandos
                 Case ConfiguracionTeclas.Modo.DragonHotKey
@@ -195,8 +195,8 @@ Partial Public Class Octopus
 
 
     ''' <summary>
-    ''' At most one repeat thread per pedal index. If the slot already holds a thread object, alive
-    ''' or not, this returns without creating another.
+    ''' At most one repeat thread per pedal index. If the slot holds a thread that is still alive,
+    ''' this returns without creating another.
     ''' </summary>
     Private Sub crearHiloTeclaMantenida(ByVal tipo As ControlPedales.CDispositivoHID, ByVal pedal As ConfiguracionTeclas.Pedales)
         Try
@@ -206,7 +206,7 @@ Partial Public Class Octopus
 
             If tipo.HiloKeyDown(indicePedal) IsNot Nothing Then
                 yaExiste = tipo.HiloKeyDown(indicePedal).IsAlive
-                Return
+                If yaExiste Then Return
             End If
             If Not yaExiste Then
                 tipo.HiloKeyDown(indicePedal) = New Threading.Thread(AddressOf hiloKeyDownRun)
@@ -364,7 +364,7 @@ Partial Public Class Octopus
             Threading.Thread.Sleep(3000)
             If CDispositivoHID.BTF(m_pedalesPulsados, pedalInt) = 0 AndAlso tipo.SoltadoPendiente(pedalInt) < 2 Then
                 Dim confTecla As ConfiguracionTeclas.ConfiguracionTecla = CType(m_Configuraciones(tipo.FormatString)(pedalInt), ConfiguracionTeclas.ConfiguracionTecla)
-                AccionesSoltarPedal(tipo, confTecla, pedalInt)
+                AccionesSoltarPedal(tipo, confTecla, CType(2 ^ pedalInt, ConfiguracionTeclas.Pedales))
             End If
 
             tipo.SoltadoPendiente(pedalInt) -= 1

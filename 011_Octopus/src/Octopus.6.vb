@@ -466,9 +466,11 @@ Partial Public Class Octopus
             frm.Text = Me.ConfiguraciónTeclasToolStripMenuItem.Text.Replace("&", "")
 
             If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                My.Settings.ListaConfiguracion = frm.ListaConfiguracion
+                ' The list edited is the keyboard device's, so it goes back under that device, where
+                ' its keys take it from, and is saved with the others.
+                m_Configuraciones(m_teclasFuncion.FormatString) = frm.ListaConfiguracion
                 My.Settings.NumeroPalabras = frm.NumeroPalabras
-                My.Settings.Save()
+                guardarConfiguraciones()
 
                 ' Must be replaced before actualizarTeclasFuncion, which reads this field. On
                 ' Cancel nothing is saved or reloaded.

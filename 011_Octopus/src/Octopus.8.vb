@@ -196,8 +196,11 @@ Partial Public Class Octopus
                 ' Each device runs on its own thread, which gets the culture too so its texts
                 ' follow the new language.
                 For Each t As CDispositivoHID In m_DispositivosConectados.ListaDispositivos
-                    t.HiloEjecucion.CurrentCulture = newCulture
-                    t.HiloEjecucion.CurrentUICulture = newCulture
+                    ' The keyboard device reads no reports, so it has no thread.
+                    If t.HiloEjecucion IsNot Nothing Then
+                        t.HiloEjecucion.CurrentCulture = newCulture
+                        t.HiloEjecucion.CurrentUICulture = newCulture
+                    End If
                 Next
 
                 Return True

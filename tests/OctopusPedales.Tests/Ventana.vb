@@ -1,0 +1,235 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The main window behind the licence check, created and shown as the program does, with a Philips
+''' LFH 2320 foot control (three pedals) of the HID stand-in (stubs/hid) plugged in. Settings start
+''' from their defaults, with the stored entries given for the pedal and the keyboard device.
+''' </summary>
+Friend Class Ventana
+    Implements IDisposable
+
+    Public Const ID_PEDAL As String = "vid_0911&pid_1844", ID_TECLADO As String = "vid_0000&pid_0000"
+    Public Const PEDAL As String = "Philips LFH 2310/2320/00 USB"
+    Private Const LINEA As String = "\\?\hid#vid_0911&pid_1844#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} 2" & vbLf
+    Private Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+    Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly m_Lista As String = Path.Combine(Carpeta, "devices")
+    Public ReadOnly Principal As Octopus.Octopus
+
+    Private ReadOnly m_Motor As Process
+
+    ''' <summary>
+    ''' conDragon: the speech engine runs (the Dragon stand-in counts a process named natspeak as it)
+    ''' with a speaker loaded.
+    ''' </summary>
+    Public Sub New(Optional ByVal pedales() As ConfiguracionTecla = Nothing, Optional ByVal teclado() As ConfiguracionTecla = Nothing, Optional ByVal enchufado As Boolean = True, Optional ByVal conDragon As Boolean = False)
+        Directory.CreateDirectory(Carpeta)
+        Dim fijos As FieldInfo = Recursos.GetField("resourceMan", B)
+        If Not TypeOf fijos.GetValue(Nothing) Is RecursosFijos Then fijos.SetValue(Nothing, New RecursosFijos)
+        If conDragon Then
+            File.Copy("/bin/sleep", Path.Combine(Carpeta, "natspeak"))
+            m_Motor = Process.Start(New ProcessStartInfo(Path.Combine(Carpeta, "natspeak"), "120") With {.UseShellExecute = False})
+            Esperar(Function() DLLDragon.DragonInterface.HayProcesoDragon())
+        End If
+        File.WriteAllText(m_Lista, If(enchufado, LINEA, ""))
+        Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", m_Lista)
+        Ajustes().Reset()
+        Dim guardadas As New List(Of Octopus.CListaConfiguracionTeclas)
+        If pedales IsNot Nothing Then guardadas.Add(New Octopus.CListaConfiguracionTeclas With {.Id = ID_PEDAL, .Lista = pedales.ToList()})
+        If teclado IsNot Nothing Then guardadas.Add(New Octopus.CListaConfiguracionTeclas With {.Id = ID_TECLADO, .Lista = teclado.Concat(Enumerable.Range(teclado.Length, 30 - teclado.Length).Select(Function(i) Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(Keys.None)))).ToList()})
+        If guardadas.Count > 0 Then Ajustes()("ConfiguracionesDispositivos") = guardadas
+        Principal = New Octopus.Octopus
+        Principal.Show()
+        Esperar(Function() Conectados().Contains(PEDAL) OrElse Not enchufado)
+        If conDragon Then
+            CType(Miembro("dragon"), DLLDragon.DragonInterface).Engine.Speaker = "Ana"
+            Esperar(Function() Miembro("m_CultureDragon") IsNot Nothing)
+        End If
+    End Sub
+
+    ''' <summary>Shows that entry of the device list, as choosing it in the list does.</summary>
+    Public Sub Elegir(ByVal indice As Integer)
+        Combo.SelectedIndex = indice
+        Llamar("cmbDevices_SelectionChangeCommitted", Combo, EventArgs.Empty)
+    End Sub
+
+    Public Shared ReadOnly Recursos As Type = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.Resources.Resources")
+
+    ''' <summary>
+    ''' A picture of the program's resources. The placeholder pictures are all alike, so the
+    ''' resources hand out one object per name, to tell them apart by reference.
+    ''' </summary>
+    Public Shared Function Recurso(ByVal nombre As String) As Object
+        Return Recursos.GetProperty(nombre, B).GetValue(Nothing)
+    End Function
+
+    Private NotInheritable Class RecursosFijos
+        Inherits Resources.ResourceManager
+
+        Private ReadOnly m_Vistos As New Dictionary(Of String, Object)
+
+        Public Sub New()
+            MyBase.New("Octopus.Resources", GetType(Octopus.Octopus).Assembly)
+        End Sub
+
+        Public Overrides Function GetObject(ByVal name As String, ByVal culture As Globalization.CultureInfo) As Object
+            SyncLock m_Vistos
+                If Not m_Vistos.ContainsKey(name) Then m_Vistos(name) = MyBase.GetObject(name, culture)
+                Return m_Vistos(name)
+            End SyncLock
+        End Function
+    End Class
+
+    ''' <summary>A stored entry as the program makes them: a custom entry holding the action.</summary>
+    Public Shared Function Entrada(ByVal tipo As Modo, ByVal poner As Action(Of ConfiguracionTecla), Optional ByVal tecla As Keys = Keys.None) As ConfiguracionTecla
+        Dim c As New ConfiguracionTecla(Modo.Personalizado, 0) With {.TeclaAsociada = tecla}
+        c.ConfTeclaPersonalizada.TipoIndividual = tipo
+        poner(c.ConfTeclaPersonalizada)
+        Return c
+    End Function
+
+    Public Shared Function Tecla(ByVal k As Keys, Optional ByVal larga As Boolean = False) As ConfiguracionTecla
+        Return Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(k, larga))
+    End Function
+
+    Public ReadOnly Property Combo As ComboBox
+        Get
+            Return CType(Miembro("cmbDevices"), ComboBox)
+        End Get
+    End Property
+
+    ''' <summary>The connected devices: the entries above the separator line.</summary>
+    Public Function Conectados() As String()
+        Return Combo.Items.Cast(Of String).TakeWhile(Function(t) Not t.StartsWith("---")).ToArray()
+    End Function
+
+    Public ReadOnly Property Grid As DataGridView
+        Get
+            Return CType(Miembro("dgvAcciones"), DataGridView)
+        End Get
+    End Property
+
+    ''' <summary>Presses pedal 0, 1 or 2 (left, centre, right) of the foot control; -1 releases all.</summary>
+    Public Sub Pisar(ByVal pedal As Integer)
+        File.AppendAllText(m_Lista & ".1", "00 0" & If(pedal < 0, 0, 4 >> pedal) & vbLf)
+    End Sub
+
+    Public Sub Enchufar(ByVal si As Boolean)
+        File.WriteAllText(m_Lista, If(si, LINEA, ""))
+    End Sub
+
+    Public Function Miembro(ByVal nombre As String, Optional ByVal objeto As Object = Nothing) As Object
+        objeto = If(objeto, Principal)
+        Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
+        Return If(p IsNot Nothing, p.GetValue(objeto), objeto.GetType().GetField(nombre, B).GetValue(objeto))
+    End Function
+
+    Public Function Llamar(ByVal nombre As String, ParamArray ByVal args() As Object) As Object
+        Return GetType(Octopus.Octopus).GetMethod(nombre, B).Invoke(Principal, args)
+    End Function
+
+    Public Sub Menu(ByVal nombre As String)
+        CType(Miembro(nombre), ToolStripItem).PerformClick()
+    End Sub
+
+    ''' <summary>My.Settings of Octopus.exe.</summary>
+    Public Shared Function Ajustes() As Configuration.ApplicationSettingsBase
+        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+    End Function
+
+    ''' <summary>The stored entry of that row of a device, as saved.</summary>
+    Public Shared Function Guardada(ByVal fila As Integer, Optional ByVal id As String = ID_PEDAL) As ConfiguracionTecla
+        Ajustes().Reload()
+        Return CType(Ajustes()("ConfiguracionesDispositivos"), List(Of Octopus.CListaConfiguracionTeclas)).First(Function(l) l.Id = id).Lista(fila)
+    End Function
+
+    ''' <summary>
+    ''' Runs accion on the next window of that type that opens, from a timer, so that it runs too
+    ''' while a modal window waits; a window that is not answered is closed after 10 s.
+    ''' </summary>
+    Public Shared Sub Cuando(ByVal tipo As String, ByVal accion As Action(Of Form))
+        Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim limite As Date = Now.AddSeconds(10)
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(v) v.Visible AndAlso Not antes.Contains(v) AndAlso v.GetType().Name Like tipo)
+                                   If f Is Nothing AndAlso Now < limite Then Return
+                                   reloj.Stop()
+                                   If f IsNot Nothing Then accion(f)
+                               End Sub
+        reloj.Start()
+    End Sub
+
+    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Double = 10) As Boolean
+        Dim limite As Date = Now.AddSeconds(segundos)
+        While Not condicion() AndAlso Now < limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return condicion()
+    End Function
+
+    ''' <summary>
+    ''' The pedal is unplugged first, so that the window's rescan stops its reading thread; then the
+    ''' window is closed for good (not to the tray) with the window that gets the device changes.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Enchufar(False)
+        Esperar(Function() Not Conectados().Contains(PEDAL), 3)
+        CType(Miembro("NotifyIcon"), NotifyIcon).Visible = False
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Principal).ToList()
+            f.Close()
+        Next
+        ' The key device and the key hook outlive the window: a later window's keys reach only it.
+        CType(Miembro("gkh"), InterceptKeys.globalKeyboardHook).unhook()
+        For Each evento In {"PDownEvent", "PUpEvent"}
+            GetType(ControlPedales.CDispositivoHID).GetField(evento, B).SetValue(Miembro("m_teclasFuncion"), Nothing)
+        Next
+        Dim registro = CType(Miembro("m_RegisterUSBDevice"), ControlPedales.CRegisterUSBDevice)
+        registro.UnRegisterUSBNotificacion()
+        registro.Dispose()
+        If Not Principal.IsDisposed Then Principal.Close()
+        Principal.Dispose()
+        If m_Motor IsNot Nothing AndAlso Not m_Motor.HasExited Then m_Motor.Kill()
+        Directory.Delete(Carpeta, True)
+    End Sub
+End Class
+
+''' <summary>A window in front that records the keys it gets (down as "+Key", up as "-Key").</summary>
+Friend Class Destino
+    Inherits Form
+
+    Public ReadOnly Teclas As New List(Of String)
+
+    Public Sub New()
+        KeyPreview = True
+        Controls.Add(New TextBox With {.Multiline = True, .Dock = DockStyle.Fill})
+        Show()
+        Activate()
+        Ventana.Esperar(Function() ContainsFocus, 2)
+    End Sub
+
+    Public ReadOnly Property Texto As String
+        Get
+            Return Controls(0).Text
+        End Get
+    End Property
+
+    Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+        SyncLock Teclas
+            Teclas.Add("+" & e.KeyCode.ToString())
+        End SyncLock
+        MyBase.OnKeyDown(e)
+    End Sub
+
+    Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
+        SyncLock Teclas
+            Teclas.Add("-" & e.KeyCode.ToString())
+        End SyncLock
+        MyBase.OnKeyUp(e)
+    End Sub
+End Class

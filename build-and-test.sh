@@ -11,7 +11,7 @@ export XDG_CONFIG_HOME="$HOME/.config" MONO_REGISTRY_PATH="$HOME/registry"
 cd build
 rc=0; rm -f ../test-results-*.xml
 for t in *.Tests.dll; do
-  xvfb-run -a mono xunit.console.exe "$t" -noshadow -xml "../test-results-${t%.dll}.xml" || rc=1
+  timeout -k 10 900 xvfb-run -a mono xunit.console.exe "$t" -noshadow -xml "../test-results-${t%.dll}.xml" || rc=1
 done
 cd ..
 python3 - <<'PY'

@@ -233,3 +233,49 @@ Friend Class Destino
         MyBase.OnKeyUp(e)
     End Sub
 End Class
+
+''' <summary>
+''' Answers, from a timer, the windows that the menus open: a file dialog gets Archivo and its
+''' Save/Open button, a message box its first button (its text kept in Mensajes), the print dialog
+''' OK; a print preview is closed (its document kept in Documentos).
+''' </summary>
+Friend Class Respuestas
+    Implements IDisposable
+
+    Public ReadOnly Mensajes As New List(Of String)
+    Public ReadOnly Documentos As New List(Of Object)
+    Public Archivo As String
+    Private ReadOnly m_Reloj As New Timer With {.Interval = 200}
+
+    Public Sub New(ByVal principal As Form)
+        AddHandler m_Reloj.Tick, Sub() Responder(principal)
+        m_Reloj.Start()
+    End Sub
+
+    Private Sub Responder(ByVal principal As Form)
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot principal AndAlso x.Visible).ToList()
+            Dim botones = Todos(f).OfType(Of Button).ToList()
+            Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If texto IsNot Nothing Then
+                Mensajes.Add(CStr(texto.GetValue(f)))
+                botones(0).PerformClick()
+            ElseIf TypeOf f Is PrintPreviewDialog Then
+                Documentos.Add(CType(f, PrintPreviewDialog).Document)
+                f.Close()
+            ElseIf botones.Exists(Function(b) b.Text = "Save" OrElse b.Text = "Open") Then
+                Todos(f).OfType(Of ComboBox)().ElementAt(1).Text = Archivo
+                botones.First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+            Else
+                botones.First(Function(b) b.Text = "OK").PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Shared Function Todos(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(h) {h}.Concat(Todos(h)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Reloj.Dispose()
+    End Sub
+End Class

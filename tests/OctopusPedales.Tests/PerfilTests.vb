@@ -1,0 +1,38 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>The profile menu: export, import, print, and restoring the settings.</summary>
+Public Class PerfilTests
+
+    ''' <summary>
+    ''' Export writes every device's entries to the file; Import reads them back, shows them in the
+    ''' grid and saves them; a file that is not one is refused with the failure message.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportarEImportarLaConfiguracion()
+        Using v As New Ventana({Tecla(Keys.B), Tecla(Keys.C), Tecla(Keys.D)}), r As New Respuestas(v.Principal)
+            r.Archivo = Path.Combine(v.Carpeta, "pedales.ouc")
+            v.Menu("MenuPerfilExport")
+            Assert.True(File.Exists(r.Archivo))
+            CType(v.Miembro("m_Configuraciones"), Hashtable)(ID_PEDAL) = New List(Of ConfiguracionTecla) From {Tecla(Keys.F5), Tecla(Keys.F6), Tecla(Keys.F7)}
+            v.Elegir(1)
+            Assert.Equal("F5", v.Grid.Rows(0).Cells(1).Value)
+            v.Menu("MenuPerfilImport")
+            Assert.Equal("B", v.Grid.Rows(0).Cells(1).Value)
+            Assert.Equal(Keys.B, Guardada(0).ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada)
+            r.Archivo = Path.Combine(v.Carpeta, "devices")
+            v.Menu("MenuPerfilImport")
+            Assert.Equal({Recurso("textoExportadoExito"), Recurso("textoImportadoExito"), Recurso("textoImportadoNoExito")}, r.Mensajes)
+        End Using
+    End Sub
+
+    ''' <summary>Print and Print current preview their own document: all devices, or the one shown.</summary>
+    <Fact>
+    Public Sub ImprimirTodoOElActual()
+        Using v As New Ventana(), r As New Respuestas(v.Principal)
+            v.Menu("MenuPerfilPrint")
+            v.Menu("MenuPerfilPrintCurrent")
+            Assert.Equal({v.Miembro("MyPrintDocument"), v.Miembro("MyPrintDocumentCurrent")}, r.Documentos.Distinct())
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,70 @@
+Imports Xunit
+
+''' <summary>The operation modes, the views and the tray icon, and the language menu.</summary>
+Public Class VistasTests
+
+    ''' <summary>
+    ''' Each mode item saves its mode and is the one checked; the pedals then act in it: the
+    ''' keyboard mode sends the entry's plain key (Ctrl+X by default), the manual one nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub ElModoElegidoSeGuardaYLosPedalesActuanEnEl()
+        Using v As New Ventana({Tecla(Keys.B), Tecla(Keys.C), Tecla(Keys.D)})
+            Using d As New Destino
+                Dim hechos As New List(Of String)
+                For Each modo In {"MenuModosTeclado", "MenuModosManual"}
+                    v.Menu(modo)
+                    d.Teclas.Clear()
+                    v.Pisar(0)
+                    v.Pisar(-1)
+                    Esperar(Function() False, 0.5)
+                    hechos.Add(Ajustes()("ModoFuncionamiento").ToString() & " " & CType(v.Miembro(modo), ToolStripMenuItem).Checked & " " & String.Join(" ", d.Teclas))
+                Next
+                Assert.Equal({"Teclado True +ControlKey +X -X -ControlKey", "Manual True "}, hechos)
+                Assert.False(CType(v.Miembro("MenuModosTeclado"), ToolStripMenuItem).Checked)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Tray only hides the window with a balloon, and a double-click on the icon brings it back;
+    ''' the reduced view drops the border; always on top and the title bar are kept; closing the
+    ''' window leaves it in the tray, and Exit from the icon's menu saves and ends.
+    ''' </summary>
+    <Fact>
+    Public Sub LasVistasLaBandejaYSalir()
+        Using v As New Ventana()
+            Dim icono = CType(v.Miembro("NotifyIcon"), NotifyIcon)
+            v.Menu("SóloIconoToolStripMenuItem")
+            Assert.Equal({False, True}, {v.Principal.Visible, icono.BalloonTipTitle = CStr(Recurso("tituloTrayIcon"))})
+            v.Llamar("NotifyIcon_MouseDoubleClick", icono, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+            Assert.Equal({True, True}, {v.Principal.Visible, v.Principal.FormBorderStyle = FormBorderStyle.Sizable})
+            v.Menu("MenuViewReducedToolStripMenuItem")
+            Assert.Equal({ModoVista.Reducida, FormBorderStyle.None}, {Ajustes()("ModoVista"), v.Principal.FormBorderStyle})
+            v.Menu("ModoFlotanteToolStripMenuItem")
+            v.Menu("MenuVistaSiempreArriba")
+            v.Menu("MenuMostrarBarra")
+            Assert.Equal({True, True, False, False}, {v.Principal.TopMost, Ajustes()("SiempreArriba"), Ajustes()("MostrarBarraTítulo"), v.Principal.FormBorderStyle = FormBorderStyle.Sizable})
+            v.Principal.Close()
+            Assert.Equal({False, False}, {v.Principal.Visible, v.Principal.IsDisposed})
+            Assert.Equal(ModoVista.SoloIcono, Ajustes()("ModoVista"))
+            v.Menu("MenuIconoSalir")
+            Assert.True(v.Principal.IsDisposed)
+            Assert.Equal(Keys.None, Guardada(0, ID_TECLADO).ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada)
+        End Using
+    End Sub
+
+    ''' <summary>The language menu saves the choice, checks it and applies the texts again.</summary>
+    <Fact>
+    Public Sub ElIdiomaSeGuardaYAplicaLosTextos()
+        Using v As New Ventana()
+            Dim modos = CType(v.Miembro("MenuModos"), ToolStripItem)
+            Dim texto As String = modos.Text
+            modos.Text = "?"
+            v.Menu("SpanishToolStripMenuItem")
+            Assert.Equal({"es-ES", "True", texto}, {CStr(Ajustes()("LenguaInterfaz")), CType(v.Miembro("SpanishToolStripMenuItem"), ToolStripMenuItem).Checked.ToString(), modos.Text})
+            v.Menu("EnglishToolStripMenuItem")
+            Assert.False(CType(v.Miembro("SpanishToolStripMenuItem"), ToolStripMenuItem).Checked)
+        End Using
+    End Sub
+End Class

@@ -36,3 +36,40 @@ Public Class PerfilTests
         End Using
     End Sub
 End Class
+
+Public Class RestaurarTests
+
+    ''' <summary>
+    ''' Restore asks first, resets the settings, ends the window and starts the program again (it
+    ''' stops at the licence: that new process, and what it started, are ended here).
+    ''' </summary>
+    <Fact>
+    Public Sub RestaurarPreguntaReiniciaLosAjustesYVuelveAEmpezar()
+        Dim antes = Process.GetProcesses().Select(Function(p) p.Id).ToList()
+        Dim mios As Func(Of IEnumerable(Of Process)) =
+            Function() Process.GetProcesses().Where(Function(p) Not antes.Contains(p.Id) AndAlso Entorno(p).Contains("HOME=" & Environment.GetEnvironmentVariable("HOME") & vbNullChar))
+        Try
+            Using v As New Ventana(), r As New Respuestas(v.Principal)
+                v.Menu("MenuVistaSiempreArriba")
+                v.Menu("MenuToolsRestore")
+                Assert.Equal({Recurso("textoRestaurarConfiguracion"), Recurso("textoExitoRestaurar")}, r.Mensajes)
+                Assert.True(v.Principal.IsDisposed)
+                Ajustes().Reload()
+                Assert.False(CBool(Ajustes()("SiempreArriba")))
+                Assert.True(Esperar(Function() mios().Any(Function(p) Entorno(p, "cmdline").Contains("Octopus.exe"))))
+            End Using
+        Finally
+            For Each p In mios()
+                p.Kill()
+            Next
+        End Try
+    End Sub
+
+    Private Shared Function Entorno(ByVal p As Process, Optional ByVal archivo As String = "environ") As String
+        Try
+            Return File.ReadAllText("/proc/" & p.Id & "/" & archivo)
+        Catch
+            Return ""
+        End Try
+    End Function
+End Class

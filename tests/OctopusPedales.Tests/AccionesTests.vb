@@ -59,10 +59,10 @@ Public Class AccionesTests
                                 Entrada(Modo.Texto, Sub(c) c.ConfTexto = New ConfiguracionTexto("adios", False)), Tecla(Keys.D)})
             Using d As New Destino
                 Pisar(v, d, 0)
-                Esperar(Function() d.Texto = "hola")
+                Esperar(Function() d.Texto() = "hola")
                 Clipboard.SetText("previo")
                 Pisar(v, d, 1, 0.3, 1)
-                Assert.Equal({"hola", "previo"}, {d.Texto, Clipboard.GetText()})
+                Assert.Equal({"hola", "previo"}, {d.Texto(), Clipboard.GetText()})
             End Using
         End Using
     End Sub

@@ -31,8 +31,8 @@ Public Class RejillaTests
     ''' </summary>
     <Fact>
     Public Sub ElTecladoBorraYEditaSusTeclas()
-        Using v As New Ventana(teclado:={Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(Keys.C), Keys.F9),
-                                          Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(Keys.D), Keys.F10)})
+        Using v As New Ventana(teclado:={Tecla(Keys.C, asociada:=Keys.F9),
+                                          Tecla(Keys.D, asociada:=Keys.F10)})
             v.Elegir(0)
             Assert.Equal({"F9", "F10"}, v.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString()))
             v.Grid.Rows(0).Selected = True
@@ -51,7 +51,7 @@ Public Class RejillaTests
     ''' </summary>
     <Fact>
     Public Sub ElMenuDePedalCambiaLoQueHaceElPedal()
-        Using v As New Ventana(teclado:={Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(Keys.C), Keys.F9)})
+        Using v As New Ventana(teclado:={Tecla(Keys.C, asociada:=Keys.F9)})
             Editor(Keys.D)
             v.Menu("PedalIzToolStripMenuItem")
             Using d As New Destino

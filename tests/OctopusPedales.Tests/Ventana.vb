@@ -6,26 +6,21 @@ Imports Xunit
 
 ''' <summary>
 ''' The main window behind the licence check, created and shown as the program does, with a Philips
-''' LFH 2320 foot control (three pedals) of the HID stand-in (stubs/hid) plugged in. Settings start
-''' from their defaults, with the stored entries given for the pedal and the keyboard device.
+''' LFH 2320 foot control (three pedals) of the HID stand-in plugged in; settings from their
+''' defaults, with the entries given stored for the pedal and for the keyboard device.
 ''' </summary>
 Friend Class Ventana
     Implements IDisposable
 
-    Public Const ID_PEDAL As String = "vid_0911&pid_1844", ID_TECLADO As String = "vid_0000&pid_0000"
-    Public Const PEDAL As String = "Philips LFH 2310/2320/00 USB"
+    Public Const ID_PEDAL As String = "vid_0911&pid_1844", ID_TECLADO As String = "vid_0000&pid_0000", PEDAL As String = "Philips LFH 2310/2320/00 USB"
     Private Const LINEA As String = "\\?\hid#vid_0911&pid_1844#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} 2" & vbLf
     Private Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
     Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly m_Lista As String = Path.Combine(Carpeta, "devices")
+    Private ReadOnly m_Motor As Process
     Public ReadOnly Principal As Octopus.Octopus
 
-    Private ReadOnly m_Motor As Process
-
-    ''' <summary>
-    ''' conDragon: the speech engine runs (the Dragon stand-in counts a process named natspeak as it)
-    ''' with a speaker loaded.
-    ''' </summary>
+    ''' <summary>conDragon: the speech engine (a process named natspeak for the stand-in) runs with a speaker loaded.</summary>
     Public Sub New(Optional ByVal pedales() As ConfiguracionTecla = Nothing, Optional ByVal teclado() As ConfiguracionTecla = Nothing, Optional ByVal enchufado As Boolean = True, Optional ByVal conDragon As Boolean = False)
         Directory.CreateDirectory(Carpeta)
         Dim fijos As FieldInfo = Recursos.GetField("resourceMan", B)
@@ -35,12 +30,12 @@ Friend Class Ventana
             m_Motor = Process.Start(New ProcessStartInfo(Path.Combine(Carpeta, "natspeak"), "120") With {.UseShellExecute = False})
             Esperar(Function() DLLDragon.DragonInterface.HayProcesoDragon())
         End If
-        File.WriteAllText(m_Lista, If(enchufado, LINEA, ""))
+        Enchufar(enchufado)
         Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", m_Lista)
         Ajustes().Reset()
         Dim guardadas As New List(Of Octopus.CListaConfiguracionTeclas)
         If pedales IsNot Nothing Then guardadas.Add(New Octopus.CListaConfiguracionTeclas With {.Id = ID_PEDAL, .Lista = pedales.ToList()})
-        If teclado IsNot Nothing Then guardadas.Add(New Octopus.CListaConfiguracionTeclas With {.Id = ID_TECLADO, .Lista = teclado.Concat(Enumerable.Range(teclado.Length, 30 - teclado.Length).Select(Function(i) Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(Keys.None)))).ToList()})
+        If teclado IsNot Nothing Then guardadas.Add(New Octopus.CListaConfiguracionTeclas With {.Id = ID_TECLADO, .Lista = teclado.Concat(Enumerable.Range(teclado.Length, 30 - teclado.Length).Select(Function(i) Tecla(Keys.None))).ToList()})
         If guardadas.Count > 0 Then Ajustes()("ConfiguracionesDispositivos") = guardadas
         Principal = New Octopus.Octopus
         Principal.Show()
@@ -51,18 +46,73 @@ Friend Class Ventana
         End If
     End Sub
 
-    ''' <summary>Shows that entry of the device list, as choosing it in the list does.</summary>
+    ''' <summary>A stored entry as the program makes them: a custom entry holding the action.</summary>
+    Public Shared Function Entrada(ByVal tipo As Modo, ByVal poner As Action(Of ConfiguracionTecla), Optional ByVal tecla As Keys = Keys.None) As ConfiguracionTecla
+        Dim c As New ConfiguracionTecla(Modo.Personalizado, 0) With {.TeclaAsociada = tecla}
+        c.ConfTeclaPersonalizada.TipoIndividual = tipo
+        poner(c.ConfTeclaPersonalizada)
+        Return c
+    End Function
+
+    Public Shared Function Tecla(ByVal k As Keys, Optional ByVal larga As Boolean = False, Optional ByVal asociada As Keys = Keys.None) As ConfiguracionTecla
+        Return Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(k, larga), asociada)
+    End Function
+
+    Public Function Combo() As ComboBox
+        Return CType(Miembro("cmbDevices"), ComboBox)
+    End Function
+
+    Public Function Grid() As DataGridView
+        Return CType(Miembro("dgvAcciones"), DataGridView)
+    End Function
+
+    ''' <summary>The connected devices: the entries above the separator line.</summary>
+    Public Function Conectados() As String()
+        Return Combo.Items.Cast(Of String).TakeWhile(Function(t) Not t.StartsWith("---")).ToArray()
+    End Function
+
+    ''' <summary>Shows that entry of the device list, as choosing it there does.</summary>
     Public Sub Elegir(ByVal indice As Integer)
         Combo.SelectedIndex = indice
         Llamar("cmbDevices_SelectionChangeCommitted", Combo, EventArgs.Empty)
     End Sub
 
-    Public Shared ReadOnly Recursos As Type = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.Resources.Resources")
+    ''' <summary>Presses pedal 0, 1 or 2 (left, centre, right); -1 releases them.</summary>
+    Public Sub Pisar(ByVal pedal As Integer)
+        File.AppendAllText(m_Lista & ".1", "00 0" & If(pedal < 0, 0, 4 >> pedal) & vbLf)
+    End Sub
 
-    ''' <summary>
-    ''' A picture of the program's resources. The placeholder pictures are all alike, so the
-    ''' resources hand out one object per name, to tell them apart by reference.
-    ''' </summary>
+    Public Sub Enchufar(ByVal si As Boolean)
+        File.WriteAllText(m_Lista, If(si, LINEA, ""))
+    End Sub
+
+    Public Function Miembro(ByVal nombre As String) As Object
+        Dim p As PropertyInfo = GetType(Octopus.Octopus).GetProperty(nombre, B)
+        Return If(p IsNot Nothing, p.GetValue(Principal), GetType(Octopus.Octopus).GetField(nombre, B).GetValue(Principal))
+    End Function
+
+    Public Sub Llamar(ByVal nombre As String, ParamArray ByVal args() As Object)
+        GetType(Octopus.Octopus).GetMethod(nombre, B).Invoke(Principal, args)
+    End Sub
+
+    Public Sub Menu(ByVal nombre As String)
+        CType(Miembro(nombre), ToolStripItem).PerformClick()
+    End Sub
+
+    ''' <summary>My.Settings of Octopus.exe.</summary>
+    Public Shared Function Ajustes() As Configuration.ApplicationSettingsBase
+        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+    End Function
+
+    ''' <summary>The saved entry of that row of a device.</summary>
+    Public Shared Function Guardada(ByVal fila As Integer, Optional ByVal id As String = ID_PEDAL) As ConfiguracionTecla
+        Ajustes().Reload()
+        Return CType(Ajustes()("ConfiguracionesDispositivos"), List(Of Octopus.CListaConfiguracionTeclas)).First(Function(l) l.Id = id).Lista(fila)
+    End Function
+
+    Private Shared ReadOnly Recursos As Type = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.Resources.Resources")
+
+    ''' <summary>A resource of the program; its pictures are all alike, so each name gives one object, told apart by reference.</summary>
     Public Shared Function Recurso(ByVal nombre As String) As Object
         Return Recursos.GetProperty(nombre, B).GetValue(Nothing)
     End Function
@@ -84,79 +134,13 @@ Friend Class Ventana
         End Function
     End Class
 
-    ''' <summary>A stored entry as the program makes them: a custom entry holding the action.</summary>
-    Public Shared Function Entrada(ByVal tipo As Modo, ByVal poner As Action(Of ConfiguracionTecla), Optional ByVal tecla As Keys = Keys.None) As ConfiguracionTecla
-        Dim c As New ConfiguracionTecla(Modo.Personalizado, 0) With {.TeclaAsociada = tecla}
-        c.ConfTeclaPersonalizada.TipoIndividual = tipo
-        poner(c.ConfTeclaPersonalizada)
-        Return c
-    End Function
-
-    Public Shared Function Tecla(ByVal k As Keys, Optional ByVal larga As Boolean = False) As ConfiguracionTecla
-        Return Entrada(Modo.Teclado, Sub(c) c.ConfTeclaSimple = New ConfiguracionTeclaSimple(k, larga))
-    End Function
-
-    Public ReadOnly Property Combo As ComboBox
-        Get
-            Return CType(Miembro("cmbDevices"), ComboBox)
-        End Get
-    End Property
-
-    ''' <summary>The connected devices: the entries above the separator line.</summary>
-    Public Function Conectados() As String()
-        Return Combo.Items.Cast(Of String).TakeWhile(Function(t) Not t.StartsWith("---")).ToArray()
-    End Function
-
-    Public ReadOnly Property Grid As DataGridView
-        Get
-            Return CType(Miembro("dgvAcciones"), DataGridView)
-        End Get
-    End Property
-
-    ''' <summary>Presses pedal 0, 1 or 2 (left, centre, right) of the foot control; -1 releases all.</summary>
-    Public Sub Pisar(ByVal pedal As Integer)
-        File.AppendAllText(m_Lista & ".1", "00 0" & If(pedal < 0, 0, 4 >> pedal) & vbLf)
-    End Sub
-
-    Public Sub Enchufar(ByVal si As Boolean)
-        File.WriteAllText(m_Lista, If(si, LINEA, ""))
-    End Sub
-
-    Public Function Miembro(ByVal nombre As String, Optional ByVal objeto As Object = Nothing) As Object
-        objeto = If(objeto, Principal)
-        Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
-        Return If(p IsNot Nothing, p.GetValue(objeto), objeto.GetType().GetField(nombre, B).GetValue(objeto))
-    End Function
-
-    Public Function Llamar(ByVal nombre As String, ParamArray ByVal args() As Object) As Object
-        Return GetType(Octopus.Octopus).GetMethod(nombre, B).Invoke(Principal, args)
-    End Function
-
-    Public Sub Menu(ByVal nombre As String)
-        CType(Miembro(nombre), ToolStripItem).PerformClick()
-    End Sub
-
-    ''' <summary>My.Settings of Octopus.exe.</summary>
-    Public Shared Function Ajustes() As Configuration.ApplicationSettingsBase
-        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
-    End Function
-
-    ''' <summary>The stored entry of that row of a device, as saved.</summary>
-    Public Shared Function Guardada(ByVal fila As Integer, Optional ByVal id As String = ID_PEDAL) As ConfiguracionTecla
-        Ajustes().Reload()
-        Return CType(Ajustes()("ConfiguracionesDispositivos"), List(Of Octopus.CListaConfiguracionTeclas)).First(Function(l) l.Id = id).Lista(fila)
-    End Function
-
-    ''' <summary>
-    ''' Runs accion on the next window of that type that opens, from a timer, so that it runs too
-    ''' while a modal window waits; a window that is not answered is closed after 10 s.
-    ''' </summary>
+    ''' <summary>Runs accion, from a timer, on the next window of that type to open (within 10 s).</summary>
     Public Shared Sub Cuando(ByVal tipo As String, ByVal accion As Action(Of Form))
         Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim limite As Date = Now.AddSeconds(10)
         Dim reloj As New Timer With {.Interval = 100}
         AddHandler reloj.Tick, Sub()
-                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(v) v.Visible AndAlso Not antes.Contains(v) AndAlso v.GetType().Name Like tipo)
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(v) v.Visible AndAlso Not antes.Contains(v) AndAlso v.GetType().Name = tipo)
                                    If f Is Nothing AndAlso Now < limite Then Return
                                    reloj.Stop()
                                    If f IsNot Nothing Then accion(f)
@@ -174,8 +158,8 @@ Friend Class Ventana
     End Function
 
     ''' <summary>
-    ''' The pedal is unplugged first, so that the window's rescan stops its reading thread; then the
-    ''' window is closed for good (not to the tray) with the window that gets the device changes.
+    ''' Unplugs the pedal (the rescan stops its reading thread), detaches the shared key device and
+    ''' the key hook from this window, and closes it for good with its device-change window.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         Enchufar(False)
@@ -184,7 +168,6 @@ Friend Class Ventana
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Principal).ToList()
             f.Close()
         Next
-        ' The key device and the key hook outlive the window: a later window's keys reach only it.
         CType(Miembro("gkh"), InterceptKeys.globalKeyboardHook).unhook()
         For Each evento In {"PDownEvent", "PUpEvent"}
             GetType(ControlPedales.CDispositivoHID).GetField(evento, B).SetValue(Miembro("m_teclasFuncion"), Nothing)
@@ -199,7 +182,7 @@ Friend Class Ventana
     End Sub
 End Class
 
-''' <summary>A window in front that records the keys it gets (down as "+Key", up as "-Key").</summary>
+''' <summary>A window in front that records the keys it gets: "+Key" down, "-Key" up.</summary>
 Friend Class Destino
     Inherits Form
 
@@ -208,42 +191,33 @@ Friend Class Destino
     Public Sub New()
         KeyPreview = True
         Controls.Add(New TextBox With {.Multiline = True, .Dock = DockStyle.Fill})
+        AddHandler KeyDown, Sub(s, e) Anotar("+", e)
+        AddHandler KeyUp, Sub(s, e) Anotar("-", e)
         Show()
         Activate()
         Ventana.Esperar(Function() ContainsFocus, 2)
     End Sub
 
-    Public ReadOnly Property Texto As String
-        Get
-            Return Controls(0).Text
-        End Get
-    End Property
-
-    Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+    Private Sub Anotar(ByVal signo As String, ByVal e As KeyEventArgs)
         SyncLock Teclas
-            Teclas.Add("+" & e.KeyCode.ToString())
+            Teclas.Add(signo & e.KeyCode.ToString())
         End SyncLock
-        MyBase.OnKeyDown(e)
     End Sub
 
-    Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
-        SyncLock Teclas
-            Teclas.Add("-" & e.KeyCode.ToString())
-        End SyncLock
-        MyBase.OnKeyUp(e)
-    End Sub
+    Public Function Texto() As String
+        Return Controls(0).Text
+    End Function
 End Class
 
 ''' <summary>
-''' Answers, from a timer, the windows that the menus open: a file dialog gets Archivo and its
-''' Save/Open button, a message box its first button (its text kept in Mensajes), the print dialog
-''' OK; a print preview is closed (its document kept in Documentos).
+''' Answers from a timer the windows the menus open: a file dialog gets Archivo and Save/Open, a
+''' message box its first button (text kept in Mensajes), the print dialog OK; a print preview is
+''' closed (its document kept in Documentos).
 ''' </summary>
 Friend Class Respuestas
     Implements IDisposable
 
-    Public ReadOnly Mensajes As New List(Of String)
-    Public ReadOnly Documentos As New List(Of Object)
+    Public ReadOnly Mensajes As New List(Of String), Documentos As New List(Of Object)
     Public Archivo As String
     Private ReadOnly m_Reloj As New Timer With {.Interval = 200}
 
@@ -255,18 +229,19 @@ Friend Class Respuestas
     Private Sub Responder(ByVal principal As Form)
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot principal AndAlso x.Visible).ToList()
             Dim botones = Todos(f).OfType(Of Button).ToList()
-            Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim texto = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim abrir = botones.Find(Function(b) b.Text = "Save" OrElse b.Text = "Open")
             If texto IsNot Nothing Then
                 Mensajes.Add(CStr(texto.GetValue(f)))
                 botones(0).PerformClick()
             ElseIf TypeOf f Is PrintPreviewDialog Then
                 Documentos.Add(CType(f, PrintPreviewDialog).Document)
                 f.Close()
-            ElseIf botones.Exists(Function(b) b.Text = "Save" OrElse b.Text = "Open") Then
+            ElseIf abrir IsNot Nothing Then
                 Todos(f).OfType(Of ComboBox)().ElementAt(1).Text = Archivo
-                botones.First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                abrir.PerformClick()
             Else
-                botones.First(Function(b) b.Text = "OK").PerformClick()
+                botones.Find(Function(b) b.Text = "OK").PerformClick()
             End If
         Next
     End Sub

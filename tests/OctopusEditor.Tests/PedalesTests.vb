@@ -22,8 +22,8 @@ Public Class PedalesTests
                 CType(Miembro(p.Ventana, menu), ToolStripItem).PerformClick()
             Next
             Assert.Equal({True, True}, abiertas)
-            Dim guardada = CType(Miembro(Ajustes(), "ListaConfiguracion"), List(Of ConfiguracionTecla))
-            Assert.Equal(New Keys() {Keys.F7, Keys.None, Keys.F9}, guardada.Select(Function(c) c.ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada).ToArray())
+            ' The pedal menus edit the keyboard device's pedals (its first entries), saved under it.
+            Assert.Equal(New Keys() {Keys.F7, Keys.None, Keys.F9}, {0, 1, 2}.Select(Function(i) Guardada(i, ID_TECLADO).ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada).ToArray())
         End Using
     End Sub
 End Class

@@ -2,7 +2,8 @@
 ' commands and the microphone button, with only the members the program calls. There is no speech engine
 ' here. One engine per process keeps its state in memory (loaded speaker, microphone state, hotkey
 ' options) and raises the events of the registered controls when that state changes. The engine counts
-' as running while a process named natspeak exists. ExecuteScript and RecognitionMimic write what they
+' as running while a process named natspeak exists; DgnEngineControlClass.CerrarDragonBar() is the
+' user closing the DragonBar while natspeak runs on. ExecuteScript and RecognitionMimic write what they
 ' were given to the log (LogFile.CLogFile) as "DNSTools ExecuteScript: ..." and
 ' "DNSTools RecognitionMimic: ...".
 Imports System.Globalization
@@ -217,8 +218,20 @@ Namespace DNSTools
 
         Private Sub AvisarCierre()
             RaiseEvent EngineClosing()
+            AvisarBarraCerrada()
+        End Sub
+
+        Private Sub AvisarBarraCerrada()
             Dim estado As DragonBarStatusConstants = DragonBarStatusConstants.DragonBarStatus_NotActive
             RaiseEvent DragonBarStatusChanged(estado)
+        End Sub
+
+        ''' <summary>
+        ''' The user closes the DragonBar (Dragon's Exit): its clients are told it is no longer active,
+        ''' while natspeak keeps running with its speaker, as Dragon leaves it until the process ends.
+        ''' </summary>
+        Public Shared Sub CerrarDragonBar()
+            Avisar(Sub(e) e.AvisarBarraCerrada())
         End Sub
 
         Private Sub AvisarCambio()

@@ -40,15 +40,13 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub PedalsSendTheCommandTheEnginesHotkeyAndTheTranscriptionKeys()
-        Using motorEnMarcha As New Natspeak, pedal As New Pedal, ventana As New Entorno
+        Using motorEnMarcha As New Natspeak, ventana As New Entorno, pedal As New Pedal
             Natspeak.AbrirUsuario("Pedro")
             Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro")
             Assert.Equal("Pedro", ventana.Texto("tslNombreUsuario"))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_MicOnOff) = Keys.F11
-            Dim conectados = CType(ventana.Miembro("m_DispositivosConectados"), ControlPedales.CDispositivosConectados)
-            Assert.True(Entorno.Esperar(Function() conectados.ListaDispositivos.Count = 2))
-            Dim acciones = CType(CType(ventana.Miembro("m_Configuraciones"), Hashtable)("vid_0911&pid_1844"), List(Of ConfiguracionTecla))
+            Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
             acciones(0) = Personalizada(Modo.Comandos, New ConfiguracionComandos(ComandoDragon.CorregirEso), Nothing, Nothing)
             acciones(1) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.MicOnOff), Nothing)
             acciones(2) = Personalizada(Modo.Transcripcion, Nothing, Nothing, New ConfiguracionTranscripcion(ModoTranscripcion.Reproducir_PararReproduccion))
@@ -71,7 +69,7 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub MicStateShowsInTheTrayAndFloatingIconsAndPressToTalkSetsIt()
-        Using motorEnMarcha As New Natspeak, pedal As New Pedal, ventana As New Entorno
+        Using motorEnMarcha As New Natspeak, ventana As New Entorno, pedal As New Pedal
             Natspeak.AbrirUsuario("Luisa")
             Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Luisa"))
             Dim bandeja = CType(ventana.Miembro("NotifyIcon"), NotifyIcon)
@@ -88,7 +86,7 @@ Public Class DragonTests
             Assert.Same(Entorno.Recurso("MicSleep"), imagen.Image)
             Assert.Same(bandeja.Icon, ventana.Principal.Icon)
 
-            Dim acciones = CType(CType(ventana.Miembro("m_Configuraciones"), Hashtable)("vid_0911&pid_1844"), List(Of ConfiguracionTecla))
+            Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
             acciones(0) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.PresionarParaHablar), Nothing)
             Dim estados As New List(Of DgnMicStateConstants)
             AddHandler ventana.Dragon.CambioEstadoMic, Sub(e) estados.Add(e)
@@ -141,6 +139,67 @@ Public Class DragonTests
                 IO.Directory.Delete(programa, True)
             End Try
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Closing the DragonBar: the window saves and closes the user, releases the engine, ends the
+    ''' natspeak left behind and goes back to polling, which finds Dragon again with the saved user.
+    ''' </summary>
+    <Fact>
+    Public Sub ClosingTheDragonBarSavesTheUserReleasesTheEngineAndPollingResumes()
+        Using motorEnMarcha As New Natspeak, ventana As New Entorno
+            Natspeak.AbrirUsuario("Rosa")
+            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
+            Dim motor As New DgnEngineControlClass
+            motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Playback) = Keys.F10
+            Dim sondeo As System.Windows.Forms.Timer = ventana.Temporizador("TmrDragonEjecutado")
+
+            DgnEngineControlClass.CerrarDragonBar()
+            Assert.True(Entorno.Esperar(Function() ventana.Dragon Is Nothing))
+            Assert.False(DLLDragon.DragonInterface.HayProcesoDragon())
+            Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
+            Assert.True(sondeo.Enabled)
+
+            Using otraVez As New Natspeak
+                Natspeak.AbrirUsuario("Rosa")
+                sondeo.Interval = 100
+                Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
+                Assert.Equal(Keys.F10, ventana.Dragon.PlaybackHotKey())
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The spelling-box timer runs only while the window is inactive (WM_NCACTIVATE, which Mono's X11
+    ''' driver never sends, so the test sends it). Each tick looks for the engine's spelling window
+    ''' in front; the Windows call finds none here and is logged, so the first-suggestion key is not
+    ''' sent.
+    ''' </summary>
+    <Fact>
+    Public Sub SpellingBoxTimerRunsWhileInactiveAndSendsNoKeyWithoutTheSpellingWindow()
+        Dim ajustes = CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        ajustes("SeleccionarPrimeraSugerencia") = True
+        Try
+            Using ventana As New Entorno, destino As New Destino
+                Dim deletreo As System.Windows.Forms.Timer = ventana.Temporizador("tmrCuadroDeletreo")
+                ventana.Activacion(True)
+                Assert.False(deletreo.Enabled)
+
+                ventana.Activacion(False)
+                Assert.True(deletreo.Enabled)
+                Dim vueltas As Integer = 0
+                Dim antes As Integer = ventana.Log().Length
+                AddHandler deletreo.Tick, Sub() vueltas += 1
+                Assert.True(Entorno.Esperar(Function() vueltas > 0))
+                Assert.Contains("at DLLDragon.CVentana.NombreVentanaActiva", ventana.Log().Substring(antes))
+                Assert.Empty(destino.Teclas)
+
+                ventana.Activacion(True)
+                Assert.False(deletreo.Enabled)
+            End Using
+        Finally
+            ajustes("SeleccionarPrimeraSugerencia") = False
+        End Try
     End Sub
 
     Private Shared Function Personalizada(ByVal modo As Modo, ByVal comando As ConfiguracionComandos, ByVal hotkey As ConfiguracionDragonHotKey, ByVal transcripcion As ConfiguracionTranscripcion) As ConfiguracionTecla

@@ -106,6 +106,19 @@ Friend NotInheritable Class Entorno
         Return c.Controls.Cast(Of Control).SelectMany(Function(h) {h}.Concat(Todos(h)))
     End Function
 
+    ''' <summary>The WM_NCACTIVATE message Windows sends the window when it gains or loses activation.</summary>
+    Public Sub Activacion(ByVal activa As Boolean)
+        Dim mensaje As Message = Message.Create(Principal.Handle, Octopus.Octopus.WM_NCACTIVATE, New IntPtr(If(activa, 1, 0)), IntPtr.Zero)
+        GetType(Octopus.Octopus).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Principal, {mensaje})
+    End Sub
+
+    ''' <summary>The actions of the stand-in's pedal (see Pedal), once the window has found it.</summary>
+    Public Function AccionesDelPedal() As List(Of ConfiguracionTeclas.ConfiguracionTecla)
+        Dim acciones As Func(Of Object) = Function() CType(Miembro("m_Configuraciones"), Hashtable)("vid_0911&pid_1844")
+        Assert.True(Esperar(Function() acciones() IsNot Nothing AndAlso CType(Miembro("m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Count = 2))
+        Return CType(acciones(), List(Of ConfiguracionTeclas.ConfiguracionTecla))
+    End Function
+
     Public Function Temporizador(ByVal nombre As String) As System.Windows.Forms.Timer
         Return CType(Miembro(nombre), System.Windows.Forms.Timer)
     End Function
@@ -162,6 +175,23 @@ Friend NotInheritable Class Entorno
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CType(Miembro("NotifyIcon"), NotifyIcon).Visible = False
+        ' The hidden window that gets the device changes stops getting them: a later test's devices
+        ' reach only its own main window, as with one program per process.
+        ControlPedales.CRegisterUSBDevice.UnregisterDeviceNotification(CType(Miembro("m_RegisterUSBDevice"), Form).Handle)
+        ' The engine-start watchdog, left suspended once Dragon started: Mono can't unload the test
+        ' domain while a thread is suspended, so it is ended (the abort is delivered on resuming).
+        Dim vigilante As Thread = CType(Miembro("hiloMensajeError"), Thread)
+        If vigilante.IsAlive Then
+            Try
+                vigilante.Abort()
+            Catch ex As ThreadStateException
+            End Try
+            Try
+                vigilante.Resume()
+            Catch ex As ThreadStateException
+            End Try
+            vigilante.Join(2000)
+        End If
         Principal.Close()
         Principal.Dispose()
         Application.DoEvents()

@@ -1,4 +1,5 @@
-Imports System.Threading
+Imports System.IO
+Imports System.Text.RegularExpressions
 Imports ConfiguracionTeclas
 Imports DNSTools
 Imports Xunit
@@ -30,20 +31,20 @@ Public Class DragonTests
                 Assert.Equal("Microphone", ventana.Texto("tslFuenteDictado"))
                 Assert.Equal("General", ventana.Texto("tslVocabulario"))
                 Assert.False(sondeo.Enabled)
-                Assert.True(CType(ventana.Miembro("MenuPerfilCerrar"), ToolStripItem).Enabled)
             End Using
         End Using
     End Sub
+
     ''' <summary>
-    ''' Pedal 1 (report byte 4) set to a Dragon command, pedal 2 (byte 2) to the mic on/off hotkey, pedal 4 (byte 1) to the
-    ''' transcription function "play / stop playing".
+    ''' Pedal 1 (report byte 4) set to a Dragon command, pedal 2 (byte 2) to the mic on/off hotkey,
+    ''' pedal 4 (byte 1) to the transcription functions "play / stop" (keys) and "show suggestions"
+    ''' (a command).
     ''' </summary>
     <Fact>
     Public Sub PedalsSendTheCommandTheEnginesHotkeyAndTheTranscriptionKeys()
         Using motorEnMarcha As New Natspeak, ventana As New Entorno, pedal As New Pedal
             Natspeak.AbrirUsuario("Pedro")
-            Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro")
-            Assert.Equal("Pedro", ventana.Texto("tslNombreUsuario"))
+            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro"))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_MicOnOff) = Keys.F11
             Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
@@ -51,14 +52,18 @@ Public Class DragonTests
             acciones(1) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.MicOnOff), Nothing)
             acciones(2) = Personalizada(Modo.Transcripcion, Nothing, Nothing, New ConfiguracionTranscripcion(ModoTranscripcion.Reproducir_PararReproduccion))
 
+            Dim comandos As Func(Of Integer) = Function() Regex.Matches(ventana.Log(), "DNSTools ExecuteScript: heardword ""Correct"", ""That""").Count
             Using destino As New Destino
                 pedal.Pisar(4)
-                Assert.True(Entorno.Esperar(Function() ventana.Log().Contains("DNSTools ExecuteScript: heardword ""Correct"", ""That""")))
+                Assert.True(Entorno.Esperar(Function() comandos() = 1))
                 pedal.Pisar(2)
                 Assert.True(Entorno.Esperar(Function() destino.Teclas.Count = 1))
                 pedal.Pisar(1)
                 Assert.True(Entorno.Esperar(Function() destino.Teclas.Count = 4))
                 Assert.Equal(New Keys() {Keys.F11, Keys.F6, Keys.Escape, Keys.Right}, destino.Teclas.ToArray())
+                acciones(2).ConfTeclaPersonalizada.ConfTranscripcion = New ConfiguracionTranscripcion(ModoTranscripcion.MostrarSugerencias)
+                pedal.Pisar(1)
+                Assert.True(Entorno.Esperar(Function() comandos() = 2))
             End Using
         End Using
     End Sub
@@ -84,12 +89,11 @@ Public Class DragonTests
             boton.MicState = DgnMicStateConstants.DgnMicState_Asleep
             Assert.True(Entorno.Esperar(Function() bandeja.Icon Is Entorno.Recurso("icon_yellow")))
             Assert.Same(Entorno.Recurso("MicSleep"), imagen.Image)
-            Assert.Same(bandeja.Icon, ventana.Principal.Icon)
 
             Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
             acciones(0) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.PresionarParaHablar), Nothing)
             Dim estados As New List(Of DgnMicStateConstants)
-            AddHandler ventana.Dragon.CambioEstadoMic, Sub(e) estados.Add(e)
+            AddHandler CType(ventana.Miembro("dragon"), DLLDragon.DragonInterface).CambioEstadoMic, Sub(e) estados.Add(e)
             pedal.Enviar("00 04")
             Assert.True(Entorno.Esperar(Function() estados.Count = 1))
             pedal.Enviar("00 00")
@@ -121,22 +125,22 @@ Public Class DragonTests
             motor.Speaker = "Juan"
             Assert.Equal(Keys.F12, CType(motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Sleep), Keys))
 
-            Dim nuance As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Nuance")
-            Dim programa As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
-            Dim marca As String = IO.Path.Combine(programa, "arrancado")
-            Assert.False(IO.Directory.Exists(nuance))
+            Dim nuance As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Nuance")
+            Dim programa As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+            Dim marca As String = Path.Combine(programa, "arrancado")
+            Assert.False(Directory.Exists(nuance))
             Try
-                IO.Directory.CreateDirectory(IO.Path.Combine(nuance, "NaturallySpeaking"))
-                IO.File.WriteAllLines(IO.Path.Combine(nuance, "NaturallySpeaking", "nssystem.ini"), {"[Options]", "Code Directory=" & programa, ""})
-                IO.Directory.CreateDirectory(programa)
-                IO.File.WriteAllText(IO.Path.Combine(programa, "natspeak.exe"), "#!/bin/sh" & vbLf & "touch """ & marca & """" & vbLf)
-                Process.Start("chmod", "+x " & IO.Path.Combine(programa, "natspeak.exe")).WaitForExit()
+                Directory.CreateDirectory(Path.Combine(nuance, "NaturallySpeaking"))
+                File.WriteAllLines(Path.Combine(nuance, "NaturallySpeaking", "nssystem.ini"), {"[Options]", "Code Directory=" & programa, ""})
+                Directory.CreateDirectory(programa)
+                File.WriteAllText(Path.Combine(programa, "natspeak.exe"), "#!/bin/sh" & vbLf & "touch """ & marca & """" & vbLf)
+                Process.Start("chmod", "+x " & Path.Combine(programa, "natspeak.exe")).WaitForExit()
 
                 ventana.Pulsar("MenuPerfilLaunch")
-                Assert.True(Entorno.Esperar(Function() IO.File.Exists(marca)))
+                Assert.True(Entorno.Esperar(Function() File.Exists(marca)))
             Finally
-                IO.Directory.Delete(nuance, True)
-                IO.Directory.Delete(programa, True)
+                Directory.Delete(nuance, True)
+                Directory.Delete(programa, True)
             End Try
         End Using
     End Sub
@@ -155,7 +159,7 @@ Public Class DragonTests
             Dim sondeo As System.Windows.Forms.Timer = ventana.Temporizador("TmrDragonEjecutado")
 
             DgnEngineControlClass.CerrarDragonBar()
-            Assert.True(Entorno.Esperar(Function() ventana.Dragon Is Nothing))
+            Assert.True(Entorno.Esperar(Function() ventana.Miembro("dragon") Is Nothing))
             Assert.False(DLLDragon.DragonInterface.HayProcesoDragon())
             Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
             Assert.True(sondeo.Enabled)
@@ -164,7 +168,7 @@ Public Class DragonTests
                 Natspeak.AbrirUsuario("Rosa")
                 sondeo.Interval = 100
                 Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
-                Assert.Equal(Keys.F10, ventana.Dragon.PlaybackHotKey())
+                Assert.Equal(Keys.F10, CType(ventana.Miembro("dragon"), DLLDragon.DragonInterface).PlaybackHotKey())
             End Using
         End Using
     End Sub

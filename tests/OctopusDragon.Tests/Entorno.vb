@@ -21,10 +21,9 @@ Friend NotInheritable Class Natspeak
         Entorno.Esperar(Function() DLLDragon.DragonInterface.HayProcesoDragon())
     End Sub
 
-    ''' <summary>Dragon opened with that user, as the engine's own users dialog would load it.</summary>
+    ''' <summary>Dragon opened with that user.</summary>
     Public Shared Sub AbrirUsuario(ByVal usuario As String)
-        Dim motor As New DNSTools.DgnEngineControlClass
-        motor.Speaker = usuario
+        Dim motor As New DNSTools.DgnEngineControlClass With {.Speaker = usuario}
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -123,12 +122,6 @@ Friend NotInheritable Class Entorno
         Return CType(Miembro(nombre), System.Windows.Forms.Timer)
     End Function
 
-    Public ReadOnly Property Dragon As DLLDragon.DragonInterface
-        Get
-            Return CType(Miembro("dragon"), DLLDragon.DragonInterface)
-        End Get
-    End Property
-
     ''' <summary>
     ''' A picture of the program's resources (My.Resources). The placeholder pictures are all alike,
     ''' so the resources hand out one object per name, to tell them apart by reference.
@@ -178,8 +171,8 @@ Friend NotInheritable Class Entorno
         ' The hidden window that gets the device changes stops getting them: a later test's devices
         ' reach only its own main window, as with one program per process.
         ControlPedales.CRegisterUSBDevice.UnregisterDeviceNotification(CType(Miembro("m_RegisterUSBDevice"), Form).Handle)
-        ' The engine-start watchdog, left suspended once Dragon started: Mono can't unload the test
-        ' domain while a thread is suspended, so it is ended (the abort is delivered on resuming).
+        ' The engine-start watchdog, suspended once Dragon started: Mono can't unload the test domain
+        ' while a thread is suspended, so it is aborted (the abort lands when its sleep ends).
         Dim vigilante As Thread = CType(Miembro("hiloMensajeError"), Thread)
         If vigilante.IsAlive Then
             Try
@@ -190,7 +183,6 @@ Friend NotInheritable Class Entorno
                 vigilante.Resume()
             Catch ex As ThreadStateException
             End Try
-            vigilante.Join(2000)
         End If
         Principal.Close()
         Principal.Dispose()

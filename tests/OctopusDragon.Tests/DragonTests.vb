@@ -181,29 +181,24 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub SpellingBoxTimerRunsWhileInactiveAndSendsNoKeyWithoutTheSpellingWindow()
-        Dim ajustes = CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
-        ajustes("SeleccionarPrimeraSugerencia") = True
-        Try
-            Using ventana As New Entorno, destino As New Destino
-                Dim deletreo As System.Windows.Forms.Timer = ventana.Temporizador("tmrCuadroDeletreo")
-                ventana.Activacion(True)
-                Assert.False(deletreo.Enabled)
+        Using ventana As New Entorno, destino As New Destino
+            Entorno.Ajustes()("SeleccionarPrimeraSugerencia") = True
+            Dim deletreo As System.Windows.Forms.Timer = ventana.Temporizador("tmrCuadroDeletreo")
+            ventana.Activacion(True)
+            Assert.False(deletreo.Enabled)
 
-                ventana.Activacion(False)
-                Assert.True(deletreo.Enabled)
-                Dim vueltas As Integer = 0
-                Dim antes As Integer = ventana.Log().Length
-                AddHandler deletreo.Tick, Sub() vueltas += 1
-                Assert.True(Entorno.Esperar(Function() vueltas > 0))
-                Assert.Contains("at DLLDragon.CVentana.NombreVentanaActiva", ventana.Log().Substring(antes))
-                Assert.Empty(destino.Teclas)
+            ventana.Activacion(False)
+            Assert.True(deletreo.Enabled)
+            Dim vueltas As Integer = 0
+            Dim antes As Integer = ventana.Log().Length
+            AddHandler deletreo.Tick, Sub() vueltas += 1
+            Assert.True(Entorno.Esperar(Function() vueltas > 0))
+            Assert.Contains("at DLLDragon.CVentana.NombreVentanaActiva", ventana.Log().Substring(antes))
+            Assert.Empty(destino.Teclas)
 
-                ventana.Activacion(True)
-                Assert.False(deletreo.Enabled)
-            End Using
-        Finally
-            ajustes("SeleccionarPrimeraSugerencia") = False
-        End Try
+            ventana.Activacion(True)
+            Assert.False(deletreo.Enabled)
+        End Using
     End Sub
 
     Private Shared Function Personalizada(ByVal modo As Modo, ByVal comando As ConfiguracionComandos, ByVal hotkey As ConfiguracionDragonHotKey, ByVal transcripcion As ConfiguracionTranscripcion) As ConfiguracionTecla

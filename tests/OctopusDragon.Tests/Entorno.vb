@@ -52,6 +52,7 @@ Friend NotInheritable Class Entorno
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
         Dim fijos As FieldInfo = Recursos.GetField("resourceMan", BindingFlags.Static Or BindingFlags.NonPublic)
         If Not TypeOf fijos.GetValue(Nothing) Is RecursosFijos Then fijos.SetValue(Nothing, New RecursosFijos)
+        Ajustes().Reset()
         m_InicioLog = If(File.Exists(LogFile.CLogFile.fileName), New FileInfo(LogFile.CLogFile.fileName).Length, 0)
         Principal = New Octopus.Octopus
         Principal.Show()
@@ -64,6 +65,11 @@ Friend NotInheritable Class Entorno
         Dim p As PropertyInfo = GetType(Octopus.Octopus).GetProperty(nombre, B)
         If p IsNot Nothing Then Return p.GetValue(Principal)
         Return GetType(Octopus.Octopus).GetField(nombre, B).GetValue(Principal)
+    End Function
+
+    ''' <summary>The program's settings (My.Settings), from their defaults in each test.</summary>
+    Public Shared Function Ajustes() As Configuration.ApplicationSettingsBase
+        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
     End Function
 
     Public Function Texto(ByVal etiqueta As String) As String

@@ -43,7 +43,7 @@ Public Class AccionesTests
     Public Sub LaPulsacionLargaRepiteHastaSoltarCadaVez()
         Using v As New Ventana({Tecla(Keys.B, True), Tecla(Keys.C), Tecla(Keys.D)})
             Using d As New Destino
-                Assert.Equal({"+B -B +B -B", "+B -B +B -B"}, {Pisar(v, d, 0, 1.2), Pisar(v, d, 0, 1.2)})
+                Assert.Equal({"+B -B +B -B", "+B -B +B -B"}, {Pisar(v, d, 0, 1), Pisar(v, d, 0, 1)})
                 Assert.Equal("+B -B", Pisar(v, d, 0))
             End Using
         End Using

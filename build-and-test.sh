@@ -4,7 +4,7 @@ set -uo pipefail
 cd "$(dirname "$0")"
 for s in stubs/*/build.sh; do [ -f "$s" ] && { bash "$s" || { echo "0 passed, 1 failed"; exit 1; }; }; done
 dotnet build Octopus.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
+runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48)
 cp -f "$runner"/* build/
 export MONO_IOMAP=all HOME="$(mktemp -d)"
 export XDG_CONFIG_HOME="$HOME/.config" MONO_REGISTRY_PATH="$HOME/registry"

@@ -217,8 +217,8 @@ Public Class CEjecucionesDePrueba
         Dim pdb As New _
             PasswordDeriveBytes(textKey, salt)
         Dim key() As Byte = _
-            pdb.CryptDeriveKey("TripleDES", "MD5", _
-                               alg.KeySize, salt)
+            CEncriptacion.CryptDeriveKey(textKey, "MD5", _
+                               alg.KeySize)
 
         Dim decryptor As ICryptoTransform
         decryptor = alg.CreateDecryptor(key, salt)
@@ -248,7 +248,7 @@ Public Class CEjecucionesDePrueba
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
         Dim pdb As New PasswordDeriveBytes(textKey, salt)
-        Dim key() As Byte = pdb.CryptDeriveKey("TripleDES", "MD5", alg.KeySize, salt)
+        Dim key() As Byte = CEncriptacion.CryptDeriveKey(textKey, "MD5", alg.KeySize)
 
         Dim encryptor As ICryptoTransform
         encryptor = alg.CreateEncryptor(key, salt)

@@ -22,8 +22,8 @@ Public Class CEncriptacion
         Dim pdb As New _
             PasswordDeriveBytes(prueba, salt)
         Dim key() As Byte = _
-            pdb.CryptDeriveKey("TripleDES", "MD5", _
-                               alg.KeySize, salt)
+            CryptDeriveKey(prueba, "MD5", _
+                               alg.KeySize)
 
         Dim decryptor As ICryptoTransform
         decryptor = alg.CreateDecryptor(key, salt)
@@ -53,7 +53,7 @@ Public Class CEncriptacion
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
         Dim pdb As New PasswordDeriveBytes(prueba, salt)
-        Dim key() As Byte = pdb.CryptDeriveKey("TripleDES", "MD5", alg.KeySize, salt)
+        Dim key() As Byte = CryptDeriveKey(prueba, "MD5", alg.KeySize)
 
         Dim encryptor As ICryptoTransform
         encryptor = alg.CreateEncryptor(key, salt)
@@ -68,5 +68,21 @@ Public Class CEncriptacion
             encryptor.Dispose()
         End Try
         Return result
+    End Function
+
+    ''' <summary>
+    ''' The key that PasswordDeriveBytes.CryptDeriveKey gives (the CryptoAPI derivation from the hash of
+    ''' the password), which Mono lacks: a key longer than the hash takes the hashes of the hash
+    ''' XOR-ed into 64 bytes of &H36 and of &H5C.
+    ''' </summary>
+    Friend Shared Function CryptDeriveKey(ByVal password As String, ByVal hashName As String, ByVal keySize As Integer) As Byte()
+        Dim hash() As Byte = HashAlgorithm.Create(hashName).ComputeHash(New UTF8Encoding(False).GetBytes(password))
+        Dim buffer1(63) As Byte, buffer2(63) As Byte
+        For i As Integer = 0 To 63
+            buffer1(i) = CByte(&H36 Xor If(i < hash.Length, hash(i), 0))
+            buffer2(i) = CByte(&H5C Xor If(i < hash.Length, hash(i), 0))
+        Next
+        If keySize \ 8 <= hash.Length Then Return hash.Take(keySize \ 8).ToArray()
+        Return HashAlgorithm.Create(hashName).ComputeHash(buffer1).Concat(HashAlgorithm.Create(hashName).ComputeHash(buffer2)).Take(keySize \ 8).ToArray()
     End Function
 End Class

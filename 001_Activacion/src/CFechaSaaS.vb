@@ -166,8 +166,8 @@ Public Class CFechaSaaS
         Dim pdb As New _
             PasswordDeriveBytes(textKey, salt)
         Dim key() As Byte = _
-            pdb.CryptDeriveKey("TripleDES", "MD5", _
-                               alg.KeySize, salt)
+            CEncriptacion.CryptDeriveKey(textKey, "MD5", _
+                               alg.KeySize)
 
         Dim decryptor As ICryptoTransform
         decryptor = alg.CreateDecryptor(key, salt)
@@ -199,7 +199,7 @@ Public Class CFechaSaaS
         alg = SymmetricAlgorithm.Create("TripleDES")
 
         Dim pdb As New PasswordDeriveBytes(textKey, salt)
-        Dim key() As Byte = pdb.CryptDeriveKey("TripleDES", "MD5", alg.KeySize, salt)
+        Dim key() As Byte = CEncriptacion.CryptDeriveKey(textKey, "MD5", alg.KeySize)
 
         Dim encryptor As ICryptoTransform
         encryptor = alg.CreateEncryptor(key, salt)

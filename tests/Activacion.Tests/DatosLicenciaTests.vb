@@ -49,4 +49,16 @@ Public Class DatosLicenciaTests
         Assert.Null(LeerRegistro("CodigoTelefonico"))
     End Sub
 
+    <Fact>
+    Public Sub TheRunCounterStartsCountsDownAndStopsAtZero()
+        CContador.IniciarContador(CODIGO, "100", 2)
+        Assert.Equal(2, CContador.ObtenerNumEjecuciones(CODIGO, "100"))
+        Assert.Equal(1, CContador.Restar(CODIGO, "100"))
+        Assert.Equal(0, CContador.Restar(CODIGO, "100"))
+        Assert.Equal(-1, CContador.Restar(CODIGO, "100"))
+        CContador.IniciarContador(CODIGO, "100")
+        CContador.PonerACero(CODIGO, "100")
+        Assert.Equal(-1, CContador.ObtenerNumEjecuciones(CODIGO, "100"))
+    End Sub
+
 End Class

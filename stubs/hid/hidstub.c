@@ -383,8 +383,8 @@ static void post(void *dpy, intptr_t hwnd, long msg, long wparam)
 
 static void *watch(void *arg)
 {
-    Device *prev = calloc(MAXDEV, sizeof *prev), *cur = calloc(MAXDEV, sizeof *cur), *tmp;
-    int np = read_list(prev), nc, i, j, added, removed, n;
+    Device *prev = arg, *cur = calloc(MAXDEV, sizeof *cur), *tmp;
+    int np = watching - 1, nc, i, j, added, removed, n;
     Reg copy[32];
     void *x11 = dlopen("libX11.so.6", RTLD_NOW);
     void *(*openDisplay)(const char *) = x11 ? (void *(*)(const char *))dlsym(x11, "XOpenDisplay") : NULL;
@@ -430,9 +430,12 @@ intptr_t RegisterDeviceNotification(intptr_t hwnd, void *filter, int flags)
         regs[nregs].hwnd = hwnd;
         regs[nregs++].id = id;
     }
-    if (!watching && pthread_create(&t, NULL, watch, NULL) == 0) {
-        pthread_detach(t);
-        watching = 1;
+    if (!watching) {
+        /* the first list is read here, so a device plugged in right after this call is an arrival */
+        Device *first = calloc(MAXDEV, sizeof *first);
+        watching = read_list(first) + 1;
+        if (pthread_create(&t, NULL, watch, first) == 0)
+            pthread_detach(t);
     }
     pthread_mutex_unlock(&mu);
     return id;

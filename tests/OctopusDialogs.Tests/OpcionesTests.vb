@@ -38,7 +38,7 @@ Public Class AutoaprendizajeTests
                        Sub(f)
                            Ventana.Poner(f, "TabControl1", 1)
                            Ventana.Pulsar(f, "Start Configuration...")
-                           Ventana.Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any())
+                           Ventana.Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any(Function(p) CBool(Ventana.Miembro(p, "todoOK"))))
                            pedales.Enviar("00 00", "00 04", "00 00", "00 08", "00 00")
                            Ventana.Esperar(Function() CInt(Ventana.Miembro(f, "numeroTecla")) = 2)
                            Ventana.Pulsar(f, "Finish Configuration...")

@@ -9,38 +9,28 @@ Public Class CDiscoDuro
     ''' <summary>Número de serie físico del disco del sistema.</summary>
     Public Shared ReadOnly Property Serial() As String
         Get
-            Dim s As String = ""
-            Try
-                If Environment.OSVersion.Platform = PlatformID.Win32NT Then
-                    s = SerialWMI()
-                Else
-                    s = SerialSys()
-                End If
-            Catch ex As Exception
-                LogFile.CLogFile.addError(ex)
-            End Try
-            If s = "" Then s = IdMaquina()
-            Return s
+            Return Leer(AddressOf SerialWMI, AddressOf SerialSys)
         End Get
     End Property
 
     ''' <summary>Número de serie del volumen del sistema.</summary>
     Public Shared ReadOnly Property VolSerial() As String
         Get
-            Dim s As String = ""
-            Try
-                If Environment.OSVersion.Platform = PlatformID.Win32NT Then
-                    s = VolSerialWMI()
-                Else
-                    s = VolSerialUUID()
-                End If
-            Catch ex As Exception
-                LogFile.CLogFile.addError(ex)
-            End Try
-            If s = "" Then s = IdMaquina()
-            Return s
+            Return Leer(AddressOf VolSerialWMI, AddressOf VolSerialUUID)
         End Get
     End Property
+
+    ''' <summary>Lee por WMI en Windows y del sistema en los demás; si no hay valor, el id de la máquina.</summary>
+    Private Shared Function Leer(ByVal enWindows As Func(Of String), ByVal enOtros As Func(Of String)) As String
+        Dim s As String = ""
+        Try
+            s = If(Environment.OSVersion.Platform = PlatformID.Win32NT, enWindows(), enOtros())
+        Catch ex As Exception
+            LogFile.CLogFile.addError(ex)
+        End Try
+        If s = "" Then s = IdMaquina()
+        Return s
+    End Function
 
     Private Shared Function UnidadSistema() As String
         Return Path.GetPathRoot(Environment.SystemDirectory).TrimEnd("\"c)

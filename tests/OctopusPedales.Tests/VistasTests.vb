@@ -54,17 +54,19 @@ Public Class VistasTests
         End Using
     End Sub
 
-    ''' <summary>The language menu saves the choice, checks it and applies the texts again.</summary>
+    ''' <summary>
+    ''' The language menu saves the choice, checks it and applies that language's texts: the menus
+    ''' and the status bar in French, then in English again.
+    ''' </summary>
     <Fact>
     Public Sub ElIdiomaSeGuardaYAplicaLosTextos()
         Using v As New Ventana()
-            Dim modos = CType(v.Miembro("MenuModos"), ToolStripItem)
-            Dim texto As String = modos.Text
-            modos.Text = "?"
-            v.Menu("SpanishToolStripMenuItem")
-            Assert.Equal({"es-ES", "True", texto}, {CStr(Ajustes()("LenguaInterfaz")), CType(v.Miembro("SpanishToolStripMenuItem"), ToolStripMenuItem).Checked.ToString(), modos.Text})
+            Dim vista = CType(v.Miembro("MenuVista"), ToolStripItem), usuario = CType(v.Miembro("tslNombreUsuario"), ToolStripItem)
+            Dim textos = Function() CStr(Ajustes()("LenguaInterfaz")) & " " & CType(v.Miembro("FrenchToolStripMenuItem"), ToolStripMenuItem).Checked & " " & vista.Text & " " & usuario.Text
+            v.Menu("FrenchToolStripMenuItem")
+            Assert.Equal("fr-BE True &Affichage Dragon n'est pas lancé", textos())
             v.Menu("EnglishToolStripMenuItem")
-            Assert.False(CType(v.Miembro("SpanishToolStripMenuItem"), ToolStripMenuItem).Checked)
+            Assert.Equal("en-US False &View Dragon is not running", textos())
         End Using
     End Sub
 End Class

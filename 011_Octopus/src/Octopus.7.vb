@@ -474,7 +474,7 @@ Partial Public Class Octopus
 
                     dgvAcciones.MinimumSize = New System.Drawing.Size(dgvAcciones.Size.Width, filasTotal + 2)
                     dgvAcciones.Size = dgvAcciones.MinimumSize
-                    dgvAcciones.Location = New System.Drawing.Point(0, tstSeparador.Location.Y + MenuStrip1.Size.Height)
+                    dgvAcciones.Location = New System.Drawing.Point(0, MenuStrip1.Size.Height)
                     ' With no border, the form is exactly the grid width and the menu height plus
                     ' the grid height.
                     MinimumSize = New System.Drawing.Size(dgvAcciones.Size.Width, MenuStrip1.Size.Height + dgvAcciones.Size.Height)

@@ -28,8 +28,9 @@ Public Class VistasTests
 
     ''' <summary>
     ''' Tray only hides the window with a balloon, and a double-click on the icon brings it back;
-    ''' the reduced view drops the border; always on top and the title bar are kept; closing the
-    ''' window leaves it in the tray, and Exit from the icon's menu saves and ends.
+    ''' the reduced view drops the border and shows the whole grid; always on top and the title bar
+    ''' are kept; closing the window leaves it in the tray, and Exit from the icon's menu saves and
+    ''' ends.
     ''' </summary>
     <Fact>
     Public Sub LasVistasLaBandejaYSalir()
@@ -40,7 +41,7 @@ Public Class VistasTests
             v.Llamar("NotifyIcon_MouseDoubleClick", icono, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
             Assert.Equal({True, True}, {v.Principal.Visible, v.Principal.FormBorderStyle = FormBorderStyle.Sizable})
             v.Menu("MenuViewReducedToolStripMenuItem")
-            Assert.Equal({ModoVista.Reducida, FormBorderStyle.None}, {Ajustes()("ModoVista"), v.Principal.FormBorderStyle})
+            Assert.Equal({ModoVista.Reducida, FormBorderStyle.None, True}, {Ajustes()("ModoVista"), v.Principal.FormBorderStyle, v.Grid().Bottom <= v.Principal.ClientSize.Height})
             v.Menu("ModoFlotanteToolStripMenuItem")
             v.Menu("MenuVistaSiempreArriba")
             v.Menu("MenuMostrarBarra")

@@ -258,6 +258,8 @@ Public Class frmActivacion
 
     Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelar.Click
         Try
+            ' Disposed first: a message box shown before is finalized at exit and would lay this form out again.
+            Me.Dispose()
             Environment.Exit(0)
             Application.Exit()
         Catch ex As Exception

@@ -54,6 +54,8 @@ Public Class ActivationFormTests
                     Assert.Matches("United.States.of.America", Encoding.UTF8.GetString(Convert.FromBase64String(Uri.UnescapeDataString(Parametro(peticion, "country")))))
                     Assert.False(p.HasExited)
                     Assert.NotEqual("", Ventana("Online activation"))
+                    Clic(Ventana("&Cancel"))
+                    Assert.Equal(0, Terminar(p))
                 Finally
                     Cerrar(p)
                 End Try

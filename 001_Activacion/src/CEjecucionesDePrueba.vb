@@ -214,8 +214,6 @@ Public Class CEjecucionesDePrueba
         Dim salt() As Byte = {0, 0, 0, 0, 0, 0, 0, 0}
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
-        Dim pdb As New _
-            PasswordDeriveBytes(textKey, salt)
         Dim key() As Byte = _
             CEncriptacion.CryptDeriveKey(textKey, "MD5", _
                                alg.KeySize)
@@ -247,7 +245,6 @@ Public Class CEjecucionesDePrueba
         Dim salt() As Byte = {0, 0, 0, 0, 0, 0, 0, 0}
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
-        Dim pdb As New PasswordDeriveBytes(textKey, salt)
         Dim key() As Byte = CEncriptacion.CryptDeriveKey(textKey, "MD5", alg.KeySize)
 
         Dim encryptor As ICryptoTransform

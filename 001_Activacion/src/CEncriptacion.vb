@@ -19,8 +19,6 @@ Public Class CEncriptacion
         Dim salt() As Byte = {0, 0, 0, 0, 0, 0, 0, 0}
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
-        Dim pdb As New _
-            PasswordDeriveBytes(prueba, salt)
         Dim key() As Byte = _
             CryptDeriveKey(prueba, "MD5", _
                                alg.KeySize)
@@ -52,7 +50,6 @@ Public Class CEncriptacion
         Dim salt() As Byte = {0, 0, 0, 0, 0, 0, 0, 0}
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
-        Dim pdb As New PasswordDeriveBytes(prueba, salt)
         Dim key() As Byte = CryptDeriveKey(prueba, "MD5", alg.KeySize)
 
         Dim encryptor As ICryptoTransform
@@ -77,12 +74,12 @@ Public Class CEncriptacion
     ''' </summary>
     Friend Shared Function CryptDeriveKey(ByVal password As String, ByVal hashName As String, ByVal keySize As Integer) As Byte()
         Dim hash() As Byte = HashAlgorithm.Create(hashName).ComputeHash(New UTF8Encoding(False).GetBytes(password))
+        If keySize \ 8 <= hash.Length Then Return hash.Take(keySize \ 8).ToArray()
         Dim buffer1(63) As Byte, buffer2(63) As Byte
         For i As Integer = 0 To 63
             buffer1(i) = CByte(&H36 Xor If(i < hash.Length, hash(i), 0))
             buffer2(i) = CByte(&H5C Xor If(i < hash.Length, hash(i), 0))
         Next
-        If keySize \ 8 <= hash.Length Then Return hash.Take(keySize \ 8).ToArray()
         Return HashAlgorithm.Create(hashName).ComputeHash(buffer1).Concat(HashAlgorithm.Create(hashName).ComputeHash(buffer2)).Take(keySize \ 8).ToArray()
     End Function
 End Class

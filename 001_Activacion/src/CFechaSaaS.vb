@@ -163,8 +163,6 @@ Public Class CFechaSaaS
         Dim salt() As Byte = {0, 0, 0, 0, 0, 0, 0, 0}
         Dim alg As SymmetricAlgorithm
         alg = SymmetricAlgorithm.Create("TripleDES")
-        Dim pdb As New _
-            PasswordDeriveBytes(textKey, salt)
         Dim key() As Byte = _
             CEncriptacion.CryptDeriveKey(textKey, "MD5", _
                                alg.KeySize)
@@ -198,7 +196,6 @@ Public Class CFechaSaaS
 
         alg = SymmetricAlgorithm.Create("TripleDES")
 
-        Dim pdb As New PasswordDeriveBytes(textKey, salt)
         Dim key() As Byte = CEncriptacion.CryptDeriveKey(textKey, "MD5", alg.KeySize)
 
         Dim encryptor As ICryptoTransform

@@ -4,6 +4,7 @@ Imports System.Threading
 ''' <summary>
 ''' Plugs devices of the HID stand-in (stubs/hid) in and out and feeds them input reports: the list
 ''' file named by OCTOPUS_HID_DEVICES, and "&lt;list&gt;.&lt;n&gt;" for the n-th device's reports.
+''' OctopusDialogs.Tests uses this file too.
 ''' </summary>
 Friend Class PedalesDePrueba
     Implements IDisposable
@@ -47,8 +48,14 @@ Friend Class PedalesDePrueba
         Return condicion()
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    ''' <summary>Unplugs every device.</summary>
+    Public Sub Desenchufar()
         File.WriteAllText(m_Lista, "")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Desenchufar()
+        Thread.Sleep(300)
         Directory.Delete(m_Carpeta, True)
     End Sub
 End Class

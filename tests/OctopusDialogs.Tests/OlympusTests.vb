@@ -6,9 +6,9 @@ Public Class OlympusTests
     Public Sub AlEnchufarElRS27SePreguntaElModeloYSeCambiaLaDisposicion()
         Dim ajustes = Ventana.Ajustes()
         Try
-            Using pedales As New Pedales, v As New Ventana
+            Using pedales As New PedalesDePrueba, v As New Ventana
                 Dim pregunta As Octopus.frmOlympusRS27_28 = Nothing
-                pedales.Enchufar("07b4", "0218", 5)
+                pedales.Enchufar(5, PedalesDePrueba.Ruta("07b4", "0218"))
                 Assert.True(Ventana.Esperar(Function()
                                                 pregunta = Application.OpenForms.OfType(Of Octopus.frmOlympusRS27_28).FirstOrDefault()
                                                 Return pregunta IsNot Nothing AndAlso Ventana.Mostrada(pregunta)
@@ -25,11 +25,11 @@ Public Class OlympusTests
                 Assert.Equal({True, True}, {ajustes("olympusRS28"), ajustes("dontShowAgainOlympus")})
                 Dim olympus = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Single(Function(d) d.FormatString = "vid_07b4&pid_0218")
                 Assert.Equal("Olympus RS28 USB", olympus.NombreDispositivo)
-                pedales.Enviar("00 00 00 01 00")
+                pedales.Enviar(1, "00 00 00 01 00")
                 Assert.True(Ventana.Esperar(Function() olympus.KeyDown(0)))
                 pedales.Desenchufar()
                 Ventana.Esperar(Function() False, 1)
-                pedales.Enchufar("07b4", "0218", 5)
+                pedales.Enchufar(5, PedalesDePrueba.Ruta("07b4", "0218"))
                 Ventana.Esperar(Function() False, 2)
                 Assert.Empty(Application.OpenForms.OfType(Of Octopus.frmOlympusRS27_28))
             End Using

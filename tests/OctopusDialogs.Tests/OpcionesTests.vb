@@ -31,15 +31,15 @@ Public Class AutoaprendizajeTests
     <Fact>
     Public Sub AutolearnGuardaElDispositivoGenericoYLaVentanaLoUsa()
         Dim fichero As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "USB", "Generic Device (vid_1234&pid_5678).ini")
-        Using pedales As New Pedales, v As New Ventana
-            pedales.Enchufar("1234", "5678", 2)
+        Using pedales As New PedalesDePrueba, v As New Ventana
+            pedales.Enchufar(2, PedalesDePrueba.Ruta("1234", "5678"))
             Try
                 Assert.Equal(0, v.Menu("MenuToolsOptions",
                        Sub(f)
                            Ventana.Poner(f, "TabControl1", 1)
                            Ventana.Pulsar(f, "Start Configuration...")
                            Ventana.Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any(Function(p) CBool(Ventana.Miembro(p, "todoOK"))))
-                           pedales.Enviar("00 00", "00 04", "00 00", "00 08", "00 00")
+                           pedales.Enviar(1, "00 00", "00 04", "00 00", "00 08", "00 00")
                            Ventana.Esperar(Function() CInt(Ventana.Miembro(f, "numeroTecla")) = 2)
                            Ventana.Pulsar(f, "Finish Configuration...")
                        End Sub))
@@ -49,7 +49,7 @@ Public Class AutoaprendizajeTests
                                                 generico = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.FirstOrDefault(Function(d) d.FormatString = "vid_1234&pid_5678")
                                                 Return generico IsNot Nothing
                                             End Function))
-                pedales.Enviar("00 08")
+                pedales.Enviar(1, "00 08")
                 Assert.True(Ventana.Esperar(Function() generico.KeyDown(1)))
             Finally
                 File.Delete(fichero)

@@ -83,12 +83,12 @@ Public Class DragonTests
             Dim boton As New DgnMicBtnClass
 
             boton.MicState = DgnMicStateConstants.DgnMicState_On
-            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is Entorno.Recurso("icon_green")))
+            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is RecursosFijos.Recurso("icon_green")))
             Assert.True(flotante.Visible)
-            Assert.Same(Entorno.Recurso("MicOn"), imagen.Image)
+            Assert.Same(RecursosFijos.Recurso("MicOn"), imagen.Image)
             boton.MicState = DgnMicStateConstants.DgnMicState_Asleep
-            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is Entorno.Recurso("icon_yellow")))
-            Assert.Same(Entorno.Recurso("MicSleep"), imagen.Image)
+            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is RecursosFijos.Recurso("icon_yellow")))
+            Assert.Same(RecursosFijos.Recurso("MicSleep"), imagen.Image)
 
             Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
             acciones(0) = Personalizada(Modo.DragonHotKey, Nothing, New ConfiguracionDragonHotKey(ModoFuncionesDragonHotKeys.PresionarParaHablar), Nothing)
@@ -99,8 +99,8 @@ Public Class DragonTests
             pedal.Enviar("00 00")
             Assert.True(Entorno.Esperar(Function() estados.Count = 2))
             Assert.Equal(New DgnMicStateConstants() {DgnMicStateConstants.DgnMicState_On, DgnMicStateConstants.DgnMicState_Off}, estados.ToArray())
-            Assert.Same(Entorno.Recurso("QuickTypist_icono"), bandeja.Icon)
-            Assert.Same(Entorno.Recurso("MicOff"), imagen.Image)
+            Assert.Same(RecursosFijos.Recurso("QuickTypist_icono"), bandeja.Icon)
+            Assert.Same(RecursosFijos.Recurso("MicOff"), imagen.Image)
         End Using
     End Sub
 

@@ -50,8 +50,7 @@ Friend NotInheritable Class Entorno
 
     Public Sub New()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-        Dim fijos As FieldInfo = Recursos.GetField("resourceMan", BindingFlags.Static Or BindingFlags.NonPublic)
-        If Not TypeOf fijos.GetValue(Nothing) Is RecursosFijos Then fijos.SetValue(Nothing, New RecursosFijos)
+        RecursosFijos.Poner()
         Ajustes().Reset()
         m_InicioLog = If(File.Exists(LogFile.CLogFile.fileName), New FileInfo(LogFile.CLogFile.fileName).Length, 0)
         Principal = New Octopus.Octopus
@@ -132,29 +131,6 @@ Friend NotInheritable Class Entorno
     ''' A picture of the program's resources (My.Resources). The placeholder pictures are all alike,
     ''' so the resources hand out one object per name, to tell them apart by reference.
     ''' </summary>
-    Public Shared Function Recurso(ByVal nombre As String) As Object
-        Return Recursos.GetProperty(nombre, BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-    End Function
-
-    Private Shared ReadOnly Recursos As Type = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.Resources.Resources")
-
-    Private NotInheritable Class RecursosFijos
-        Inherits Resources.ResourceManager
-
-        Private ReadOnly m_Vistos As New Dictionary(Of String, Object)
-
-        Public Sub New()
-            MyBase.New("Octopus.Resources", GetType(Octopus.Octopus).Assembly)
-        End Sub
-
-        Public Overrides Function GetObject(ByVal name As String, ByVal culture As Globalization.CultureInfo) As Object
-            SyncLock m_Vistos
-                If Not m_Vistos.ContainsKey(name) Then m_Vistos(name) = MyBase.GetObject(name, culture)
-                Return m_Vistos(name)
-            End SyncLock
-        End Function
-    End Class
-
     ''' <summary>What the program has logged since this window was created.</summary>
     Public Function Log() As String
         Using f As New FileStream(LogFile.CLogFile.fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)

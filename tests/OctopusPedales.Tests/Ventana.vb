@@ -23,8 +23,7 @@ Friend Class Ventana
     ''' <summary>conDragon: the speech engine (a process named natspeak for the stand-in) runs with a speaker loaded.</summary>
     Public Sub New(Optional ByVal pedales() As ConfiguracionTecla = Nothing, Optional ByVal teclado() As ConfiguracionTecla = Nothing, Optional ByVal enchufado As Boolean = True, Optional ByVal conDragon As Boolean = False)
         Directory.CreateDirectory(Carpeta)
-        Dim fijos As FieldInfo = Recursos.GetField("resourceMan", B)
-        If Not TypeOf fijos.GetValue(Nothing) Is RecursosFijos Then fijos.SetValue(Nothing, New RecursosFijos)
+        RecursosFijos.Poner()
         If conDragon Then
             File.Copy("/bin/sleep", Path.Combine(Carpeta, "natspeak"))
             m_Motor = Process.Start(New ProcessStartInfo(Path.Combine(Carpeta, "natspeak"), "120") With {.UseShellExecute = False})
@@ -109,30 +108,6 @@ Friend Class Ventana
         Ajustes().Reload()
         Return CType(Ajustes()("ConfiguracionesDispositivos"), List(Of Octopus.CListaConfiguracionTeclas)).First(Function(l) l.Id = id).Lista(fila)
     End Function
-
-    Private Shared ReadOnly Recursos As Type = GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.Resources.Resources")
-
-    ''' <summary>A resource of the program; its pictures are all alike, so each name gives one object, told apart by reference.</summary>
-    Public Shared Function Recurso(ByVal nombre As String) As Object
-        Return Recursos.GetProperty(nombre, B).GetValue(Nothing)
-    End Function
-
-    Private NotInheritable Class RecursosFijos
-        Inherits Resources.ResourceManager
-
-        Private ReadOnly m_Vistos As New Dictionary(Of String, Object)
-
-        Public Sub New()
-            MyBase.New("Octopus.Resources", GetType(Octopus.Octopus).Assembly)
-        End Sub
-
-        Public Overrides Function GetObject(ByVal name As String, ByVal culture As Globalization.CultureInfo) As Object
-            SyncLock m_Vistos
-                If Not m_Vistos.ContainsKey(name) Then m_Vistos(name) = MyBase.GetObject(name, culture)
-                Return m_Vistos(name)
-            End SyncLock
-        End Function
-    End Class
 
     ''' <summary>Runs accion, from a timer, on the next window of that type to open (within 10 s).</summary>
     Public Shared Sub Cuando(ByVal tipo As String, ByVal accion As Action(Of Form))

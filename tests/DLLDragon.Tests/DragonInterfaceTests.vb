@@ -10,34 +10,6 @@ Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>
-''' A process named natspeak, the sign that Dragon is running: a copy of /bin/sleep.
-''' </summary>
-Friend NotInheritable Class NatspeakFalso
-    Implements IDisposable
-
-    Private ReadOnly m_Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Carpeta)
-        Dim ejecutable As String = Path.Combine(m_Carpeta, DragonInterface.NATSPEAK_PROCESS)
-        File.Copy("/bin/sleep", ejecutable)
-        Process.Start(New ProcessStartInfo(ejecutable, "60") With {.UseShellExecute = False}).Dispose()
-        DragonInterfaceTests.Esperar(Function() DragonInterface.HayProcesoDragon())
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each p As Process In Process.GetProcessesByName(DragonInterface.NATSPEAK_PROCESS)
-            Try
-                p.Kill()
-                p.WaitForExit(2000)
-            Catch
-            End Try
-        Next
-        If Directory.Exists(m_Carpeta) Then Directory.Delete(m_Carpeta, True)
-    End Sub
-End Class
-
 Public Class DragonInterfaceTests
 
     Public Sub New()

@@ -24,8 +24,8 @@ Public Class DragonTests
             Assert.True(sondeo.Enabled)
             Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
 
-            Using New Natspeak
-                Natspeak.AbrirUsuario("Ana")
+            Using New NatspeakFalso
+                NatspeakFalso.AbrirUsuario("Ana")
                 sondeo.Interval = 100
                 Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Ana"))
                 Assert.Equal("Microphone", ventana.Texto("tslFuenteDictado"))
@@ -42,8 +42,8 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub PedalsSendTheCommandTheEnginesHotkeyAndTheTranscriptionKeys()
-        Using motorEnMarcha As New Natspeak, ventana As New Entorno, pedal As New Pedal
-            Natspeak.AbrirUsuario("Pedro")
+        Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno, pedal As New Pedal
+            NatspeakFalso.AbrirUsuario("Pedro")
             Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro"))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_MicOnOff) = Keys.F11
@@ -74,8 +74,8 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub MicStateShowsInTheTrayAndFloatingIconsAndPressToTalkSetsIt()
-        Using motorEnMarcha As New Natspeak, ventana As New Entorno, pedal As New Pedal
-            Natspeak.AbrirUsuario("Luisa")
+        Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno, pedal As New Pedal
+            NatspeakFalso.AbrirUsuario("Luisa")
             Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Luisa"))
             Dim bandeja = CType(ventana.Miembro("NotifyIcon"), NotifyIcon)
             Dim flotante = CType(ventana.Miembro("frmTransparente"), Form)
@@ -110,7 +110,7 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub ProfileMenuLoadsSavesClosesAndLaunchesTheEngine()
-        Using motorEnMarcha As New Natspeak, ventana As New Entorno
+        Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno
             Assert.Equal("No Dragon user profile is open", ventana.Texto("tslNombreUsuario"))
             ventana.Menu("MenuPerfilNuevo", "Marta")
             Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Marta"))
@@ -151,8 +151,8 @@ Public Class DragonTests
     ''' </summary>
     <Fact>
     Public Sub ClosingTheDragonBarSavesTheUserReleasesTheEngineAndPollingResumes()
-        Using motorEnMarcha As New Natspeak, ventana As New Entorno
-            Natspeak.AbrirUsuario("Rosa")
+        Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno
+            NatspeakFalso.AbrirUsuario("Rosa")
             Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Playback) = Keys.F10
@@ -164,8 +164,8 @@ Public Class DragonTests
             Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
             Assert.True(sondeo.Enabled)
 
-            Using otraVez As New Natspeak
-                Natspeak.AbrirUsuario("Rosa")
+            Using otraVez As New NatspeakFalso
+                NatspeakFalso.AbrirUsuario("Rosa")
                 sondeo.Interval = 100
                 Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
                 Assert.Equal(Keys.F10, CType(ventana.Miembro("dragon"), DLLDragon.DragonInterface).PlaybackHotKey())

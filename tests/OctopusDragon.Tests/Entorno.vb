@@ -6,39 +6,6 @@ Imports Xunit
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The speech engine's process: a copy of /bin/sleep named natspeak, killed at the end.
-''' </summary>
-Friend NotInheritable Class Natspeak
-    Implements IDisposable
-
-    Private ReadOnly m_Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Carpeta)
-        Dim ejecutable As String = Path.Combine(m_Carpeta, "natspeak")
-        File.Copy("/bin/sleep", ejecutable)
-        Process.Start(New ProcessStartInfo(ejecutable, "120") With {.UseShellExecute = False}).Dispose()
-        Entorno.Esperar(Function() DLLDragon.DragonInterface.HayProcesoDragon())
-    End Sub
-
-    ''' <summary>Dragon opened with that user.</summary>
-    Public Shared Sub AbrirUsuario(ByVal usuario As String)
-        Dim motor As New DNSTools.DgnEngineControlClass With {.Speaker = usuario}
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each p As Process In Process.GetProcessesByName("natspeak")
-            Try
-                p.Kill()
-                p.WaitForExit(2000)
-            Catch
-            End Try
-        Next
-        Directory.Delete(m_Carpeta, True)
-    End Sub
-End Class
-
-''' <summary>
 ''' The main window, created directly as its start-up does behind the licence check, and closed
 ''' for good at the end (not to the tray).
 ''' </summary>

@@ -16,7 +16,7 @@ Friend Class Principal
     Private Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Public Const ID_TECLADO As String = "vid_0000&pid_0000", ID_PEDAL As String = "vid_07b4&pid_0218"
     Private ReadOnly m_Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-    Private ReadOnly m_Motor As Process
+    Private ReadOnly m_Motor As NatspeakFalso
     Public ReadOnly Ventana As Octopus.Octopus
     Public ReadOnly Grid As DataGridView
 
@@ -28,8 +28,7 @@ Friend Class Principal
     Public Sub New(Optional ByVal conDragon As Boolean = False, Optional ByVal teclado() As Keys = Nothing)
         Directory.CreateDirectory(m_Carpeta)
         If conDragon Then
-            File.Copy("/bin/sleep", Path.Combine(m_Carpeta, "natspeak"))
-            m_Motor = Process.Start(New ProcessStartInfo(Path.Combine(m_Carpeta, "natspeak"), "120") With {.UseShellExecute = False})
+            m_Motor = New NatspeakFalso
         End If
         File.WriteAllText(Path.Combine(m_Carpeta, "devices"), "\\?\hid#vid_07b4&pid_0218#7&2f1e&0&0000#{4d1e55b2-f16f-11cf-88cb-001111000030} 5" & vbLf)
         Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", Path.Combine(m_Carpeta, "devices"))
@@ -163,7 +162,7 @@ Friend Class Principal
         Cerrar()
         Ventana.Close()
         Ventana.Dispose()
-        If m_Motor IsNot Nothing AndAlso Not m_Motor.HasExited Then m_Motor.Kill()
+        If m_Motor IsNot Nothing Then m_Motor.Dispose()
         File.WriteAllText(Path.Combine(m_Carpeta, "devices"), "")
         Threading.Thread.Sleep(300)
         Directory.Delete(m_Carpeta, True)

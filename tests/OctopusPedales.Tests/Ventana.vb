@@ -17,7 +17,7 @@ Friend Class Ventana
     Private Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
     Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly m_Lista As String = Path.Combine(Carpeta, "devices")
-    Private ReadOnly m_Motor As Process
+    Private ReadOnly m_Motor As NatspeakFalso
     Public ReadOnly Principal As Octopus.Octopus
 
     ''' <summary>conDragon: the speech engine (a process named natspeak for the stand-in) runs with a speaker loaded.</summary>
@@ -25,9 +25,7 @@ Friend Class Ventana
         Directory.CreateDirectory(Carpeta)
         RecursosFijos.Poner()
         If conDragon Then
-            File.Copy("/bin/sleep", Path.Combine(Carpeta, "natspeak"))
-            m_Motor = Process.Start(New ProcessStartInfo(Path.Combine(Carpeta, "natspeak"), "120") With {.UseShellExecute = False})
-            Esperar(Function() DLLDragon.DragonInterface.HayProcesoDragon())
+            m_Motor = New NatspeakFalso
         End If
         Enchufar(enchufado)
         Environment.SetEnvironmentVariable("OCTOPUS_HID_DEVICES", m_Lista)
@@ -152,7 +150,7 @@ Friend Class Ventana
         registro.Dispose()
         If Not Principal.IsDisposed Then Principal.Close()
         Principal.Dispose()
-        If m_Motor IsNot Nothing AndAlso Not m_Motor.HasExited Then m_Motor.Kill()
+        If m_Motor IsNot Nothing Then m_Motor.Dispose()
         Directory.Delete(Carpeta, True)
     End Sub
 End Class

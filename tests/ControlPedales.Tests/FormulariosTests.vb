@@ -15,7 +15,7 @@ Public Class FormulariosTests
                 AddHandler formulario.PulsacionCaptada, Sub(abajo, arriba, vid, pid, ruta) captada = {abajo, arriba, vid, pid, ruta}
                 formulario.Show()
                 pedales.Enviar(1, "00 04", "00 00", "00 04")
-                Assert.True(PedalesDePrueba.Esperar(Function() captada IsNot Nothing))
+                Assert.True(Esperar(Function() captada IsNot Nothing, 5))
                 formulario.Close()
             End Using
             Assert.Equal(New Byte() {0, 0}, captada(0))
@@ -35,7 +35,7 @@ Public Class FormulariosTests
                 formulario.Controls.Find("txtButtonName", True)(0).Text = "Left"
                 pedales.Enviar(1, "00 04", "00 00", "00 04")
                 Dim log = formulario.Controls.Find("txtInfo", True)(0)
-                Assert.True(PedalesDePrueba.Esperar(Function() log.Text.Contains("00-04")))
+                Assert.True(Esperar(Function() log.Text.Contains("00-04"), 5))
                 Assert.Contains("------------Left------------", log.Text)
                 Assert.Contains("00-00", log.Text)
                 Try

@@ -39,15 +39,6 @@ Friend Class PedalesDePrueba
         File.AppendAllLines(m_Lista & "." & n, informes)
     End Sub
 
-    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean)) As Boolean
-        Dim reloj = Stopwatch.StartNew()
-        While Not condicion() AndAlso reloj.ElapsedMilliseconds < 5000
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Return condicion()
-    End Function
-
     ''' <summary>Unplugs every device.</summary>
     Public Sub Desenchufar()
         File.WriteAllText(m_Lista, "")

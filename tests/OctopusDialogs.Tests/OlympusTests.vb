@@ -9,7 +9,7 @@ Public Class OlympusTests
             Using pedales As New PedalesDePrueba, v As New Ventana
                 Dim pregunta As Octopus.frmOlympusRS27_28 = Nothing
                 pedales.Enchufar(5, PedalesDePrueba.Ruta("07b4", "0218"))
-                Assert.True(Ventana.Esperar(Function()
+                Assert.True(Esperar(Function()
                                                 pregunta = Application.OpenForms.OfType(Of Octopus.frmOlympusRS27_28).FirstOrDefault()
                                                 Return pregunta IsNot Nothing AndAlso Ventana.Mostrada(pregunta)
                                             End Function))
@@ -17,7 +17,7 @@ Public Class OlympusTests
                     Assert.Equal("Olympus foot pedal", pregunta.Text)
                     Ventana.Poner(pregunta, "chkRS28", True, "chkDontShow", True)
                     Ventana.Pulsar(pregunta, "OK")
-                    Assert.True(Ventana.Esperar(Function() Not pregunta.Visible))
+                    Assert.True(Esperar(Function() Not pregunta.Visible))
                 Finally
                     pregunta.Close()
                 End Try
@@ -26,11 +26,11 @@ Public Class OlympusTests
                 Dim olympus = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Single(Function(d) d.FormatString = "vid_07b4&pid_0218")
                 Assert.Equal("Olympus RS28 USB", olympus.NombreDispositivo)
                 pedales.Enviar(1, "00 00 00 01 00")
-                Assert.True(Ventana.Esperar(Function() olympus.KeyDown(0)))
+                Assert.True(Esperar(Function() olympus.KeyDown(0)))
                 pedales.Desenchufar()
-                Ventana.Esperar(Function() False, 1)
+                Esperar(Function() False, 1)
                 pedales.Enchufar(5, PedalesDePrueba.Ruta("07b4", "0218"))
-                Ventana.Esperar(Function() False, 2)
+                Esperar(Function() False, 2)
                 Assert.Empty(Application.OpenForms.OfType(Of Octopus.frmOlympusRS27_28))
             End Using
         Finally

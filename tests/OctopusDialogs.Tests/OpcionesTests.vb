@@ -38,19 +38,19 @@ Public Class AutoaprendizajeTests
                        Sub(f)
                            Ventana.Poner(f, "TabControl1", 1)
                            Ventana.Pulsar(f, "Start Configuration...")
-                           Ventana.Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any(Function(p) CBool(Ventana.Miembro(p, "todoOK"))))
+                           Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any(Function(p) CBool(Ventana.Miembro(p, "todoOK"))))
                            pedales.Enviar(1, "00 00", "00 04", "00 00", "00 08", "00 00")
-                           Ventana.Esperar(Function() CInt(Ventana.Miembro(f, "numeroTecla")) = 2)
+                           Esperar(Function() CInt(Ventana.Miembro(f, "numeroTecla")) = 2)
                            Ventana.Pulsar(f, "Finish Configuration...")
                        End Sub))
                 Assert.Equal({"1234", "5678", "Generic Device (vid_1234&pid_5678)", "2", "1,1", "4,8", ""}, File.ReadAllLines(fichero))
                 Dim generico As ControlPedales.CDispositivoHID = Nothing
-                Assert.True(Ventana.Esperar(Function()
+                Assert.True(Esperar(Function()
                                                 generico = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.FirstOrDefault(Function(d) d.FormatString = "vid_1234&pid_5678")
                                                 Return generico IsNot Nothing
                                             End Function))
                 pedales.Enviar(1, "00 08")
-                Assert.True(Ventana.Esperar(Function() generico.KeyDown(1)))
+                Assert.True(Esperar(Function() generico.KeyDown(1)))
             Finally
                 File.Delete(fichero)
             End Try

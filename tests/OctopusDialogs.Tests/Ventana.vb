@@ -127,15 +127,6 @@ Friend Class Ventana
         Return c.Controls.Cast(Of Control).SelectMany(Function(h) {h}.Concat(Todos(h)))
     End Function
 
-    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Integer = 10) As Boolean
-        Dim limite As Date = Now.AddSeconds(segundos)
-        While Not condicion() AndAlso Now < limite
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Return condicion()
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         CType(Miembro(Principal, "NotifyIcon"), NotifyIcon).Visible = False
         Principal.Close()

@@ -27,7 +27,7 @@ Public Class DragonTests
             Using New NatspeakFalso
                 NatspeakFalso.AbrirUsuario("Ana")
                 sondeo.Interval = 100
-                Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Ana"))
+                Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Ana", 5))
                 Assert.Equal("Microphone", ventana.Texto("tslFuenteDictado"))
                 Assert.Equal("General", ventana.Texto("tslVocabulario"))
                 Assert.False(sondeo.Enabled)
@@ -44,7 +44,7 @@ Public Class DragonTests
     Public Sub PedalsSendTheCommandTheEnginesHotkeyAndTheTranscriptionKeys()
         Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno, pedal As New Pedal
             NatspeakFalso.AbrirUsuario("Pedro")
-            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro"))
+            Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Pedro", 5))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_MicOnOff) = Keys.F11
             Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
@@ -55,15 +55,15 @@ Public Class DragonTests
             Dim comandos As Func(Of Integer) = Function() Regex.Matches(ventana.Log(), "DNSTools ExecuteScript: heardword ""Correct"", ""That""").Count
             Using destino As New Destino
                 pedal.Pisar(4)
-                Assert.True(Entorno.Esperar(Function() comandos() = 1))
+                Assert.True(Esperar(Function() comandos() = 1, 5))
                 pedal.Pisar(2)
-                Assert.True(Entorno.Esperar(Function() destino.Teclas.Count = 1))
+                Assert.True(Esperar(Function() destino.Teclas.Count = 1, 5))
                 pedal.Pisar(1)
-                Assert.True(Entorno.Esperar(Function() destino.Teclas.Count = 4))
+                Assert.True(Esperar(Function() destino.Teclas.Count = 4, 5))
                 Assert.Equal(New Keys() {Keys.F11, Keys.F6, Keys.Escape, Keys.Right}, destino.Teclas.ToArray())
                 acciones(2).ConfTeclaPersonalizada.ConfTranscripcion = New ConfiguracionTranscripcion(ModoTranscripcion.MostrarSugerencias)
                 pedal.Pisar(1)
-                Assert.True(Entorno.Esperar(Function() comandos() = 2))
+                Assert.True(Esperar(Function() comandos() = 2, 5))
             End Using
         End Using
     End Sub
@@ -76,18 +76,18 @@ Public Class DragonTests
     Public Sub MicStateShowsInTheTrayAndFloatingIconsAndPressToTalkSetsIt()
         Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno, pedal As New Pedal
             NatspeakFalso.AbrirUsuario("Luisa")
-            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Luisa"))
+            Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Luisa", 5))
             Dim bandeja = CType(ventana.Miembro("NotifyIcon"), NotifyIcon)
             Dim flotante = CType(ventana.Miembro("frmTransparente"), Form)
             Dim imagen = CType(flotante.Controls(0), PictureBox)
             Dim boton As New DgnMicBtnClass
 
             boton.MicState = DgnMicStateConstants.DgnMicState_On
-            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is RecursosFijos.Recurso("icon_green")))
+            Assert.True(Esperar(Function() bandeja.Icon Is RecursosFijos.Recurso("icon_green"), 5))
             Assert.True(flotante.Visible)
             Assert.Same(RecursosFijos.Recurso("MicOn"), imagen.Image)
             boton.MicState = DgnMicStateConstants.DgnMicState_Asleep
-            Assert.True(Entorno.Esperar(Function() bandeja.Icon Is RecursosFijos.Recurso("icon_yellow")))
+            Assert.True(Esperar(Function() bandeja.Icon Is RecursosFijos.Recurso("icon_yellow"), 5))
             Assert.Same(RecursosFijos.Recurso("MicSleep"), imagen.Image)
 
             Dim acciones As List(Of ConfiguracionTecla) = ventana.AccionesDelPedal()
@@ -95,9 +95,9 @@ Public Class DragonTests
             Dim estados As New List(Of DgnMicStateConstants)
             AddHandler CType(ventana.Miembro("dragon"), DLLDragon.DragonInterface).CambioEstadoMic, Sub(e) estados.Add(e)
             pedal.Enviar("00 04")
-            Assert.True(Entorno.Esperar(Function() estados.Count = 1))
+            Assert.True(Esperar(Function() estados.Count = 1, 5))
             pedal.Enviar("00 00")
-            Assert.True(Entorno.Esperar(Function() estados.Count = 2))
+            Assert.True(Esperar(Function() estados.Count = 2, 5))
             Assert.Equal(New DgnMicStateConstants() {DgnMicStateConstants.DgnMicState_On, DgnMicStateConstants.DgnMicState_Off}, estados.ToArray())
             Assert.Same(RecursosFijos.Recurso("QuickTypist_icono"), bandeja.Icon)
             Assert.Same(RecursosFijos.Recurso("MicOff"), imagen.Image)
@@ -113,9 +113,9 @@ Public Class DragonTests
         Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno
             Assert.Equal("No Dragon user profile is open", ventana.Texto("tslNombreUsuario"))
             ventana.Menu("MenuPerfilNuevo", "Marta")
-            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Marta"))
+            Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Marta", 5))
             ventana.Menu("MenuPerfilAbrir", "Juan")
-            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Juan"))
+            Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Juan", 5))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Sleep) = Keys.F12
 
@@ -137,7 +137,7 @@ Public Class DragonTests
                 Process.Start("chmod", "+x " & Path.Combine(programa, "natspeak.exe")).WaitForExit()
 
                 ventana.Pulsar("MenuPerfilLaunch")
-                Assert.True(Entorno.Esperar(Function() File.Exists(marca)))
+                Assert.True(Esperar(Function() File.Exists(marca), 5))
             Finally
                 Directory.Delete(nuance, True)
                 Directory.Delete(programa, True)
@@ -153,13 +153,13 @@ Public Class DragonTests
     Public Sub ClosingTheDragonBarSavesTheUserReleasesTheEngineAndPollingResumes()
         Using motorEnMarcha As New NatspeakFalso, ventana As New Entorno
             NatspeakFalso.AbrirUsuario("Rosa")
-            Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
+            Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa", 5))
             Dim motor As New DgnEngineControlClass
             motor.Option(DgnEngineOptionConstants.DgnEngineOption_HotKey_Playback) = Keys.F10
             Dim sondeo As System.Windows.Forms.Timer = ventana.Temporizador("TmrDragonEjecutado")
 
             DgnEngineControlClass.CerrarDragonBar()
-            Assert.True(Entorno.Esperar(Function() ventana.Miembro("dragon") Is Nothing))
+            Assert.True(Esperar(Function() ventana.Miembro("dragon") Is Nothing, 5))
             Assert.False(DLLDragon.DragonInterface.HayProcesoDragon())
             Assert.Equal("Dragon is not running", ventana.Texto("tslNombreUsuario"))
             Assert.True(sondeo.Enabled)
@@ -167,7 +167,7 @@ Public Class DragonTests
             Using otraVez As New NatspeakFalso
                 NatspeakFalso.AbrirUsuario("Rosa")
                 sondeo.Interval = 100
-                Assert.True(Entorno.Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa"))
+                Assert.True(Esperar(Function() ventana.Texto("tslNombreUsuario") = "Rosa", 5))
                 Assert.Equal(Keys.F10, CType(ventana.Miembro("dragon"), DLLDragon.DragonInterface).PlaybackHotKey())
             End Using
         End Using
@@ -192,7 +192,7 @@ Public Class DragonTests
             Dim vueltas As Integer = 0
             Dim antes As Integer = ventana.Log().Length
             AddHandler deletreo.Tick, Sub() vueltas += 1
-            Assert.True(Entorno.Esperar(Function() vueltas > 0))
+            Assert.True(Esperar(Function() vueltas > 0, 5))
             Assert.Contains("at DLLDragon.CVentana.NombreVentanaActiva", ventana.Log().Substring(antes))
             Assert.Empty(destino.Teclas)
 

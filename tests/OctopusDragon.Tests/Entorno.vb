@@ -86,7 +86,7 @@ Friend NotInheritable Class Entorno
     ''' <summary>The actions of the stand-in's pedal (see Pedal), once the window has found it.</summary>
     Public Function AccionesDelPedal() As List(Of ConfiguracionTeclas.ConfiguracionTecla)
         Dim acciones As Func(Of Object) = Function() CType(Miembro("m_Configuraciones"), Hashtable)("vid_0911&pid_1844")
-        Assert.True(Esperar(Function() acciones() IsNot Nothing AndAlso CType(Miembro("m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Count = 2))
+        Assert.True(Esperar(Function() acciones() IsNot Nothing AndAlso CType(Miembro("m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Count = 2, 5))
         Return CType(acciones(), List(Of ConfiguracionTeclas.ConfiguracionTecla))
     End Function
 
@@ -104,15 +104,6 @@ Friend NotInheritable Class Entorno
             If f.Length >= m_InicioLog Then f.Seek(m_InicioLog, SeekOrigin.Begin)
             Return New StreamReader(f).ReadToEnd()
         End Using
-    End Function
-
-    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Integer = 5) As Boolean
-        Dim limite As Date = Now.AddSeconds(segundos)
-        While Not condicion() AndAlso Now < limite
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Return condicion()
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -183,7 +174,7 @@ Friend NotInheritable Class Destino
         Controls.Add(New TextBox)
         Show()
         Activate()
-        Entorno.Esperar(Function() ContainsFocus, 2)
+        Esperar(Function() ContainsFocus, 2)
     End Sub
 
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)

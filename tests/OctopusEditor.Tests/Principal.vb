@@ -143,14 +143,6 @@ Friend Class Principal
         reloj.Start()
     End Sub
 
-    Public Shared Sub Esperar(ByVal condicion As Func(Of Boolean))
-        Dim limite As Date = Now.AddSeconds(10)
-        While Not condicion() AndAlso Now < limite
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
     Private Sub Cerrar()
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Ventana).Reverse().ToList()
             f.Close()

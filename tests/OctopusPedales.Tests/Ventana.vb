@@ -121,15 +121,6 @@ Friend Class Ventana
         reloj.Start()
     End Sub
 
-    Public Shared Function Esperar(ByVal condicion As Func(Of Boolean), Optional ByVal segundos As Double = 10) As Boolean
-        Dim limite As Date = Now.AddSeconds(segundos)
-        While Not condicion() AndAlso Now < limite
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Return condicion()
-    End Function
-
     ''' <summary>
     ''' Unplugs the pedal (the rescan stops its reading thread), detaches the shared key device and
     ''' the key hook from this window, and closes it for good with its device-change window.
@@ -168,7 +159,7 @@ Friend Class Destino
         AddHandler KeyUp, Sub(s, e) Anotar("-", e)
         Show()
         Activate()
-        Ventana.Esperar(Function() ContainsFocus, 2)
+        Esperar(Function() ContainsFocus, 2)
     End Sub
 
     Private Sub Anotar(ByVal signo As String, ByVal e As KeyEventArgs)

@@ -127,22 +127,6 @@ Friend Class Principal
             End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Runs accion on the next window of that type that opens, from a timer of its own, so that it
-    ''' also runs while another window's modal loop waits.
-    ''' </summary>
-    Public Shared Sub Cuando(ByVal tipo As String, ByVal accion As Action(Of Form))
-        Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim limite As Date = Now.AddSeconds(15)
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(v) v.Visible AndAlso Not antes.Contains(v) AndAlso v.GetType().Name = tipo)
-                                   If f IsNot Nothing OrElse Now > limite Then reloj.Stop()
-                                   If f IsNot Nothing Then accion(f)
-                               End Sub
-        reloj.Start()
-    End Sub
-
     Private Sub Cerrar()
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v IsNot Ventana).Reverse().ToList()
             f.Close()

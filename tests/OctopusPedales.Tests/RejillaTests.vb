@@ -8,7 +8,7 @@ Public Class RejillaTests
         Cuando("frmElegirTeclas", Sub(f)
                                       CType(f, Octopus.frmElegirTeclas).Configuracion.ConfTeclaSimple.Pulsada = tecla
                                       CType(f.Controls.Find("btnAceptar", True)(0), Button).PerformClick()
-                                  End Sub)
+                                  End Sub, 10)
     End Sub
 
     ''' <summary>Enter on a row opens the editor on that row; what it sets is shown, saved and done.</summary>

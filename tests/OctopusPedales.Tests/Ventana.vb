@@ -107,20 +107,6 @@ Friend Class Ventana
         Return CType(Ajustes()("ConfiguracionesDispositivos"), List(Of Octopus.CListaConfiguracionTeclas)).First(Function(l) l.Id = id).Lista(fila)
     End Function
 
-    ''' <summary>Runs accion, from a timer, on the next window of that type to open (within 10 s).</summary>
-    Public Shared Sub Cuando(ByVal tipo As String, ByVal accion As Action(Of Form))
-        Dim antes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim limite As Date = Now.AddSeconds(10)
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(v) v.Visible AndAlso Not antes.Contains(v) AndAlso v.GetType().Name = tipo)
-                                   If f Is Nothing AndAlso Now < limite Then Return
-                                   reloj.Stop()
-                                   If f IsNot Nothing Then accion(f)
-                               End Sub
-        reloj.Start()
-    End Sub
-
     ''' <summary>
     ''' Unplugs the pedal (the rescan stops its reading thread), detaches the shared key device and
     ''' the key hook from this window, and closes it for good with its device-change window.

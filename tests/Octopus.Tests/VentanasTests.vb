@@ -8,18 +8,6 @@ Public Class VentanasTests
 
     Private Shared ReadOnly Ensamblado As Assembly = GetType(Global.Octopus.Octopus).Assembly
 
-    ''' <summary>The program's user settings (My.Settings).</summary>
-    Private Shared Function Ajustes() As Configuration.ApplicationSettingsBase
-        Return CType(Ensamblado.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
-    End Function
-
-    Private Shared Function Miembro(ByVal objeto As Object, ByVal nombre As String) As Object
-        Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
-        If p IsNot Nothing Then Return p.GetValue(objeto)
-        Return objeto.GetType().GetField(nombre, B).GetValue(objeto)
-    End Function
-
     <Fact>
     Public Sub LaPrimeraEjecucionCreaLaEntradaDeInicioYDejaLaMarcaA0()
         Dim entrada As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "autostart", "Octopus USB Controller.desktop")

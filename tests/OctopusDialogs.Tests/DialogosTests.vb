@@ -10,7 +10,7 @@ Public Class DialogosTests
                                    Sub(f)
                                        Assert.IsType(Of Octopus.frmSplashIXTEVEL)(f)
                                        textos = Ventana.Textos(f)
-                                       ok = CType(Ventana.Miembro(f, "btnCancelar"), Button).Visible
+                                       ok = CType(Miembro(f, "btnCancelar"), Button).Visible
                                        Ventana.Pulsar(f, "OK")
                                    End Sub))
             Assert.True(ok)
@@ -30,7 +30,7 @@ Public Class DialogosTests
             Assert.Equal(2, textos.Count)
             Assert.StartsWith("Updates" & vbLf & "Installing an update needs administrator rights", textos(0))
             Assert.StartsWith("Update" & vbLf & "No update is available.", textos(1))
-            Assert.Equal(Date.Today.Date.ToString(), Ventana.Ajustes()("UltimaActualizacion"))
+            Assert.Equal(Date.Today.Date.ToString(), Interior.Ajustes()("UltimaActualizacion"))
             Assert.True(v.Principal.Visible)
         End Using
     End Sub

@@ -11,7 +11,7 @@ Public Class InformeTests
         Directory.CreateDirectory(carpeta)
         Dim servidor As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MailServer.exe") & """ 0 """ & buzon & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim anterior As String = Environment.CurrentDirectory
-        Dim ajustes = Ventana.Ajustes()
+        Dim ajustes = Interior.Ajustes()
         Try
             ajustes("SmtpHost") = "127.0.0.1"
             ajustes("SmtpPort") = CInt(Regex.Match(servidor.StandardOutput.ReadLine(), "127\.0\.0\.1:(\d+)").Groups(1).Value)

@@ -4,7 +4,7 @@ Public Class OlympusTests
 
     <Fact>
     Public Sub AlEnchufarElRS27SePreguntaElModeloYSeCambiaLaDisposicion()
-        Dim ajustes = Ventana.Ajustes()
+        Dim ajustes = Interior.Ajustes()
         Try
             Using pedales As New PedalesDePrueba, v As New Ventana
                 Dim pregunta As Octopus.frmOlympusRS27_28 = Nothing
@@ -23,7 +23,7 @@ Public Class OlympusTests
                 End Try
                 ajustes.Reload()
                 Assert.Equal({True, True}, {ajustes("olympusRS28"), ajustes("dontShowAgainOlympus")})
-                Dim olympus = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Single(Function(d) d.FormatString = "vid_07b4&pid_0218")
+                Dim olympus = CType(Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.Single(Function(d) d.FormatString = "vid_07b4&pid_0218")
                 Assert.Equal("Olympus RS28 USB", olympus.NombreDispositivo)
                 pedales.Enviar(1, "00 00 00 01 00")
                 Assert.True(Esperar(Function() olympus.KeyDown(0)))

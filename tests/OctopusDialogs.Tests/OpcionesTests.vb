@@ -5,7 +5,7 @@ Public Class OpcionesTests
 
     <Fact>
     Public Sub GeneralGuardaElInicioConLaSesionYLosIconos()
-        Dim ajustes = Ventana.Ajustes(), entrada = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "autostart", "Octopus USB Controller.desktop")
+        Dim ajustes = Interior.Ajustes(), entrada = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "autostart", "Octopus USB Controller.desktop")
         ajustes("IniciarConWindows") = False
         Using v As New Ventana
             Dim titulo As String = Nothing
@@ -38,15 +38,15 @@ Public Class AutoaprendizajeTests
                        Sub(f)
                            Ventana.Poner(f, "TabControl1", 1)
                            Ventana.Pulsar(f, "Start Configuration...")
-                           Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any(Function(p) CBool(Ventana.Miembro(p, "todoOK"))))
+                           Esperar(Function() Application.OpenForms.OfType(Of USBDeviceInfo.frmPressButton).Any(Function(p) CBool(Miembro(p, "todoOK"))))
                            pedales.Enviar(1, "00 00", "00 04", "00 00", "00 08", "00 00")
-                           Esperar(Function() CInt(Ventana.Miembro(f, "numeroTecla")) = 2)
+                           Esperar(Function() CInt(Miembro(f, "numeroTecla")) = 2)
                            Ventana.Pulsar(f, "Finish Configuration...")
                        End Sub))
                 Assert.Equal({"1234", "5678", "Generic Device (vid_1234&pid_5678)", "2", "1,1", "4,8", ""}, File.ReadAllLines(fichero))
                 Dim generico As ControlPedales.CDispositivoHID = Nothing
                 Assert.True(Esperar(Function()
-                                                generico = CType(Ventana.Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.FirstOrDefault(Function(d) d.FormatString = "vid_1234&pid_5678")
+                                                generico = CType(Miembro(v.Principal, "m_DispositivosConectados"), ControlPedales.CDispositivosConectados).ListaDispositivos.FirstOrDefault(Function(d) d.FormatString = "vid_1234&pid_5678")
                                                 Return generico IsNot Nothing
                                             End Function))
                 pedales.Enviar(1, "00 08")

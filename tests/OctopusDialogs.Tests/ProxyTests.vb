@@ -18,7 +18,7 @@ Public Class ProxyTests
                    End Sub))
             Assert.Equal("Proxy settings", titulo)
         End Using
-        Dim ajustes = Ventana.Ajustes()
+        Dim ajustes = Interior.Ajustes()
         ajustes.Reload()
         Assert.Equal({1, "http://127.0.0.1:3128/", "3128", "ana", "secreto", False, False},
                      {ajustes("ProxyOption"), ajustes("ProxyHost").ToString(), ajustes("ProxyPort"), ajustes("ProxyUser"), ajustes("ProxyPassword"), ajustes("ProxyDefaultAuthentification"), ajustes("CheckedProxyUsuarioWindows")})
@@ -30,7 +30,7 @@ Public Class ProxyTests
     End Sub
 
     Private Shared Function Guardado() As Object()
-        Dim ajustes = Ventana.Ajustes()
+        Dim ajustes = Interior.Ajustes()
         Return {ajustes("ProxyOption"), ajustes("ProxyHost"), ajustes("ProxyPort")}
     End Function
 

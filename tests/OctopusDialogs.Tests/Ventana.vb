@@ -23,19 +23,6 @@ Friend Class Ventana
         Application.DoEvents()
     End Sub
 
-    ''' <summary>A Friend member (menu item, control, field) of a form.</summary>
-    Public Shared Function Miembro(ByVal objeto As Object, ByVal nombre As String) As Object
-        Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
-        If p IsNot Nothing Then Return p.GetValue(objeto)
-        Return objeto.GetType().GetField(nombre, B).GetValue(objeto)
-    End Function
-
-    ''' <summary>The program's settings (My.Settings of Octopus.exe).</summary>
-    Public Shared Function Ajustes() As ApplicationSettingsBase
-        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), ApplicationSettingsBase)
-    End Function
-
     ''' <summary>
     ''' Clicks the menu item; each window it opens (newest first) is handed to the next step, which
     ''' answers it. Windows still open when the steps are done (or the click has returned and none is

@@ -182,7 +182,7 @@ Public Class DragonTests
     <Fact>
     Public Sub SpellingBoxTimerRunsWhileInactiveAndSendsNoKeyWithoutTheSpellingWindow()
         Using ventana As New Entorno, destino As New Destino
-            Entorno.Ajustes()("SeleccionarPrimeraSugerencia") = True
+            Ajustes()("SeleccionarPrimeraSugerencia") = True
             Dim deletreo As System.Windows.Forms.Timer = ventana.Temporizador("tmrCuadroDeletreo")
             ventana.Activacion(True)
             Assert.False(deletreo.Enabled)

@@ -27,15 +27,7 @@ Friend NotInheritable Class Entorno
 
     ''' <summary>A private or Friend member (control, timer, field) of the main window.</summary>
     Public Function Miembro(ByVal nombre As String) As Object
-        Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p As PropertyInfo = GetType(Octopus.Octopus).GetProperty(nombre, B)
-        If p IsNot Nothing Then Return p.GetValue(Principal)
-        Return GetType(Octopus.Octopus).GetField(nombre, B).GetValue(Principal)
-    End Function
-
-    ''' <summary>The program's settings (My.Settings), from their defaults in each test.</summary>
-    Public Shared Function Ajustes() As Configuration.ApplicationSettingsBase
-        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        Return Interior.Miembro(Principal, nombre)
     End Function
 
     Public Function Texto(ByVal etiqueta As String) As String

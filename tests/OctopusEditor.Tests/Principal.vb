@@ -70,20 +70,10 @@ Friend Class Principal
         Return CStr(Grid.Rows(fila).Cells(1).Value)
     End Function
 
-    ''' <summary>My.Settings of Octopus.exe.</summary>
-    Public Shared Function Ajustes() As Global.System.Configuration.ApplicationSettingsBase
-        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Global.System.Configuration.ApplicationSettingsBase)
-    End Function
-
     ''' <summary>The stored entry of that row of a device, read back from the saved settings.</summary>
     Public Shared Function Guardada(ByVal fila As Integer, Optional ByVal id As String = ID_PEDAL) As ConfiguracionTecla
         Ajustes().Reload()
         Return CType(Ajustes()("ConfiguracionesDispositivos"), List(Of Octopus.CListaConfiguracionTeclas)).First(Function(l) l.Id = id).Lista(fila)
-    End Function
-
-    Public Shared Function Miembro(ByVal objeto As Object, ByVal nombre As String) As Object
-        Dim p As PropertyInfo = objeto.GetType().GetProperty(nombre, B)
-        Return If(p IsNot Nothing, p.GetValue(objeto), objeto.GetType().GetField(nombre, B).GetValue(objeto))
     End Function
 
     Public Shared Function Ctl(Of T)(ByVal objeto As Object, ByVal nombre As String) As T

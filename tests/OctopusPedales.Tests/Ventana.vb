@@ -84,8 +84,7 @@ Friend Class Ventana
     End Sub
 
     Public Function Miembro(ByVal nombre As String) As Object
-        Dim p As PropertyInfo = GetType(Octopus.Octopus).GetProperty(nombre, B)
-        Return If(p IsNot Nothing, p.GetValue(Principal), GetType(Octopus.Octopus).GetField(nombre, B).GetValue(Principal))
+        Return Interior.Miembro(Principal, nombre)
     End Function
 
     Public Sub Llamar(ByVal nombre As String, ParamArray ByVal args() As Object)
@@ -95,11 +94,6 @@ Friend Class Ventana
     Public Sub Menu(ByVal nombre As String)
         CType(Miembro(nombre), ToolStripItem).PerformClick()
     End Sub
-
-    ''' <summary>My.Settings of Octopus.exe.</summary>
-    Public Shared Function Ajustes() As Configuration.ApplicationSettingsBase
-        Return CType(GetType(Octopus.Octopus).Assembly.GetType("Octopus.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
-    End Function
 
     ''' <summary>The saved entry of that row of a device.</summary>
     Public Shared Function Guardada(ByVal fila As Integer, Optional ByVal id As String = ID_PEDAL) As ConfiguracionTecla

@@ -1,7 +1,10 @@
 Imports System.Text.RegularExpressions
 Imports System.Threading
 
-''' <summary>Drives another program's windows on the X display with xdotool and xwininfo.</summary>
+''' <summary>
+''' Drives another program's windows on the X display with xdotool and xwininfo. Octopus.Tests uses
+''' this file too.
+''' </summary>
 Friend Module Ventanas
 
     Friend Function X(ByVal programa As String, ByVal argumentos As String) As String

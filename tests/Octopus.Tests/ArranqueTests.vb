@@ -68,7 +68,7 @@ Public Class ArranqueTests
             Dim pedido As String = Path.Combine(maquina.Casa, "xdg-open.txt")
             Directory.CreateDirectory(carpeta)
             File.WriteAllText(Path.Combine(carpeta, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & pedido & "'" & vbLf)
-            Programa.X("chmod", "+x " & Path.Combine(carpeta, "xdg-open"))
+            X("chmod", "+x " & Path.Combine(carpeta, "xdg-open"))
             Assert.True(Programa.Termina(maquina.Iniciar("/log", carpeta)))
             Dim limite As Date = Now.AddSeconds(15)
             While Not File.Exists(pedido) AndAlso Now < limite

@@ -55,15 +55,6 @@ Friend NotInheritable Class Programa
         Return p.WaitForExit(segundos * 1000)
     End Function
 
-    Public Shared Function X(ByVal programa As String, ByVal argumentos As String) As String
-        Dim info As New ProcessStartInfo(programa, argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
-        Using p As Process = Process.Start(info)
-            Dim salida As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return salida
-        End Using
-    End Function
-
     ''' <summary>The ids of the windows of that exact name (a button's name is its text).</summary>
     Public Shared Function Ventanas(ByVal nombre As String) As List(Of String)
         Dim ids As String = X("xdotool", "search --name ""^" & Regex.Escape(nombre) & "$""")

@@ -11,9 +11,9 @@
  * "<list file>.<n>"; a relative report file is taken from the list file's folder.
  * Input reports: the lines appended to a device's report file after it was opened, one report a
  * line, hex bytes with the report ID first ("00 00 00 04 00"); a short line is padded with zeros.
- * Adding a line to the list plugs a device in, removing it unplugs it: a window registered with
- * RegisterDeviceNotification then gets WM_DEVICECHANGE (posted the way Mono's X11 driver posts
- * messages, through libX11).
+ * Adding a line to the list plugs a device in, removing it unplugs it, and writing the list again
+ * may have done either: a window registered with RegisterDeviceNotification then gets
+ * WM_DEVICECHANGE (posted the way Mono's X11 driver posts messages, through libX11).
  * Strings arrive as Mono passes CharSet.Auto on Linux: one byte a character.
  */
 #include <dlfcn.h>
@@ -45,7 +45,7 @@ static const GUID GUID_HID = {0x4D1E55B2, 0xF16F, 0x11CF, {0x88, 0xCB, 0x00, 0x1
 
 typedef struct { char path[256]; int len; char feed[768]; } Device;
 typedef struct { int used, n; Device dev[MAXDEV]; } DevSet;
-typedef struct { int used, pending, blen; Device dev; long off; unsigned char *buf; intptr_t ev; } File;
+typedef struct { int used, pending, blen; Device dev; long off; unsigned char *buf; intptr_t ev, h; } File;
 typedef struct { intptr_t hwnd, id; } Reg;
 
 static pthread_mutex_t mu = PTHREAD_MUTEX_INITIALIZER;
@@ -119,10 +119,14 @@ static int next_report(File *f, unsigned char *out)
     return k > 0;
 }
 
+/* A handle value is never given out twice, so closing a handle again (a reader thread of the pedal
+   libraries closes its handle when it ends) cannot close another device's handle. */
 static File *file_of(intptr_t h)
 {
-    intptr_t i = h - FILES;
-    return i >= 0 && i < 64 && files[i].used ? &files[i] : NULL;
+    int i;
+    for (i = 0; i < 64 && !(files[i].used && files[i].h == h); i++)
+        ;
+    return i < 64 ? &files[i] : NULL;
 }
 
 static DevSet *set_of(int h)
@@ -252,7 +256,7 @@ intptr_t CreateFile(const char *name, uint32_t access, int share, void *security
         files[j].used = 1;
         files[j].dev = l[i];
         files[j].off = stat(l[i].feed, &st) == 0 ? (long)st.st_size : 0;
-        h = FILES + j;
+        h = files[j].h = FILES + (counter++ & 0xFFFFFF);
     }
     pthread_mutex_unlock(&mu);
     free(l);
@@ -381,24 +385,47 @@ static void post(void *dpy, intptr_t hwnd, long msg, long wparam)
     flush(dpy);
 }
 
+/* A device is the same one while its path and report file stay. */
+static int same(const Device *a, const Device *b)
+{
+    return strcasecmp(a->path, b->path) == 0 && strcmp(a->feed, b->feed) == 0;
+}
+
+/* The list file's name, inode, size and time of change: a list written between two looks that
+   ends as it was (a device plugged in and out again) still counts as a change. */
+static void stamp(char *out)
+{
+    const char *list = getenv("OCTOPUS_HID_DEVICES");
+    struct stat st;
+    if (list && stat(list, &st) == 0)
+        snprintf(out, 1200, "%s %lu %ld %ld.%ld", list, (unsigned long)st.st_ino, (long)st.st_size, (long)st.st_mtim.tv_sec, st.st_mtim.tv_nsec);
+    else
+        strcpy(out, "-");
+}
+
 static void *watch(void *arg)
 {
     Device *prev = arg, *cur = calloc(MAXDEV, sizeof *cur), *tmp;
-    int np = watching - 1, nc, i, j, added, removed, n;
+    int np = watching - 1, nc, i, j, added, removed, touched, n;
+    char was[1200], now[1200];
     Reg copy[32];
     void *x11 = dlopen("libX11.so.6", RTLD_NOW);
     void *(*openDisplay)(const char *) = x11 ? (void *(*)(const char *))dlsym(x11, "XOpenDisplay") : NULL;
     void *dpy = openDisplay ? openDisplay(NULL) : NULL;
+    stamp(was);
     for (;;) {
         usleep(200000);
+        stamp(now);
+        touched = strcmp(now, was) != 0;
+        strcpy(was, now);
         nc = read_list(cur);
         for (added = 0, i = 0; i < nc; i++) {
-            for (j = 0; j < np && strcasecmp(cur[i].path, prev[j].path) != 0; j++)
+            for (j = 0; j < np && !same(&cur[i], &prev[j]); j++)
                 ;
             added |= j == np;
         }
         for (removed = 0, j = 0; j < np; j++) {
-            for (i = 0; i < nc && strcasecmp(cur[i].path, prev[j].path) != 0; i++)
+            for (i = 0; i < nc && !same(&cur[i], &prev[j]); i++)
                 ;
             removed |= i == nc;
         }
@@ -407,9 +434,9 @@ static void *watch(void *arg)
         memcpy(copy, regs, sizeof copy);
         pthread_mutex_unlock(&mu);
         for (i = 0; dpy && i < n; i++) {
-            if (added)
+            if (added || (touched && !removed))
                 post(dpy, copy[i].hwnd, 0x219, 0x8000);  /* WM_DEVICECHANGE, DBT_DEVICEARRIVAL */
-            if (removed)
+            if (removed || (touched && !added))
                 post(dpy, copy[i].hwnd, 0x219, 0x8004); /* DBT_DEVICEREMOVECOMPLETE */
         }
         tmp = prev;

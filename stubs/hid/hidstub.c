@@ -385,14 +385,9 @@ static void post(void *dpy, intptr_t hwnd, long msg, long wparam)
     flush(dpy);
 }
 
-/* A device is the same one while its path and report file stay. */
-static int same(const Device *a, const Device *b)
-{
-    return strcasecmp(a->path, b->path) == 0 && strcmp(a->feed, b->feed) == 0;
-}
-
 /* The list file's name, inode, size and time of change: a list written between two looks that
-   ends as it was (a device plugged in and out again) still counts as a change. */
+   names the same paths (a device plugged in and out again, or another list file) still counts as
+   a change. */
 static void stamp(char *out)
 {
     const char *list = getenv("OCTOPUS_HID_DEVICES");
@@ -420,12 +415,12 @@ static void *watch(void *arg)
         strcpy(was, now);
         nc = read_list(cur);
         for (added = 0, i = 0; i < nc; i++) {
-            for (j = 0; j < np && !same(&cur[i], &prev[j]); j++)
+            for (j = 0; j < np && strcasecmp(cur[i].path, prev[j].path) != 0; j++)
                 ;
             added |= j == np;
         }
         for (removed = 0, j = 0; j < np; j++) {
-            for (i = 0; i < nc && !same(&cur[i], &prev[j]); i++)
+            for (i = 0; i < nc && strcasecmp(cur[i].path, prev[j].path) != 0; i++)
                 ;
             removed |= i == nc;
         }

@@ -10,8 +10,10 @@ export MONO_IOMAP=all HOME="$(mktemp -d)"
 export XDG_CONFIG_HOME="$HOME/.config" MONO_REGISTRY_PATH="$HOME/registry"
 cd build
 rc=0; rm -f ../test-results-*.xml
+# -noreset: an X server that resets when its last client leaves refuses connections for a moment,
+# and Mono's start-up can meet that moment; the screen is xvfb-run's default.
 for t in *.Tests.dll; do
-  timeout -k 10 900 xvfb-run -a mono xunit.console.exe "$t" -noshadow -xml "../test-results-${t%.dll}.xml" || rc=1
+  timeout -k 10 900 xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" mono xunit.console.exe "$t" -noshadow -xml "../test-results-${t%.dll}.xml" || rc=1
 done
 cd ..
 python3 - <<'PY'

@@ -52,6 +52,9 @@ namespace LogFile
         /// This flag is not read or written by any member of this class.
         /// </summary>
         static bool mostrandoErrorDragon = false;
+        //* Evita registrar de nuevo un error mientras este hilo está registrando otro
+        [ThreadStatic]
+        static bool registrandoError = false;
 
         #endregion
 
@@ -220,7 +223,12 @@ namespace LogFile
             }
             catch (Exception ex)
             {
-                addError("Exception. CLogFile.vb - Sub addEvent", ex);
+                if (!registrandoError)
+                {
+                    registrandoError = true;
+                    addError("Exception. CLogFile.vb - Sub addEvent", ex);
+                    registrandoError = false;
+                }
             }
         }
 
@@ -357,7 +365,12 @@ namespace LogFile
             }
             catch (Exception ex)
             {
-                addError("Exception. CLogFile.vb - Sub addEvent", ex);
+                if (!registrandoError)
+                {
+                    registrandoError = true;
+                    addError("Exception. CLogFile.vb - Sub addEvent", ex);
+                    registrandoError = false;
+                }
             }
         }
 
@@ -496,7 +509,12 @@ namespace LogFile
                 {
                     // A failure during rotation is logged as an error entry, and the finally block
                     // still releases the stream.
-                    addError(e);
+                    if (!registrandoError)
+                    {
+                        registrandoError = true;
+                        addError(e);
+                        registrandoError = false;
+                    }
                 }
                 finally
                 {

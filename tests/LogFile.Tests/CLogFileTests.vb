@@ -29,4 +29,19 @@ Public Class CLogFileTests
         Assert.True(New FileInfo(CLogFile.fileName).Length < 2097152)
     End Sub
 
+    <Fact>
+    Public Sub AFolderThatCannotBeCreatedIsSkippedAndLoggingGoesOnOnceItCan()
+        If Directory.Exists(Carpeta) Then Directory.Delete(Carpeta, True)
+        File.WriteAllText(Carpeta, "a file where the folder should be")
+        Try
+            CLogFile.addDebug("no-folder")
+            CLogFile.addWarn("no-folder", "detail")
+            CLogFile.addError("no-folder", New InvalidOperationException("detail"))
+        Finally
+            File.Delete(Carpeta)
+        End Try
+        CLogFile.addError("folder-again", New InvalidOperationException("detail"))
+        Assert.Contains("folder-again", File.ReadAllText(CLogFile.fileName))
+    End Sub
+
 End Class

@@ -12,16 +12,16 @@ Imports Localization
         MyBase.ConfTeclaPersonalizada = Nothing
     End Sub
 
-    Public Sub New(ByVal tipo As Modo, ByVal a As ConfiguracionDragonHotKey, ByVal b As ConfiguracionComandos, ByVal c As ConfiguracionTeclaSimple, ByVal d As ConfiguracionTranscripcion)
+    Public Sub New(ByVal tipo As Modo, ByVal dragonHotKey As ConfiguracionDragonHotKey, ByVal comandos As ConfiguracionComandos, ByVal teclaSimple As ConfiguracionTeclaSimple, ByVal transcripcion As ConfiguracionTranscripcion)
         Try
             ' ConfTeclaPersonalizada is always cleared, so a custom setting never points to
             ' another custom setting.
             MyBase.ConfTeclaPersonalizada = Nothing
             MyBase.TipoIndividual = tipo
-            MyBase.ConfDragonHotKey = a
-            MyBase.ConfTeclaComandos = b
-            MyBase.ConfTeclaSimple = c
-            MyBase.ConfTranscripcion = d
+            MyBase.ConfDragonHotKey = dragonHotKey
+            MyBase.ConfTeclaComandos = comandos
+            MyBase.ConfTeclaSimple = teclaSimple
+            MyBase.ConfTranscripcion = transcripcion
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString())
         End Try

@@ -308,15 +308,15 @@ Public Class ConfiguracionTecla
         Try
             Dim confPers As New ConfiguracionPersonalizada()
             Dim dragonHK As ConfiguracionDragonHotKey = ValorPorDefectoDragonHotKeys(numero)
-            Dim transcripcion As ConfiguracionComandos = ValorPorDefectoComandos(numero)
+            Dim comandos As ConfiguracionComandos = ValorPorDefectoComandos(numero)
             Dim teclaSimple As ConfiguracionTeclaSimple = ValorPorDefectoTeclaSimple(numero)
-            Dim correccionRapida As ConfiguracionTranscripcion = ValorPorDefectoTranscripcion(numero)
+            Dim transcripcion As ConfiguracionTranscripcion = ValorPorDefectoTranscripcion(numero)
             Dim ModoBase As Modo = Modo.DragonHotKey
             ' Replaces the preset from above with the ModoFuncionesDragonHotKeys member whose
             ' underlying value equals numero. For example, numero 2 gives the member with value 2,
             ' whatever its name.
             dragonHK = New ConfiguracionDragonHotKey(CType(numero, ModoFuncionesDragonHotKeys))
-            confPers = New ConfiguracionPersonalizada(ModoBase, dragonHK, transcripcion, teclaSimple, correccionRapida)
+            confPers = New ConfiguracionPersonalizada(ModoBase, dragonHK, comandos, teclaSimple, transcripcion)
             Return confPers
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
@@ -330,16 +330,16 @@ Public Class ConfiguracionTecla
     ''' </summary>
     Private Function ValorPorDefectoComandos(ByVal numero As Integer) As ConfiguracionComandos
         Try
-            Dim transcripcion As New ConfiguracionComandos
+            Dim comandos As New ConfiguracionComandos
             Select Case numero
                 Case 0
-                    transcripcion = New ConfiguracionComandos(ComandoDragon.CorregirEso)
+                    comandos = New ConfiguracionComandos(ComandoDragon.CorregirEso)
                 Case 1
-                    transcripcion = New ConfiguracionComandos(ComandoDragon.ReproducirEso)
+                    comandos = New ConfiguracionComandos(ComandoDragon.ReproducirEso)
                 Case 2
-                    transcripcion = New ConfiguracionComandos(ComandoDragon.EsoSubrayado)
+                    comandos = New ConfiguracionComandos(ComandoDragon.EsoSubrayado)
             End Select
-            Return transcripcion
+            Return comandos
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Nothing

@@ -197,7 +197,7 @@ Public Class TeclasDragon
     ''' </summary>
     Private Function ConvertirKey(ByVal keystring As String) As Keys
         Try
-            Dim scanCode As Integer = 0
+            Dim modificadores As Integer = 0
             Dim vkCode As Keys = Keys.None
             Dim palabras As String() = keystring.Split(",")
             ' Split always returns at least one element. An empty string therefore reaches
@@ -206,10 +206,10 @@ Public Class TeclasDragon
                 vkCode = CInt(palabras(0))
             End If
             If palabras.Length > 1 Then
-                scanCode = CInt(palabras(1))
+                modificadores = CInt(palabras(1))
             End If
             ' Only bits 1, 2 and 4 of the second field are tested; any other bits are ignored.
-            Dim final As Keys = (scanCode << 16)
+            Dim final As Keys = (modificadores << 16)
             If (final And Keys.Alt) = Keys.Alt Then vkCode = vkCode Or Keys.Control
             If (final And Keys.Control) = Keys.Control Then vkCode = vkCode Or Keys.Alt
             If (final And Keys.Shift) = Keys.Shift Then vkCode = vkCode Or Keys.Shift

@@ -67,8 +67,8 @@ Public Class CDispositivosConectados
         For Each dispositivo As CDispositivoHID In m_DispositivosSoportados.Lista.Values
             AddHandler dispositivo.PUp, AddressOf PUp
             AddHandler dispositivo.PDown, AddressOf PDown
-            AddHandler dispositivo.PConectado, AddressOf m_dispositivoInfinity_Conectado
-            AddHandler dispositivo.PDesconectado, AddressOf m_dispositivoInfinity_Desconectado
+            AddHandler dispositivo.PConectado, AddressOf Dispositivo_Conectado
+            AddHandler dispositivo.PDesconectado, AddressOf Dispositivo_Desconectado
         Next
     End Sub
 
@@ -97,7 +97,7 @@ Public Class CDispositivosConectados
             ' keeps its previous connection state. The list already holds only the key device at
             ' this point.
             If hDevInfo <> INVALID_HANDLE_VALUE Then
-                Dim NoMasDispositivos As Boolean = True
+                Dim HayMasDispositivos As Boolean = True
                 Dim dwMemberIndex As Integer = 0
                 Dim deviceInterfaceData As New FileIO.SP_DEVICE_INTERFACE_DATA()
                 ' cbSize must hold the managed structure size before the first enumeration call,
@@ -111,11 +111,11 @@ Public Class CDispositivosConectados
                 LogFile.CLogFile.addDebug("Startup procces 17DD")
                 ' The loop runs while SetupDiEnumDeviceInterfaces returns True. The first index
                 ' that returns False ends it.
-                Do While NoMasDispositivos
+                Do While HayMasDispositivos
                     p = Marshal.AllocHGlobal(Marshal.SizeOf(GUID_DEVINTERFACE_HID))
                     Marshal.StructureToPtr(GUID_DEVINTERFACE_HID, p, True)
-                    NoMasDispositivos = SetupDiEnumDeviceInterfaces(hDevInfo, 0, p, dwMemberIndex, deviceInterfaceData) 'Empezamos a enumerar los dispositivos del sistema
-                    If NoMasDispositivos Then
+                    HayMasDispositivos = SetupDiEnumDeviceInterfaces(hDevInfo, 0, p, dwMemberIndex, deviceInterfaceData) 'Empezamos a enumerar los dispositivos del sistema
+                    If HayMasDispositivos Then
                         'le pasamos la información obtenida anteriormente (code and GUID)
                         Dim dwBufferSize As Integer = 0
                         ' This call only asks for the required size in dwBufferSize. With no
@@ -268,7 +268,7 @@ Public Class CDispositivosConectados
         End Try
     End Sub
 
-    Private Sub m_dispositivoInfinity_Conectado(ByVal tipo As CDispositivoUSB)
+    Private Sub Dispositivo_Conectado(ByVal tipo As CDispositivoUSB)
         Try
             RaiseEvent PedalConectado(tipo)
         Catch ex As Exception
@@ -279,7 +279,7 @@ Public Class CDispositivosConectados
     ''' <summary>
     ''' The TipoUSB argument is dropped; only the device is passed on.
     ''' </summary>
-    Private Sub m_dispositivoInfinity_Desconectado(ByVal sender As CDispositivoUSB, ByVal tipo As TipoUSB)
+    Private Sub Dispositivo_Desconectado(ByVal sender As CDispositivoUSB, ByVal tipo As TipoUSB)
         Try
             RaiseEvent PedalNoConectado(sender)
         Catch ex As Exception

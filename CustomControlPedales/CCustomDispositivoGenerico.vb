@@ -39,7 +39,7 @@ Public Class CCustomDispositivoGenerico
             Dim temporal As String
 
             Dim byteActual As Integer
-            Dim bizpedales As Integer
+            Dim bitPedal As Integer
             'recorremos cada pedal y vemos si esta pulsado
             temporal = 0
 
@@ -52,11 +52,11 @@ Public Class CCustomDispositivoGenerico
                 byteActual = bufferRecibido(m_poscionByte.Item(conta))
 
                 'comprobar si el bit que hay que bajar esta o no pulsado
-                bizpedales = BTF(byteActual, m_posicionBIT.Item(conta), 7)
+                bitPedal = BTF(byteActual, m_posicionBIT.Item(conta), 7)
 
 
                 ' Pedal i adds 2^i, so with pedals 0 and 2 pressed the result is 1 + 4 = 5.
-                If bizpedales = 1 Then
+                If bitPedal = 1 Then
                     temporal += Math.Pow(2, conta)
                 End If
 

@@ -23,7 +23,7 @@ Public MustInherit Class CCustomDispositivoHID
     Public Event PDown(tipo As TipoUSB, pedalActual As Integer, pedalesPulsados As Integer)
     Public Event PUp(tipo As TipoUSB, pedalActual As Integer, pedalesPulsados As Integer)
     Public Event PPress(tipo As CCustomDispositivoHID, b As Byte())
-    Public Event PuesVa(tipo As CCustomDispositivoHID, b As Byte())
+    Public Event InformeRecibido(tipo As CCustomDispositivoHID, b As Byte())
     Public Event PConectado(tipo As TipoUSB)
     Public Event PDesconectado(sender As CCustomDispositivoHID, tipo As TipoUSB)
 
@@ -122,7 +122,7 @@ Public MustInherit Class CCustomDispositivoHID
 
     ''' <summary>
     ''' Reads one input report per pass while m_Conectado is true and hands each one to lanzar.
-    ''' This runs on its own thread, so PuesVa handlers that touch Windows Forms controls must
+    ''' This runs on its own thread, so InformeRecibido handlers that touch Windows Forms controls must
     ''' marshal back to the UI thread.
     ''' </summary>
     Public Sub EjecucionHilo()
@@ -196,7 +196,7 @@ Public MustInherit Class CCustomDispositivoHID
         Try
             ' Handler exceptions are caught and logged so a failing subscriber does not stop
             ' the read loop.
-            RaiseEvent PuesVa(Me, b)
+            RaiseEvent InformeRecibido(Me, b)
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         End Try

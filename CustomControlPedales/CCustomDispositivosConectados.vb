@@ -191,9 +191,9 @@ Public Class CCustomDispositivosConectados
             Dim dispositivoGenerico As New CCustomDispositivoGenerico(vid, pid, formatString, 1, New List(Of Integer)(pUpArray), New List(Of Integer)(pDownArray))
             AddHandler dispositivoGenerico.PUp, AddressOf PUp
             AddHandler dispositivoGenerico.PDown, AddressOf PDown
-            AddHandler dispositivoGenerico.PuesVa, AddressOf PuesVa
-            AddHandler dispositivoGenerico.PConectado, AddressOf m_dispositivoInfinity_Conectado
-            AddHandler dispositivoGenerico.PDesconectado, AddressOf m_dispositivoInfinity_Desconectado
+            AddHandler dispositivoGenerico.InformeRecibido, AddressOf InformeRecibido
+            AddHandler dispositivoGenerico.PConectado, AddressOf Dispositivo_Conectado
+            AddHandler dispositivoGenerico.PDesconectado, AddressOf Dispositivo_Desconectado
             dispositivoGenerico.DevicePath = DataDetail.DevicePath
             ' Keyed by device path, so a path seen again replaces the earlier object instead of
             ' adding a duplicate.
@@ -256,9 +256,9 @@ Public Class CCustomDispositivosConectados
     End Sub
 
     ''' <summary>
-    ''' The device's PuesVa event is surfaced as PedalPress.
+    ''' The device's InformeRecibido event is surfaced as PedalPress.
     ''' </summary>
-    Private Sub PuesVa(ByVal dispositivo As CCustomDispositivoHID, ByVal b As Byte())
+    Private Sub InformeRecibido(ByVal dispositivo As CCustomDispositivoHID, ByVal b As Byte())
         Try
 
             RaiseEvent PedalPress(dispositivo, b)
@@ -278,7 +278,7 @@ Public Class CCustomDispositivosConectados
         End Try
     End Sub
 
-    Private Sub m_dispositivoInfinity_Conectado(ByVal tipo As TipoUSB)
+    Private Sub Dispositivo_Conectado(ByVal tipo As TipoUSB)
         Try
 
             RaiseEvent PedalConectado(tipo)
@@ -288,7 +288,7 @@ Public Class CCustomDispositivosConectados
         End Try
     End Sub
 
-    Private Sub m_dispositivoInfinity_Desconectado(ByVal sender As CCustomDispositivoHID, ByVal tipo As TipoUSB)
+    Private Sub Dispositivo_Desconectado(ByVal sender As CCustomDispositivoHID, ByVal tipo As TipoUSB)
         Try
 
             RaiseEvent PedalNoConectado(tipo)

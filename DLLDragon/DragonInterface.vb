@@ -147,9 +147,9 @@ Public Class DragonInterface
     ''' </summary>
     Public Sub TerminarProcesoComandos()
         Try
-            Dim utima As Process() = System.Diagnostics.Process.GetProcessesByName("vcmd")
+            Dim procesos As Process() = System.Diagnostics.Process.GetProcessesByName("vcmd")
 
-            For Each proc As Process In utima
+            For Each proc As Process In procesos
                 proc.Kill()
             Next proc
         Catch ex As Exception
@@ -216,7 +216,7 @@ Public Class DragonInterface
     Public Sub EliminarIconosAreaNotificacion()
         Try
             Dim hWndTray As Integer
-            Dim hwndEsquinaIconosDragon As Integer
+            Dim hWndAreaNotificacion As Integer
             Dim hWndEsquina As Integer
             Dim hWndTrayIco As Integer
             Dim R1 As RECT
@@ -224,8 +224,8 @@ Public Class DragonInterface
             Dim j As Long
 
             hWndTray = FindWindowEx(0, 0, "Shell_TrayWnd", "")
-            hwndEsquinaIconosDragon = FindWindowEx(hWndTray, 0, "TrayNotifyWnd", "")
-            hWndEsquina = FindWindowEx(hwndEsquinaIconosDragon, 0, "SysPager", "")
+            hWndAreaNotificacion = FindWindowEx(hWndTray, 0, "TrayNotifyWnd", "")
+            hWndEsquina = FindWindowEx(hWndAreaNotificacion, 0, "SysPager", "")
             hWndTrayIco = FindWindowEx(hWndEsquina, 0, "ToolbarWindow32", "Notification Area")
             GetClientRect(hWndTrayIco, R1)
 
@@ -1065,10 +1065,10 @@ Public Class DragonInterface
         End Try
     End Sub
 
-    Public Shared Sub cargandoUsuario(ByVal b As Boolean)
+    Public Shared Sub cargandoUsuario(ByVal cargando As Boolean)
 
         Try
-            RaiseEvent CerradoCuadroUsuarioExito(b)
+            RaiseEvent CerradoCuadroUsuarioExito(cargando)
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         End Try

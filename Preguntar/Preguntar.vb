@@ -243,10 +243,10 @@ Public Class Preguntar
     End Sub
 
     ''' <summary>
-    ''' pa is the source folder, and the default "." means the current directory. File.Copy does not
+    ''' carpetaOrigen is the source folder, and the default "." means the current directory. File.Copy does not
     ''' overwrite, so an existing r.dat throws and r.png is not copied.
     ''' </summary>
-    Public Shared Sub copiarFicheroVar(Optional pa As String = ".")
+    Public Shared Sub copiarFicheroVar(Optional carpetaOrigen As String = ".")
         Dim carpeta, destino As String
         Try
             carpeta = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & System.IO.Path.DirectorySeparatorChar & My.Application.Info.CompanyName & System.IO.Path.DirectorySeparatorChar & "Octopus USB Controller"
@@ -254,12 +254,12 @@ Public Class Preguntar
                 System.IO.Directory.CreateDirectory(carpeta)
             End If
             destino = System.IO.Path.Combine(carpeta, "r.dat")
-            If System.IO.File.Exists(pa & System.IO.Path.DirectorySeparatorChar & "r.dat") Then
-                System.IO.File.Copy(pa & System.IO.Path.DirectorySeparatorChar & "r.dat", destino)
+            If System.IO.File.Exists(carpetaOrigen & System.IO.Path.DirectorySeparatorChar & "r.dat") Then
+                System.IO.File.Copy(carpetaOrigen & System.IO.Path.DirectorySeparatorChar & "r.dat", destino)
             End If
             destino = System.IO.Path.Combine(carpeta, "r.png")
-            If System.IO.File.Exists(pa & System.IO.Path.DirectorySeparatorChar & "r.png") Then
-                System.IO.File.Copy(pa & System.IO.Path.DirectorySeparatorChar & "r.png", destino)
+            If System.IO.File.Exists(carpetaOrigen & System.IO.Path.DirectorySeparatorChar & "r.png") Then
+                System.IO.File.Copy(carpetaOrigen & System.IO.Path.DirectorySeparatorChar & "r.png", destino)
             End If
         Catch ex As Exception
             Console.WriteLine("Método abrirRedes" & ex.ToString())

@@ -25,7 +25,7 @@ Public Class frmDeviceInfo
     Private m_Text As SetTextCallback = AddressOf SetText
     Private senalAntigua As Byte() = Nothing
     Private m_NumBytes As Integer = 0
-    Private fallo As Boolean = False
+    Private esperaTerminada As Boolean = False
     Private todoOK As Boolean = False
     Private hiloMensajeError As New System.Threading.Thread(AddressOf hiloMensajeErrorRunning)
     Private hiloConfiguracion As New System.Threading.Thread(AddressOf hiloConfiguracionRunning)
@@ -41,7 +41,7 @@ Public Class frmDeviceInfo
             m_RegisterUSBDevice.RegisterUSBNotificacion()
             m_DispositivosConectados.EncontrarDispositivo("es-ES")
             todoOK = True
-            fallo = True
+            esperaTerminada = True
 
             Exit Sub
         Catch ex As Exception
@@ -53,7 +53,7 @@ Public Class frmDeviceInfo
         Try
             System.Threading.Thread.Sleep(10000)
             If Not todoOK Then
-                fallo = True
+                esperaTerminada = True
             End If
 
             Exit Sub
@@ -75,10 +75,10 @@ Public Class frmDeviceInfo
             hiloConfig.IsBackground = True
             hiloConfig.Name = "hiloConfiguracion"
             hiloConfig.Start()
-            ' Blocks the UI thread until one of the worker threads sets fallo. The setup thread
+            ' Blocks the UI thread until one of the worker threads sets esperaTerminada. The setup thread
             ' sets it on success. The timer sets it after 10 seconds if setup has not succeeded,
             ' including when setup throws.
-            While Not fallo
+            While Not esperaTerminada
             End While
             If Not todoOK Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.UsbQuePeta, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)

@@ -22,7 +22,7 @@ Public Class frmPressButton
     Dim senalAntigua() As Byte = Nothing
     Dim m_NumBytes As Integer = 0
 
-    Dim fallo As Boolean = False
+    Dim esperaTerminada As Boolean = False
     Dim todoOK As Boolean = False
     Dim hiloMensajeError As Threading.Thread = New Threading.Thread(AddressOf hiloMensajeErrorRunning)
     Dim hiloConfiguracion As Threading.Thread = New Threading.Thread(AddressOf hiloConfiguracionRunning)
@@ -37,7 +37,7 @@ Public Class frmPressButton
             'Enumerar USB
             m_DispositivosConectados.EncontrarDispositivo("es-ES")
             todoOK = True
-            fallo = True
+            esperaTerminada = True
         Catch ex As Exception
             LogFile.CLogFile.addError("Hilo hiloConfiguracionRunning", ex.ToString)
         End Try
@@ -48,7 +48,7 @@ Public Class frmPressButton
         Try
             System.Threading.Thread.Sleep(10000)
             If todoOK = False Then
-                fallo = True
+                esperaTerminada = True
             End If
         Catch ex As Exception
             LogFile.CLogFile.addError("Hilo temporizador", ex.ToString)
@@ -85,12 +85,12 @@ Public Class frmPressButton
             h1.Start()
 
             'Esperar a que salga algún mensaje o error
-            While Not fallo
+            While Not esperaTerminada
                 '1) error 
                 '2) todoOK
             End While
 
-            ' Reached only after fallo turns True, either from a finished setup or from the ten
+            ' Reached only after esperaTerminada turns True, either from a finished setup or from the ten
             ' second timer.
             If Not todoOK Then
                 System.Windows.Forms.MessageBox.Show(My.Resources.UsbQuePeta, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)

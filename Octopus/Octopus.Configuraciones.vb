@@ -37,11 +37,11 @@ Partial Public Class Octopus
 
             'Si es jalvaRio y es indice de alguna de las teclas lógicas de windows (control, shift, alt ...) 
             'sin especificar la tecla le mostramos un frame para que meta cuál es la tecla que desea
-            Dim vueltaIf As Boolean = False
+            Dim teclaPedidaEnDialogo As Boolean = False
             If Not bKey AndAlso dispconec.TipoUSBHid = TipoUSB.JalvaRio Then
                 ' Marks that the key was taken from the prompt above, so cancelling the editor
                 ' below resets it to Keys.None instead of leaving a key with no function.
-                vueltaIf = True
+                teclaPedidaEnDialogo = True
 
                 Dim listaTeclasExcep As New List(Of Keys)
                 listaTeclasExcep.Add(Keys.Control)
@@ -108,7 +108,7 @@ Partial Public Class Octopus
                 Me.CargarBarraPedal()
             Else
                 'Pulsar tecla
-                If vueltaIf Then
+                If teclaPedidaEnDialogo Then
                     CType(m_Configuraciones(dispconec.FormatString), List(Of ConfiguracionTeclas.ConfiguracionTecla))(index).TeclaAsociada = Keys.None
 
                 End If
@@ -169,7 +169,7 @@ Partial Public Class Octopus
 
             'Si hay dispositivos conectados y no están en la lista los añadimos con la configuración por defecto.
             For Each disp As CDispositivoHID In m_DispositivosConectados.ListaDispositivos
-                Dim aux As New List(Of ConfiguracionTeclas.ConfiguracionTecla)
+                Dim listaPorDefecto As New List(Of ConfiguracionTeclas.ConfiguracionTecla)
                 ' The Hashtable indexer returns Nothing for a missing key, so this detects devices
                 ' with no stored configuration.
                 If m_Configuraciones(disp.FormatString) Is Nothing Then
@@ -177,7 +177,7 @@ Partial Public Class Octopus
                     ' only the defaults of the last such device.
                     My.Settings.ListaConfiguracion = New List(Of ConfiguracionTeclas.ConfiguracionTecla)
 
-                    If aux.Count = 0 Then
+                    If listaPorDefecto.Count = 0 Then
                         Dim confDef As New ConfiguracionTeclas.ConfiguracionTecla
 
                         For i = 0 To disp.NumeroTeclas - 1
@@ -231,11 +231,11 @@ Partial Public Class Octopus
                                 confDef.confTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Teclado
                                 confDef.confTeclaPersonalizada.ConfTeclaSimple = New ConfiguracionTeclas.ConfiguracionTeclaSimple(Keys.None)
                             End If
-                            aux.Add(confDef)
+                            listaPorDefecto.Add(confDef)
                             My.Settings.ListaConfiguracion.Add(confDef)
                         Next
                     End If
-                    m_Configuraciones.Add(disp.FormatString, aux)
+                    m_Configuraciones.Add(disp.FormatString, listaPorDefecto)
                 End If
             Next
         Catch ex As Exception

@@ -568,9 +568,9 @@ Partial Public Class Octopus
                 Dim hilo As New Thread(AddressOf HiloLanzarEventosDesdeTecla)
                 ' A new thread does not take the UI thread's culture. It is set before Start so
                 ' the whole thread runs in the interface language.
-                Dim CultureDragon As New CultureInfo(My.Settings.LenguaInterfaz)
-                hilo.CurrentCulture = CultureDragon
-                hilo.CurrentUICulture = CultureDragon
+                Dim culturaInterfaz As New CultureInfo(My.Settings.LenguaInterfaz)
+                hilo.CurrentCulture = culturaInterfaz
+                hilo.CurrentUICulture = culturaInterfaz
                 hilo.Start()
 
             End If

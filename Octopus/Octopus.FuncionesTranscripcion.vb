@@ -8,7 +8,7 @@ Partial Public Class Octopus
         Try
             Dim gkh As InterceptKeys.globalKeyboardHook = sender
             Dim indice As Integer
-            Dim MantenerTeclas As Boolean = False
+            Dim encontrada As Boolean = False
             Try
                 ' Scans every connected device. Exit For leaves only the inner key loop, so a
                 ' match on one device still lets later devices be scanned.
@@ -26,7 +26,7 @@ Partial Public Class Octopus
                             ' with the same modifiers held.
                             If c.TeclaAsociada = e.KeyData Then
                                 indice = t
-                                MantenerTeclas = True
+                                encontrada = True
                                 Exit For
                             End If
                         Next
@@ -35,7 +35,7 @@ Partial Public Class Octopus
             Catch ex As Exception
                 LogFile.CLogFile.addError("GKH key down", ex.ToString())
             End Try
-            If MantenerTeclas Then
+            If encontrada Then
                 ' A key-up means no key is held, so the signal goes to 0 before the events run.
                 señal = 0
                 Dim hilo As New Thread(New ThreadStart(AddressOf HiloLanzarEventosDesdeTecla))

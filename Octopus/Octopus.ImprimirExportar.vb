@@ -223,7 +223,7 @@ Partial Public Class Octopus
         End Try
     End Sub
 
-    Dim a As Integer
+    Dim m_CaracteresImpresos As Integer
     Private Sub MyPrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles MyPrintDocument.PrintPage
         Try
             ' Make a Font object to use for printing
@@ -249,7 +249,7 @@ Partial Public Class Octopus
                 PrintableWidth = x
             End If
 
-            Dim Opciones As Hashtable = ControlPedales.CDispositivosSoportados.ListaTodosDispositivosSoportados
+            Dim soportados As Hashtable = ControlPedales.CDispositivosSoportados.ListaTodosDispositivosSoportados
             Dim leyenda As String = ""
             For Each item As DictionaryEntry In m_Configuraciones
                 Dim configuracion As New CListaConfiguracionTeclas
@@ -258,7 +258,7 @@ Partial Public Class Octopus
                 If configuracion.Id.Contains("0000&") Then
                     leyenda &= vbCrLf & New CDispositivoTeclas().NombreDispositivo & vbCrLf & vbCrLf
                 Else
-                    Dim temp As CDispositivoHID = Opciones(item.Key)
+                    Dim temp As CDispositivoHID = soportados(item.Key)
                     leyenda &= vbCrLf & temp.NombreDispositivo & vbCrLf & vbCrLf
                 End If
                 Dim contador As Integer = 0
@@ -268,7 +268,7 @@ Partial Public Class Octopus
                             leyenda &= "    • " & configu.TeclaAsociada.ToString & " = " & configu.ToString & vbCrLf
                         End If
                     Else
-                        Dim temp As CDispositivoHID = Opciones(item.Key)
+                        Dim temp As CDispositivoHID = soportados(item.Key)
                         If temp.NombreTeclas.Length > 0 Then
                             leyenda &= "    • " & temp.NombreTeclas(contador) & " = " & configu.ToString & vbCrLf
                         Else
@@ -299,22 +299,22 @@ Partial Public Class Octopus
 
             Dim CharsFitted As Integer = 0
             Dim LinesFilled As Integer = 0
-            e.Graphics.MeasureString(Mid(leyenda, a + 1),
+            e.Graphics.MeasureString(Mid(leyenda, m_CaracteresImpresos + 1),
                     MyFont,
                     New SizeF(PrintableWidth, PrintableHeight),
                     MyFormat, CharsFitted, LinesFilled)
-            e.Graphics.DrawString(Mid(leyenda, a + 1),
+            e.Graphics.DrawString(Mid(leyenda, m_CaracteresImpresos + 1),
                         MyFont,
                         Brushes.Black, DrawRect, MyFormat)
             ' Move the starting point of the print job
-            a = a + CharsFitted
+            m_CaracteresImpresos = m_CaracteresImpresos + CharsFitted
             ' Tell PrintPage event handler whether there are
             ' more pages to be printed
-            If a < leyenda.Length Then
+            If m_CaracteresImpresos < leyenda.Length Then
                 e.HasMorePages = True
             Else
                 e.HasMorePages = False
-                a = 0 'Reset of byte number after printing
+                m_CaracteresImpresos = 0 'Reset of byte number after printing
             End If
         Catch ex As Exception
             logfile.CLogFile.addError(ex)
@@ -450,7 +450,7 @@ Partial Public Class Octopus
         End Try
     End Sub
 
-    Dim c As Integer
+    Dim m_CaracteresImpresosActual As Integer
     Private Sub MyPrintDocumentCurrent_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles MyPrintDocumentCurrent.PrintPage
         Try
             ' Make a Font object to use for printing
@@ -476,17 +476,17 @@ Partial Public Class Octopus
                 PrintableWidth = x
             End If
 
-            Dim Opciones As Hashtable = ControlPedales.CDispositivosSoportados.ListaTodosDispositivosSoportados
+            Dim soportados As Hashtable = ControlPedales.CDispositivosSoportados.ListaTodosDispositivosSoportados
             Dim leyenda As String = ""
             For Each item As DictionaryEntry In m_Configuraciones
                 Dim configuracion As New CListaConfiguracionTeclas
                 configuracion.Id = item.Key
                 configuracion.Lista = item.Value
-                If (Not configuracion.Id.StartsWith("vid_0000") AndAlso CType(Opciones(item.Key), CDispositivoHID).NombreDispositivo = CStr(cmbDevices.SelectedItem)) Or (configuracion.Id.StartsWith("vid_0000") AndAlso New CDispositivoTeclas().NombreDispositivo = CStr(cmbDevices.SelectedItem)) Then
+                If (Not configuracion.Id.StartsWith("vid_0000") AndAlso CType(soportados(item.Key), CDispositivoHID).NombreDispositivo = CStr(cmbDevices.SelectedItem)) Or (configuracion.Id.StartsWith("vid_0000") AndAlso New CDispositivoTeclas().NombreDispositivo = CStr(cmbDevices.SelectedItem)) Then
                     If configuracion.Id.Contains("0000&") Then
                         leyenda &= vbCrLf & New CDispositivoTeclas().NombreDispositivo & vbCrLf & vbCrLf
                     Else
-                        Dim temp As CDispositivoHID = Opciones(item.Key)
+                        Dim temp As CDispositivoHID = soportados(item.Key)
                         leyenda &= vbCrLf & temp.NombreDispositivo & vbCrLf & vbCrLf
                     End If
                     Dim contador As Integer = 0
@@ -496,7 +496,7 @@ Partial Public Class Octopus
                                 leyenda &= "    • " & configu.TeclaAsociada.ToString & " = " & configu.ToString & vbCrLf & vbCrLf
                             End If
                         Else
-                            Dim temp As CDispositivoHID = Opciones(item.Key)
+                            Dim temp As CDispositivoHID = soportados(item.Key)
                             If temp.NombreTeclas.Length > 0 Then
                                 leyenda &= "    • " & temp.NombreTeclas(contador) & " = " & configu.ToString & vbCrLf & vbCrLf
                             Else
@@ -529,22 +529,22 @@ Partial Public Class Octopus
 
             Dim CharsFitted As Integer = 0
             Dim LinesFilled As Integer = 0
-            e.Graphics.MeasureString(Mid(leyenda, c + 1),
+            e.Graphics.MeasureString(Mid(leyenda, m_CaracteresImpresosActual + 1),
                     MyFont,
                     New SizeF(PrintableWidth, PrintableHeight),
                     MyFormat, CharsFitted, LinesFilled)
-            e.Graphics.DrawString(Mid(leyenda, c + 1),
+            e.Graphics.DrawString(Mid(leyenda, m_CaracteresImpresosActual + 1),
                         MyFont,
                         Brushes.Black, DrawRect, MyFormat)
             ' Move the starting point of the print job
-            c = c + CharsFitted
+            m_CaracteresImpresosActual = m_CaracteresImpresosActual + CharsFitted
             ' Tell PrintPage event handler whether there are
             ' more pages to be printed
-            If c < leyenda.Length Then
+            If m_CaracteresImpresosActual < leyenda.Length Then
                 e.HasMorePages = True
             Else
                 e.HasMorePages = False
-                c = 0 'Reset of byte number after printing
+                m_CaracteresImpresosActual = 0 'Reset of byte number after printing
             End If
         Catch ex As Exception
             logfile.CLogFile.addError(ex.ToString)

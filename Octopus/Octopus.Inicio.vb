@@ -174,10 +174,10 @@ Partial Public Class Octopus
         Try
             ' Uses a separate, temporary interface just to probe. True only when the engine is
             ' running and has at least one speaker.
-            Dim DLLDragon As New DragonInterface
+            Dim interfazDragon As New DragonInterface
 
-            If Not DLLDragon Is Nothing Then
-                Return (DLLDragon.Engine.EngineRunning AndAlso DLLDragon.Engine.Speaker.Count > 0)
+            If Not interfazDragon Is Nothing Then
+                Return (interfazDragon.Engine.EngineRunning AndAlso interfazDragon.Engine.Speaker.Count > 0)
             End If
 
             Return False
@@ -324,7 +324,7 @@ Partial Public Class Octopus
 
             'Detectamos si la ventana tiene el foco añadido , no lo tiene o si
             If m.Msg = WM_NCACTIVATE Then
-                Dim latencia As Color = SystemColors.GradientInactiveCaption
+                Dim colorFondo As Color = SystemColors.GradientInactiveCaption
 
                 ' For WM_NCACTIVATE, a zero wParam means the window is being deactivated. The
                 ' spelling-box timer runs only while the window is inactive, and the yellow
@@ -332,22 +332,22 @@ Partial Public Class Octopus
                 If m.WParam.ToInt32() = 0 Then
                     tmrCuadroDeletreo.Enabled = True
                     Activado = False
-                    latencia = SystemColors.GradientInactiveCaption
+                    colorFondo = SystemColors.GradientInactiveCaption
                 Else
                     tmrCuadroDeletreo.Enabled = False
                     Activado = True
 
-                    latencia = Color.FromArgb(255, 255, 128) 'Amarillo
+                    colorFondo = Color.FromArgb(255, 255, 128) 'Amarillo
                 End If
 
-                tstSeparador.BackColor = latencia
+                tstSeparador.BackColor = colorFondo
 
-                picPedalImage.BackColor = latencia
-                lblInfo.BackColor = latencia
-                lblIntrucciones.BackColor = latencia
+                picPedalImage.BackColor = colorFondo
+                lblInfo.BackColor = colorFondo
+                lblIntrucciones.BackColor = colorFondo
 
-                tlpBotones.BackColor = latencia
-                tlpCombo.BackColor = latencia
+                tlpBotones.BackColor = colorFondo
+                tlpCombo.BackColor = colorFondo
 
             End If
 

@@ -85,7 +85,7 @@ Partial Public Class Octopus
     Private Sub actualizarAplicacion() Handles updSil.lanzarActualizacion
         ' Holds the visibility on entry. Finally restores it, along with TopMost and the cursor,
         ' on every exit, including the early Exit Sub returns.
-        Dim intAux As Boolean = Me.Visible
+        Dim estabaVisible As Boolean = Me.Visible
 
         Try
 
@@ -131,7 +131,7 @@ Partial Public Class Octopus
 
             ' The position is stored so the form can go back to where it was after being centred
             ' for the update dialog.
-            Dim aux As New Point(Location.X, Location.Y) 'Para que no pare el programa
+            Dim posicionAnterior As New Point(Location.X, Location.Y) 'Para que no pare el programa
             ' Centres on the primary working area. A 1920-wide area and a 400-wide form give Left
             ' = 760.
             Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
@@ -143,7 +143,7 @@ Partial Public Class Octopus
             ' The date is stored as text in the current culture's format.
             My.Settings.UltimaActualizacion = Date.Today.Date.ToString()
 
-            Location = aux
+            Location = posicionAnterior
 
 
             Cursor = Cursors.Default
@@ -151,7 +151,7 @@ Partial Public Class Octopus
         Catch ex As Exception
             addError(ex)
         Finally
-            Me.Visible = intAux
+            Me.Visible = estabaVisible
             ' TopMost goes back to the user's setting, not to the value it had before the update.
             TopMost = My.Settings.SiempreArriba
             Cursor = Cursors.Default
@@ -240,7 +240,7 @@ Partial Public Class Octopus
             Dim palabras() As String
             Dim palabra As String
             Dim palabrafinal As String = ""
-            Dim espacioantes As String = ""
+            Dim espacioFinal As String = ""
             Dim caracteresEspeciales As Char() = {""""c, "("c, "¿"c, "¡"c, "#"c, "$"c, "&"c, "."c, ","c, " "c, ":"c, ";"c}
             Dim indicePuntuacion, inicioBusqueda, i As Integer
 
@@ -253,7 +253,7 @@ Partial Public Class Octopus
             End If
             If (TextoCapitalizar.Substring(TextoCapitalizar.Length - 1, 1)).Equals(" ") Then
                 'Miramos si tiene espacio al final
-                espacioantes = " "
+                espacioFinal = " "
             End If
             palabras = TextoCapitalizar.Split(New Char() {" "c})
             For Each palabra In palabras
@@ -286,7 +286,7 @@ Partial Public Class Octopus
             i = TextoConvertido.Length
             ' Drops the space added after the last word, then puts back a trailing space if the
             ' input had one.
-            Return TextoConvertido.Substring(0, (i - 1)) + espacioantes
+            Return TextoConvertido.Substring(0, (i - 1)) + espacioFinal
 
         Catch ex As Exception
             addError(ex)
@@ -519,7 +519,7 @@ Partial Public Class Octopus
 
 #End Region
 
-    Private Sub pruebaUpdate(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs) Handles updateController1.DownloadUpdateCompleted
+    Private Sub updateController1_DownloadUpdateCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs) Handles updateController1.DownloadUpdateCompleted
         MsgBox(e.ToString)
     End Sub
 

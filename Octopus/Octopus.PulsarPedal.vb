@@ -219,25 +219,25 @@ Partial Public Class Octopus
       ' Resolution goes Personalizada first, then Window. A custom key that points to a Window
       ' entry resolves both levels. A Window entry that points to Personalizada reaches the
       ' Personalizada case and does nothing.
-      Dim confOriginal As ConfiguracionTeclas.Modo = My.Settings.ModoFuncionamiento
+      Dim modoEfectivo As ConfiguracionTeclas.Modo = My.Settings.ModoFuncionamiento
       If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizado Then
-        confOriginal = CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
+        modoEfectivo = CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
         conf = conf.ConfTeclaPersonalizada
       End If
-      If confOriginal = ConfiguracionTeclas.Modo.Windows Then
-        confOriginal = CType(conf.ConfWindows, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
+      If modoEfectivo = ConfiguracionTeclas.Modo.Windows Then
+        modoEfectivo = CType(conf.ConfWindows, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
         conf = conf.ConfWindows
       End If
 
       ' Without an active user, only the speech-engine and mouse/macro modes are skipped.
       ' Keyboard, paste, launch and wait still run.
       If m_HayUsuarioActivo = False AndAlso
-        (confOriginal = ConfiguracionTeclas.Modo.Transcripcion OrElse confOriginal = ConfiguracionTeclas.Modo.DragonHotKey OrElse confOriginal = ConfiguracionTeclas.Modo.Comandos OrElse confOriginal = ConfiguracionTeclas.Modo.Mouse OrElse confOriginal = ConfiguracionTeclas.Modo.Macro) Then
+        (modoEfectivo = ConfiguracionTeclas.Modo.Transcripcion OrElse modoEfectivo = ConfiguracionTeclas.Modo.DragonHotKey OrElse modoEfectivo = ConfiguracionTeclas.Modo.Comandos OrElse modoEfectivo = ConfiguracionTeclas.Modo.Mouse OrElse modoEfectivo = ConfiguracionTeclas.Modo.Macro) Then
         Exit Sub
       End If
 
 
-      Select Case confOriginal
+      Select Case modoEfectivo
         Case ConfiguracionTeclas.Modo.Personalizado
           Exit Sub
           'No hacer nada

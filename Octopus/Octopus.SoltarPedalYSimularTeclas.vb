@@ -71,9 +71,9 @@ Partial Public Class Octopus
                     ' here, and the held-pedal loop sends Down instead.
                     If Not dragon.MenuCorreccionActivo Then
                         If Not CVentana.EstaCuadroDeletreo() Then
-                            Dim listaMantenidas As List(Of ConfiguracionTeclas.Configuracion) = Me.ConfFuncionTranscripcionSoltada(conf.ConfTranscripcion).Soltada
+                            Dim listaSoltadas As List(Of ConfiguracionTeclas.Configuracion) = Me.ConfFuncionTranscripcionSoltada(conf.ConfTranscripcion).Soltada
 
-                            ejecutarAccionesCompuestas(listaMantenidas)
+                            ejecutarAccionesCompuestas(listaSoltadas)
                         End If
 
                     End If
@@ -265,14 +265,14 @@ Partial Public Class Octopus
 
             While tipo.KeyDown(indice)
                 Dim confSimple As ConfiguracionTeclas.ConfiguracionTeclaSimple
-                Dim confMacro As ConfiguracionTeclas.ConfiguracionComandos
+                Dim confComandos As ConfiguracionTeclas.ConfiguracionComandos
                 Select Case modoFuncionamientoTemp
                     Case ConfiguracionTeclas.Modo.Teclado
                         confSimple = confTecla.ConfTeclaSimple
                         simularTeclasPulsadas(confSimple.Pulsada)
                     Case ConfiguracionTeclas.Modo.Comandos
-                        confMacro = confTecla.ConfTeclaComandos
-                        dragon.ejecutarComandoHeardword(confMacro.ComandoString(m_CultureDragon))
+                        confComandos = confTecla.ConfTeclaComandos
+                        dragon.ejecutarComandoHeardword(confComandos.ComandoString(m_CultureDragon))
                     Case ConfiguracionTeclas.Modo.Transcripcion
                         ' In the correction menu or spelling box, holding steps down the list with
                         ' Down instead of running the held action.

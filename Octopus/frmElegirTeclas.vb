@@ -490,12 +490,12 @@ Public Class frmElegirTeclas
   End Sub
 
 
-  Private m_IgnorarCambioRbtDragonHotKey As Boolean = False
+  Private m_IgnorarCambioRbtPedal As Boolean = False
 
   Private Sub rbt_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbtIzquierdo.CheckedChanged, rbtCentral.CheckedChanged, rbtDerecho.CheckedChanged
     Try
-      If m_IgnorarCambioRbtDragonHotKey Then
-        m_IgnorarCambioRbtDragonHotKey = False
+      If m_IgnorarCambioRbtPedal Then
+        m_IgnorarCambioRbtPedal = False
 
       Else
         Dim rbt As RadioButton = CType(sender, RadioButton)
@@ -742,33 +742,33 @@ Public Class frmElegirTeclas
   Private Sub btnChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange.Click
     Try
       'Vamos a modificar el frmElegirTecla
-      Dim frmPlainText As OurKeysLibrary.frmElegirTecla
+      Dim frmTecla As OurKeysLibrary.frmElegirTecla
 
       ' Used as is when no pedal radio is checked; otherwise it is replaced below by a version
       ' with the pedal's icon and title.
-      frmPlainText = New frmElegirTecla(m_Configuracion.ConfTeclaSimple.Pulsada, Nothing)
+      frmTecla = New frmElegirTecla(m_Configuracion.ConfTeclaSimple.Pulsada, Nothing)
 
       Select Case True
 
         Case rbtIzquierdo.Checked
 
-          frmPlainText = _
+          frmTecla = _
               New frmElegirTecla(My.Resources.IconPIzquierdo, My.Resources.emulacion & " - " & My.Resources.pedalIzquierdo, m_Configuracion.ConfTeclaSimple.Pulsada, Nothing)
 
         Case rbtCentral.Checked
-          frmPlainText = _
+          frmTecla = _
               New frmElegirTecla(My.Resources.IconPCentral, My.Resources.emulacion & " - " & My.Resources.pedalCentral, m_Configuracion.ConfTeclaSimple.Pulsada, Nothing)
 
         Case rbtDerecho.Checked
-          frmPlainText = _
+          frmTecla = _
         New frmElegirTecla(My.Resources.IconPDerecho, My.Resources.emulacion & " - " & My.Resources.pedalDerecho, m_Configuracion.ConfTeclaSimple.Pulsada, Nothing)
       End Select
 
 
       ' Uses the button caption without its trailing "..." as the title.
-      frmPlainText.Text = Me.btnChange.Text.Replace("...", "")
-      If frmPlainText.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-        m_Key = frmPlainText.Tecla
+      frmTecla.Text = Me.btnChange.Text.Replace("...", "")
+      If frmTecla.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+        m_Key = frmTecla.Tecla
         ' Stored immediately in the pedal's configuration, which reaches the caller only through
         ' ListaConfiguracion after OK.
         m_Configuracion.ConfTeclaSimple.Pulsada = m_Key
@@ -794,7 +794,7 @@ Public Class frmElegirTeclas
 #Region "Comandos de Dragon"
   Private m_CultureDragon As System.Globalization.CultureInfo
 
-  Private Sub txtComandoPersonalizado_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtComandoPersonalizado.GotFocus
+  Private Sub txtComandoPersonalizado_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtComandoPersonalizado.GotFocus
     Try
       txtComandoPersonalizado.Font = New Font(txtComandoPersonalizado.Font, FontStyle.Regular)
       ' Clears the placeholder on focus so typing starts empty. A command text equal to the
@@ -950,9 +950,9 @@ Public Class frmElegirTeclas
   End Function
 
   ''' <summary>
-  ''' Handles SelectedValueChanged despite its name. CInt expects the combo text to be a number.
+  ''' CInt expects the combo text to be a number.
   ''' </summary>
-  Private Sub cmbNumeroPalabras_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbNumeroPalabras.SelectedValueChanged
+  Private Sub cmbNumeroPalabras_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbNumeroPalabras.SelectedValueChanged
     Try
       Me.m_NumeroPalabras = CInt(cmbNumeroPalabras.Text)
     Catch ex As Exception

@@ -206,7 +206,7 @@ Public Class frmOptions
     ''' reports differ is recorded. If the two reports are identical, numeroTecla still counts the
     ''' press but neither list grows.
     ''' </summary>
-    Private Sub retornaPulsacion(ByVal _byteDown() As Byte, ByVal _byteUp() As Byte, ByVal _vid As String, ByVal _pid As String, ByVal _devicePath As String) Handles pressButton.PulsacionCaptada
+    Private Sub pressButton_PulsacionCaptada(ByVal _byteDown() As Byte, ByVal _byteUp() As Byte, ByVal _vid As String, ByVal _pid As String, ByVal _devicePath As String) Handles pressButton.PulsacionCaptada
         Try
             numeroTecla = numeroTecla + 1
             Dim byteDown() As Byte = _byteDown

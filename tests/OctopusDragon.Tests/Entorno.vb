@@ -86,10 +86,6 @@ Friend NotInheritable Class Entorno
         Return CType(Miembro(nombre), System.Windows.Forms.Timer)
     End Function
 
-    ''' <summary>
-    ''' A picture of the program's resources (My.Resources). The placeholder pictures are all alike,
-    ''' so the resources hand out one object per name, to tell them apart by reference.
-    ''' </summary>
     ''' <summary>What the program has logged since this window was created.</summary>
     Public Function Log() As String
         Using f As New FileStream(LogFile.CLogFile.fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)

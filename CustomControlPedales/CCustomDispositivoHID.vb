@@ -37,7 +37,7 @@ Public MustInherit Class CCustomDispositivoHID
                 m_Conectado = True
 
                 'GENERIC_READ Or GENERIC_WRITE, compartido en lectura y escritura, OPEN_EXISTING, FILE_FLAG_OVERLAPPED
-                m_Handle = FileIO.CreateFile(m_DevicePath, &HC0000000UI, 3, Nothing, 3, &H40000000, 0)
+                m_Handle = FileIO.CreateFile(m_DevicePath, &HC0000000UI, 3, Nothing, FileIO.OPEN_EXISTING, FileIO.FILE_FLAG_OVERLAPPED, 0)
 
                 'si tenemos un handle válido, comenzaremos a leer input reports:
                 If m_Handle.IsInvalid = False Then

@@ -306,18 +306,15 @@ Public Class ConfiguracionTecla
     ''' </summary>
     Private Function ValorPorDefectoPersonalizada(ByVal numero As Integer) As ConfiguracionPersonalizada
         Try
-            Dim confPers As New ConfiguracionPersonalizada()
             Dim dragonHK As ConfiguracionDragonHotKey = ValorPorDefectoDragonHotKeys(numero)
             Dim comandos As ConfiguracionComandos = ValorPorDefectoComandos(numero)
             Dim teclaSimple As ConfiguracionTeclaSimple = ValorPorDefectoTeclaSimple(numero)
             Dim transcripcion As ConfiguracionTranscripcion = ValorPorDefectoTranscripcion(numero)
-            Dim ModoBase As Modo = Modo.DragonHotKey
             ' Replaces the preset from above with the ModoFuncionesDragonHotKeys member whose
             ' underlying value equals numero. For example, numero 2 gives the member with value 2,
             ' whatever its name.
             dragonHK = New ConfiguracionDragonHotKey(CType(numero, ModoFuncionesDragonHotKeys))
-            confPers = New ConfiguracionPersonalizada(ModoBase, dragonHK, comandos, teclaSimple, transcripcion)
-            Return confPers
+            Return New ConfiguracionPersonalizada(Modo.DragonHotKey, dragonHK, comandos, teclaSimple, transcripcion)
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Nothing
@@ -369,8 +366,7 @@ Public Class ConfiguracionTecla
 
     Private Function ValorPorDefectoTeclaAsociada(ByVal numero As Integer) As Keys
         Try
-            Dim Tecla As Keys = Keys.None
-            Return Tecla
+            Return Keys.None
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Keys.None
@@ -383,8 +379,7 @@ Public Class ConfiguracionTecla
     ''' </summary>
     Private Function ValorPorDefectoTexto(ByVal numero As Integer) As ConfiguracionTexto
         Try
-            Dim texto As New ConfiguracionTexto(My.Application.Info.Description, False)
-            Return texto
+            Return New ConfiguracionTexto(My.Application.Info.Description, False)
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Nothing
@@ -396,8 +391,7 @@ Public Class ConfiguracionTecla
     ''' </summary>
     Private Function ValorPorDefectoScript(ByVal numero As Integer) As ConfiguracionScript
         Try
-            Dim Script As New ConfiguracionScript
-            Return Script
+            Return New ConfiguracionScript
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Nothing
@@ -406,8 +400,7 @@ Public Class ConfiguracionTecla
 
     Private Function ValorPorDefectoWindows(ByVal numero As Integer) As ConfiguracionWindows
         Try
-            Dim win As New ConfiguracionWindows
-            Return win
+            Return New ConfiguracionWindows
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Nothing
@@ -416,8 +409,7 @@ Public Class ConfiguracionTecla
 
     Private Function ValorPorDefectoAvanzada(ByVal numero As Integer) As ConfiguracionAvanzada
         Try
-            Dim adv As New ConfiguracionAvanzada
-            Return adv
+            Return New ConfiguracionAvanzada
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Nothing

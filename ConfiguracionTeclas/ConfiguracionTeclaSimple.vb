@@ -83,7 +83,6 @@ Imports OurKeysLibrary
     ''' never appear in it.
     ''' </summary>
     Public Overrides Function ToString() As String
-        Dim kT As New OurKey(Me.m_Pulsada)
-        Return kT.ToString()
+        Return New OurKey(Me.m_Pulsada).ToString()
     End Function
 End Class

@@ -98,7 +98,7 @@ Imports System.Windows.Forms
     Public Overrides Function ToString() As String
         Dim str As String = Nothing
         Try
-            str = ResourceEnumConverter.ConvertToString(CType(Me.m_WindowsAction, ModoWindows))
+            str = ResourceEnumConverter.ConvertToString(Me.m_WindowsAction)
         Catch ex As Exception
             addError(ex)
         End Try

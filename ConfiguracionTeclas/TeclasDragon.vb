@@ -215,8 +215,7 @@ Public Class TeclasDragon
             If (final And Keys.Shift) = Keys.Shift Then vkCode = vkCode Or Keys.Shift
             ' The shifted value only serves to test the bits; the key code with the added
             ' modifiers is what is returned.
-            final = Keys.None
-            Return vkCode Or final
+            Return vkCode
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)
             Return Keys.None

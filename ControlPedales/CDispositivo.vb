@@ -518,9 +518,7 @@ Public Class CDispositivoBRAVAVEX
     ''' </summary>
     Public Overrides Function ConvertirSeñal(ByVal bufferRecibido() As Byte) As Integer
         Try
-            Dim var_x As Integer
-            var_x = Convert.ToInt32(bufferRecibido(1))
-            Return var_x
+            Return Convert.ToInt32(bufferRecibido(1))
 
         Catch ex As Exception
             CLogFile.addError(ex)
@@ -556,9 +554,7 @@ Public Class CDispositivoTeclas
 
     Public Overrides Function ConvertirSeñal(ByVal bufferRecibido() As Byte) As Integer
         Try
-            Dim var_x As Integer
-            var_x = Convert.ToInt32(bufferRecibido(1))
-            Return var_x
+            Return Convert.ToInt32(bufferRecibido(1))
 
         Catch ex As Exception
             CLogFile.addError(ex)

@@ -346,9 +346,9 @@ Public MustInherit Class CDispositivoHID
             pulsacionDoble = False
             Console.WriteLine("Pulsacion Simple " & buttonJalvaRioDown)
             ' The code is 2^(b²) − 1 for b = buttonJalvaRioDown: b = 1 gives 1, b = 2 gives 15.
-            RaiseEvent PDown(Me, CInt(Math.Pow(2, Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1), CInt(Math.Pow(2, Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1))
+            RaiseEvent PDown(Me, CInt(Math.Pow(2, Math.Pow(buttonJalvaRioDown, 2)) - 1), CInt(Math.Pow(2, Math.Pow(buttonJalvaRioDown, 2)) - 1))
             Thread.Sleep(TIEMPO_DOBLE)
-            RaiseEvent PUp(Me, CInt(Math.Pow(2, Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1), CInt(Math.Pow(2, Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1))
+            RaiseEvent PUp(Me, CInt(Math.Pow(2, Math.Pow(buttonJalvaRioDown, 2)) - 1), CInt(Math.Pow(2, Math.Pow(buttonJalvaRioDown, 2)) - 1))
             System.Threading.Thread.Sleep(100)
             ' Cleared so the next press captures its own button.
             buttonJalvaRioDown = -1
@@ -368,7 +368,7 @@ Public MustInherit Class CDispositivoHID
             timerLongClick.Enabled = False
             Console.WriteLine("Pulsacion Long " & buttonJalvaRioDown)
             ' The code is 2^(2 + b²) − 1: b = 1 gives 7.
-            RaiseEvent PDown(Me, CInt(Math.Pow(2, 2 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1), CInt(Math.Pow(2, 2 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1))
+            RaiseEvent PDown(Me, CInt(Math.Pow(2, 2 + Math.Pow(buttonJalvaRioDown, 2)) - 1), CInt(Math.Pow(2, 2 + Math.Pow(buttonJalvaRioDown, 2)) - 1))
         Catch ex As Exception
             CLogFile.addError(ex)
         End Try
@@ -420,7 +420,7 @@ Public MustInherit Class CDispositivoHID
                         End If
                         If pulsacionLarga Then
                             pulsacionLarga = False
-                            RaiseEvent PUp(Me, CInt(Math.Pow(2, 2 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1), CInt(Math.Pow(2, 2 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1))
+                            RaiseEvent PUp(Me, CInt(Math.Pow(2, 2 + Math.Pow(buttonJalvaRioDown, 2)) - 1), CInt(Math.Pow(2, 2 + Math.Pow(buttonJalvaRioDown, 2)) - 1))
                             buttonJalvaRioDown = -1
                         End If
                     Else
@@ -435,9 +435,9 @@ Public MustInherit Class CDispositivoHID
                             pulsacionDoble = True
                             Console.WriteLine("Pulsacion doble " & buttonJalvaRioDown)
                             ' The code is 2^(1 + b²) − 1: b = 1 gives 3.
-                            RaiseEvent PDown(Me, CInt(Math.Pow(2, 1 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1), CInt(Math.Pow(2, 1 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1))
+                            RaiseEvent PDown(Me, CInt(Math.Pow(2, 1 + Math.Pow(buttonJalvaRioDown, 2)) - 1), CInt(Math.Pow(2, 1 + Math.Pow(buttonJalvaRioDown, 2)) - 1))
                             Thread.Sleep(TIEMPO_DOBLE)
-                            RaiseEvent PUp(Me, CInt(Math.Pow(2, 1 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1), CInt(Math.Pow(2, 1 + Math.Pow(CInt(buttonJalvaRioDown), 2)) - 1))
+                            RaiseEvent PUp(Me, CInt(Math.Pow(2, 1 + Math.Pow(buttonJalvaRioDown, 2)) - 1), CInt(Math.Pow(2, 1 + Math.Pow(buttonJalvaRioDown, 2)) - 1))
                             System.Threading.Thread.Sleep(100)
                             buttonJalvaRioDown = -1
                         End If

@@ -118,9 +118,7 @@ Public Class CCustomDispositivoGenerico
             End Using
 
 
-            Dim custom As CCustomDispositivoGenerico
-            custom = New CCustomDispositivoGenerico(VID, PID, Nombre, numPedales, poscionByte, posicionBIT)
-            Return custom
+            Return New CCustomDispositivoGenerico(VID, PID, Nombre, numPedales, poscionByte, posicionBIT)
 
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)

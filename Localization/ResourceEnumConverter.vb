@@ -44,7 +44,7 @@ Public Class ResourceEnumConverter
     Private Shared Function TextoDe(ByVal value As [Enum], ByVal culture As CultureInfo, ByVal descripcion As Boolean) As String
         Dim conv As ResourceEnumConverter = TryCast(TypeDescriptor.GetConverter(value.GetType()), ResourceEnumConverter)
         If conv Is Nothing Then Return value.ToString()
-        Return conv.Texto(CObj(value), culture, descripcion)
+        Return conv.Texto(value, culture, descripcion)
     End Function
 
     Public Overloads Shared Function ConvertToString(ByVal value As [Enum]) As String

@@ -124,10 +124,9 @@ Partial Public Class Octopus
         Try
             listaConfiguraciones = New List(Of CListaConfiguracionTeclas)
             For Each item As DictionaryEntry In m_Configuraciones
-                Dim diccionarioitem = item
                 Dim listaconfiguracionAux = New CListaConfiguracionTeclas
-                listaconfiguracionAux.Id = diccionarioitem.Key
-                listaconfiguracionAux.Lista = diccionarioitem.Value
+                listaconfiguracionAux.Id = item.Key
+                listaconfiguracionAux.Lista = item.Value
                 listaConfiguraciones.Add(listaconfiguracionAux)
 
                 ' Whichever entry has an Id containing "0000&" becomes m_ListaConfiguracion.

@@ -148,8 +148,7 @@ Partial Public Class Octopus
     Public Sub UnhandledExceptionEventRaised(ByVal sender As Object, ByVal e As UnhandledExceptionEventArgs)
         ' Only terminating exceptions are logged; the process ends after this handler returns.
         If e.IsTerminating Then
-            Dim exceptionMessage As Object = e.ExceptionObject
-            addError(exceptionMessage.ToString())
+            addError(e.ExceptionObject.ToString())
         End If
     End Sub
 

@@ -136,7 +136,7 @@ Partial Public Class Octopus
       Try
         ' The grid and picture follow only the device currently shown. The inner Try keeps a grid
         ' error from blocking the pedal action.
-        If CType(tipo, ControlPedales.CDispositivoUSB).NombreDispositivo = m_TextoPedalActual Then
+        If tipo.NombreDispositivo = m_TextoPedalActual Then
           If (dgvAcciones.RowCount > 1 AndAlso dgvAcciones.RowCount >= valor + 1) Or tipo.TipoUSBHid = ControlPedales.TipoUSB.Controller Then
             Me.dgvAcciones.Rows(valor).Selected = True
             CambiarImagenPedal(tipo.TipoUSBHid, tipo.NumeroTeclas, valor)
@@ -150,7 +150,7 @@ Partial Public Class Octopus
 
       ' Configurations are keyed by the device's FormatString and indexed by the same value used
       ' for the grid row.
-      conf = m_Configuraciones(CType(tipo, ControlPedales.CDispositivoUSB).FormatString)(valor)
+      conf = m_Configuraciones(tipo.FormatString)(valor)
       Dim sw As Stopwatch
       sw = tipo.ListaStopWatch(valor)
       ' The stopwatch restarts only when it is stopped. A second press before the release keeps
@@ -165,7 +165,7 @@ Partial Public Class Octopus
         Me.AccionesPulsarPedal(tipo, conf, pedal)
       End If
 
-      If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizado AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso (CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = Modo.Script Or CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = ConfiguracionTeclas.Modo.Avanzado) Then
+      If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizado AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso (conf.ConfTeclaPersonalizada.TipoIndividual = Modo.Script Or conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Avanzado) Then
         conf = conf.ConfTeclaPersonalizada
         If conf.TipoIndividual = ConfiguracionTeclas.Modo.Avanzado AndAlso conf.ConfAvanzada.PressTecla IsNot Nothing Then
           If conf.ConfAvanzada.PressTecla.TipoIndividual = ConfiguracionTeclas.Modo.Script Then
@@ -221,11 +221,11 @@ Partial Public Class Octopus
       ' Personalizada case and does nothing.
       Dim modoEfectivo As ConfiguracionTeclas.Modo = My.Settings.ModoFuncionamiento
       If My.Settings.ModoFuncionamiento = ConfiguracionTeclas.Modo.Personalizado Then
-        modoEfectivo = CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
+        modoEfectivo = conf.ConfTeclaPersonalizada.TipoIndividual
         conf = conf.ConfTeclaPersonalizada
       End If
       If modoEfectivo = ConfiguracionTeclas.Modo.Windows Then
-        modoEfectivo = CType(conf.ConfWindows, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual
+        modoEfectivo = conf.ConfWindows.TipoIndividual
         conf = conf.ConfWindows
       End If
 
@@ -495,7 +495,7 @@ Partial Public Class Octopus
 
 
       Try
-        If CType(tipo, ControlPedales.CDispositivoUSB).NombreDispositivo = m_TextoPedalActual Then
+        If tipo.NombreDispositivo = m_TextoPedalActual Then
           If (dgvAcciones.RowCount > 1 AndAlso dgvAcciones.RowCount >= valor + 1) Or tipo.TipoUSBHid = ControlPedales.TipoUSB.Controller Then
             Me.dgvAcciones.Rows(valor).Selected = False
             Me.CambiarImagenPedal(tipo.TipoUSBHid, tipo.NumeroTeclas, -1)
@@ -507,7 +507,7 @@ Partial Public Class Octopus
 
       tipo.KeyDown(valor) = False
 
-      conf = m_Configuraciones(CType(tipo, ControlPedales.CDispositivoUSB).FormatString)(valor)
+      conf = m_Configuraciones(tipo.FormatString)(valor)
       sw = tipo.ListaStopWatch(valor)
 
       ' For these transcription functions the stopwatch measures the time since the press. A
@@ -529,7 +529,7 @@ Partial Public Class Octopus
 
         ' On release, only two-step entries expand into a script. Script entries run completely on
         ' the press.
-        If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizado AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso CType(conf.ConfTeclaPersonalizada, ConfiguracionTeclas.ConfiguracionTecla).TipoIndividual = ConfiguracionTeclas.Modo.Avanzado Then
+        If conf.TipoIndividual = ConfiguracionTeclas.Modo.Personalizado AndAlso conf.ConfTeclaPersonalizada IsNot Nothing AndAlso conf.ConfTeclaPersonalizada.TipoIndividual = ConfiguracionTeclas.Modo.Avanzado Then
           conf = conf.ConfTeclaPersonalizada
           If conf.ConfAvanzada.ReleaseTecla IsNot Nothing Then
             If conf.ConfAvanzada.ReleaseTecla.TipoIndividual = ConfiguracionTeclas.Modo.Script Then

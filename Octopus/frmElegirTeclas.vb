@@ -639,9 +639,7 @@ Public Class frmElegirTeclas
 
       If m_IgnorarCambioCmbTranscripcion = False Then
 
-        Dim selectedItemInt As Integer = Me.cmbTranscription.SelectedIndex
-        Dim selectedItem As ModoTranscripcion = CType(selectedItemInt, ModoTranscripcion)
-        m_Configuracion.ConfTranscripcion.Funcion = selectedItem
+        m_Configuracion.ConfTranscripcion.Funcion = CType(Me.cmbTranscription.SelectedIndex, ModoTranscripcion)
         ' Correction fields are set per pedal: left gives 0 and 0, centre 1 and 3, right 2 and 1.
         ' If no pedal radio is checked, they keep their previous values.
         If rbtIzquierdo.Checked Then

@@ -171,11 +171,10 @@ Public Class frmOptions
                                 ' An empty line is written when there is no MI code, so the file
                                 ' keeps its seven-line layout.
                                 If (devicePath.ToUpper.Contains("MI_")) Then
-                                    Dim substringMI As String = devicePath.ToUpper
                                     ' Takes the second '#'-separated segment of the upper-cased
                                     ' path. If that segment is missing, the warning below is
                                     ' logged and the seventh line is not written.
-                                    fic.WriteLine(substringMI.Split("#"c)(1).ToUpper) 'Mi-code of the usb device
+                                    fic.WriteLine(devicePath.ToUpper.Split("#"c)(1).ToUpper) 'Mi-code of the usb device
                                 Else
                                     fic.WriteLine("")
                                 End If

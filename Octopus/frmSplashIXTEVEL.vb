@@ -15,9 +15,7 @@ Public NotInheritable Class frmSplashIXTEVEL
             Timer2.Start()
 
             'ponemos la versión
-            Dim myVersion As System.Version = My.Application.Info.Version
             Me.lblVersion.Text = My.Resources.version + GlobalesQuickTypist.versionQuickTypist()
-            myVersion = Nothing
 
             Me.TopMost = Me.TopMost
             ' The relative path resolves against the current working directory; without the file

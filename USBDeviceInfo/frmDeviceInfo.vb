@@ -159,9 +159,9 @@ Public Class frmDeviceInfo
                     If Me.senalAntigua.Length = b.Length Then
                         ' The device must be a CCustomDispositivoUSB. Otherwise the cast throws
                         ' and the press is only logged.
-                        SetInvokeText(txtVID, CType(dispositivo, CCustomDispositivoUSB).VID)
-                        SetInvokeText(txtPID, CType(dispositivo, CCustomDispositivoUSB).PID)
-                        SetInvokeText(txtDevicePath, CType(dispositivo, CCustomDispositivoUSB).DevicePath)
+                        SetInvokeText(txtVID, dispositivo.VID)
+                        SetInvokeText(txtPID, dispositivo.PID)
+                        SetInvokeText(txtDevicePath, dispositivo.DevicePath)
                         sInfo = "------------" & Me.txtButtonName.Text & "------------" & ControlChars.CrLf
                         ' Entries are prepended, so the newest is on top. The stored signal is
                         ' written first and b second, which leaves b above it.

@@ -159,7 +159,7 @@ Public Class frmPressButton
                 End If
 
                 If senalAntigua.Length = b.Length Then
-                    SetInvokeByte(senalAntigua, b, CType(dispositivo, CustomControlPedales.CCustomDispositivoUSB).VID, CType(dispositivo, CustomControlPedales.CCustomDispositivoUSB).PID, CType(dispositivo, CustomControlPedales.CCustomDispositivoUSB).DevicePath)
+                    SetInvokeByte(senalAntigua, b, dispositivo.VID, dispositivo.PID, dispositivo.DevicePath)
                     ' An empty baseline compares equal to any report, so the next report of length
                     ' m_NumBytes starts a new pair.
                     senalAntigua = New Byte() {}

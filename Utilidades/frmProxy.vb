@@ -55,7 +55,7 @@ Public Class frmProxy
             End If
             txtUserName.Text = m_ProxyUser
             txtPassword.Text = m_ProxyPassword
-            txtPort.Text = m_ProxyPort.ToString
+            txtPort.Text = m_ProxyPort
             ' Changing Checked raises CheckedChanged, which reruns SetStatus with the loaded flag.
             chkDefaultAuth.Checked = m_ProxyDefaultAuthentification
         Catch ex As Exception
@@ -121,8 +121,7 @@ Public Class frmProxy
             m_ProxyOption = cboProxyOption.SelectedIndex
             ' The default-credentials flag passed here is already current, because
             ' chkDefaultAuth_CheckedChanged updates it on every change.
-            Dim Proxy As CProxy = New CProxy(m_ProxyOption, m_ProxyDefaultAuthentification, m_ProxyUser, m_ProxyPassword, m_ProxyHost, m_ProxyPort)
-            m_Proxy = Proxy
+            m_Proxy = New CProxy(m_ProxyOption, m_ProxyDefaultAuthentification, m_ProxyUser, m_ProxyPassword, m_ProxyHost, m_ProxyPort)
             m_ProxyDefaultAuthentification = chkDefaultAuth.Checked
             DialogResult = Windows.Forms.DialogResult.OK
             Close()

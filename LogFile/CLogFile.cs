@@ -223,12 +223,7 @@ namespace LogFile
             }
             catch (Exception ex)
             {
-                if (!registrandoError)
-                {
-                    registrandoError = true;
-                    addError("Exception. CLogFile.vb - Sub addEvent", ex);
-                    registrandoError = false;
-                }
+                addErrorSinRepetir("Exception. CLogFile.vb - Sub addEvent", ex);
             }
         }
 
@@ -365,12 +360,7 @@ namespace LogFile
             }
             catch (Exception ex)
             {
-                if (!registrandoError)
-                {
-                    registrandoError = true;
-                    addError("Exception. CLogFile.vb - Sub addEvent", ex);
-                    registrandoError = false;
-                }
+                addErrorSinRepetir("Exception. CLogFile.vb - Sub addEvent", ex);
             }
         }
 
@@ -455,6 +445,17 @@ namespace LogFile
             }
         }
 
+        //* Registra el fallo del propio registro, salvo si este hilo ya está registrando uno
+        static void addErrorSinRepetir(string msg, Exception e)
+        {
+            if (!registrandoError)
+            {
+                registrandoError = true;
+                addError(msg, e);
+                registrandoError = false;
+            }
+        }
+
         #endregion
 
         #region '* Gestión del tamaño de los ficheros
@@ -509,12 +510,7 @@ namespace LogFile
                 {
                     // A failure during rotation is logged as an error entry, and the finally block
                     // still releases the stream.
-                    if (!registrandoError)
-                    {
-                        registrandoError = true;
-                        addError(e);
-                        registrandoError = false;
-                    }
+                    addErrorSinRepetir("", e);
                 }
                 finally
                 {

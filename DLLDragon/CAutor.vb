@@ -70,9 +70,9 @@ Public Class CAutor
             Try
                 'Asignamos la ruta del usuario actual
                 Dim urlCurrent As String
-                ' The check reads the "current" subfolder directly under rutaUsuario, not
-                ' under getRutaAbsoluta.
-                urlCurrent = System.IO.Path.Combine(m_rutaUsuario, "current")
+                ' The check reads the "current" subfolder under getRutaAbsoluta, the
+                ' author's own profile folder.
+                urlCurrent = System.IO.Path.Combine(getRutaAbsoluta(), "current")
 
                 Dim parserUsuario As IniParser
 

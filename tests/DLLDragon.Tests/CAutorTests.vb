@@ -8,7 +8,7 @@ Public Class CAutorTests
     <Fact>
     Public Sub EsCorrectoWhenTheVocabularyFolderOfTopicsIniHoldsFiles()
         Dim usuario As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim actual As String = Path.Combine(usuario, "current")
+        Dim actual As String = Path.Combine(usuario, "Ana", "current")
         Try
             Directory.CreateDirectory(Path.Combine(actual, "voc1"))
             Directory.CreateDirectory(Path.Combine(actual, "VOC2"))

@@ -445,7 +445,7 @@ Public Class DragonInterface
                         linea = sr.ReadLine()
                         ' The first line is read before the loop and the next at the end of each
                         ' pass.
-                        While Not sr.EndOfStream
+                        While linea IsNot Nothing
                             Try
 
                                 LogFile.CLogFile.addWarn("line: " & linea)
@@ -459,7 +459,7 @@ Public Class DragonInterface
                                 End If
                                 linea = sr.ReadLine()
                             Catch ex As Exception
-                                sr.ReadLine()
+                                linea = sr.ReadLine()
                                 LogFile.CLogFile.addError("EXCEPCION AL BUSCAR EL EJECUTABLE: " & ex.ToString)
                             End Try
 
@@ -604,7 +604,7 @@ Public Class DragonInterface
 
                 End If
             Next
-            Return System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles)
+            Return ""
         Catch ex As Exception
             LogFile.CLogFile.addError("Devolver ruta VocToolsDLL", ex)
         End Try
@@ -861,6 +861,8 @@ Public Class DragonInterface
                     dialect = "de"
                 Case 1043
                     dialect = "nl"
+                Case 1040
+                    dialect = "it"
                 Case Else
                     dialect = "en"
             End Select

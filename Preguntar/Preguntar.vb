@@ -15,11 +15,13 @@ Public Class Preguntar
         Dim repuesta As Integer
         Try
             '-- Comprueba si esta instalado el software de Octopus
-            If My.Computer.Registry.LocalMachine.OpenSubKey("Software\Wow6432Node\Microsoft\Windows\CurrentVersion\Uninstall\{74CF433D-3717-43F7-81FB-3001BB279072}") IsNot Nothing Then
-                repuesta = 1
-            Else
-                repuesta = 0
-            End If
+            Using claveOctopus As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey(If(Utilidades.CUtilidades.sistemaOperativo64Bits(), "Software\Wow6432Node\Microsoft\Windows\CurrentVersion\Uninstall\{74CF433D-3717-43F7-81FB-3001BB279072}", "Software\Microsoft\Windows\CurrentVersion\Uninstall\{74CF433D-3717-43F7-81FB-3001BB279072}"))
+                If claveOctopus IsNot Nothing Then
+                    repuesta = 1
+                Else
+                    repuesta = 0
+                End If
+            End Using
         Catch ex As Exception
             repuesta = 0
         End Try
@@ -36,7 +38,11 @@ Public Class Preguntar
                     Try
                         Kill(file)
                     Catch ex2 As Exception
-                        System.IO.File.Delete(file)
+                        Try
+                            System.IO.File.SetAttributes(file, System.IO.FileAttributes.Normal)
+                            System.IO.File.Delete(file)
+                        Catch ex3 As Exception
+                        End Try
                     End Try
                 Next
 
@@ -157,6 +163,8 @@ Public Class Preguntar
             End If
         Catch ex As Exception
 
+        Finally
+            If clave IsNot Nothing Then clave.Close()
         End Try
 
         Dim conservar As Boolean
@@ -164,6 +172,7 @@ Public Class Preguntar
         Dim carpetaPadre As String
         Dim carpetaPadreInstalacion As String
         Dim infoLocal, subCarpetaLocal As System.IO.DirectoryInfo
+        Dim infoRoaming, subCarpetaRoaming As System.IO.DirectoryInfo
 
         rutaComun = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & System.IO.Path.DirectorySeparatorChar & "SyreRa" & System.IO.Path.DirectorySeparatorChar & "Octopus USB Controller"
         rutaLocal = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & System.IO.Path.DirectorySeparatorChar & "SyreRa"
@@ -201,6 +210,23 @@ Public Class Preguntar
                     carpetaPadreInstalacion = System.IO.Directory.GetParent(rutaInstalacion).FullName
                     If System.IO.Directory.GetFiles(carpetaPadreInstalacion).Length = 0 And System.IO.Directory.GetDirectories(carpetaPadreInstalacion).Length = 0 Then
                         My.Computer.FileSystem.DeleteDirectory(carpetaPadreInstalacion, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
+                    End If
+                End If
+            Catch ex As Exception
+
+            End Try
+
+            Try
+                If texto = "0" AndAlso System.IO.Directory.Exists(rutaRoaming) Then
+                    infoRoaming = New System.IO.DirectoryInfo(rutaRoaming)
+                    For Each subCarpetaRoaming In infoRoaming.GetDirectories
+                        If subCarpetaRoaming.Name.StartsWith("Octopus") Then
+                            deleteAllDirectories(subCarpetaRoaming.FullName)
+                            My.Computer.FileSystem.DeleteDirectory(subCarpetaRoaming.FullName, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
+                        End If
+                    Next
+                    If System.IO.Directory.GetFiles(rutaRoaming).Length = 0 And System.IO.Directory.GetDirectories(rutaRoaming).Length = 0 Then
+                        My.Computer.FileSystem.DeleteDirectory(rutaRoaming, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
                     End If
                 End If
             Catch ex As Exception

@@ -47,6 +47,8 @@ Public MustInherit Class CCustomDispositivoHID
                     Capabilities = GetDeviceCapabilities(m_Handle)
 
                     RaiseEvent PConectado(m_tipoUSB)
+                Else
+                    m_Conectado = False
                 End If
 
                 If HandleDispositivo.IsInvalid = False Then
@@ -179,6 +181,8 @@ Public MustInherit Class CCustomDispositivoHID
                     System.Runtime.InteropServices.Marshal.Copy(deviceDataPtr, Buffer, 0, BufferLen)
                     Me.lanzar(Buffer)
                 End If
+                System.Runtime.InteropServices.Marshal.FreeHGlobal(deviceDataPtr)
+                FileIO.CloseHandle(New SafeFileHandle(New IntPtr(lectura), False))
 
             End While
 
@@ -283,7 +287,8 @@ Public MustInherit Class CCustomDispositivoHID
             If result <> 0 Then
                 ' Get the Input Value Capabilities Buffer. 
                 Dim icapsLength As Integer = Capabilities.NumberInputValueCaps
-                Dim vCapsBuffer(icapsLength - 1) As Byte
+                ' Each HIDP_VALUE_CAPS structure takes 72 bytes.
+                Dim vCapsBuffer(icapsLength * 72 - 1) As Byte
 
                 result = HidP_GetValueCaps(HidP_Input, vCapsBuffer, icapsLength, preparsedData)
 

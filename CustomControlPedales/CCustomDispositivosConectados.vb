@@ -92,6 +92,7 @@ Public Class CCustomDispositivosConectados
                     Dim ptrClassData As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(ClassGuid))
                     Marshal.StructureToPtr(ClassGuid, ptrClassData, True)
                     reading = SetupDiEnumDeviceInterfaces(deviceInfoSet, 0, ptrClassData, memberIndex, interfaceData)
+                    Marshal.FreeHGlobal(ptrClassData)
                     If (reading) Then
                         Dim requiredSize As Integer = 0
                         ' This first call passes no buffer and only reports requiredSize; its
@@ -127,6 +128,8 @@ Public Class CCustomDispositivosConectados
 
                             AlmacenarDispositivosConectados(deviceInfoSet, dataDetail, info)
                         End If
+                        Marshal.FreeHGlobal(ptrData)
+                        Marshal.FreeHGlobal(pdaDeviceData)
 
                     End If
                     memberIndex = memberIndex + 1

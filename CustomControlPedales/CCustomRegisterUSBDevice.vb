@@ -29,6 +29,8 @@ Public Class CCustomRegisterUSBDevice
     Private m_USBNotify As DEV_BROADCAST_DEVICEINTERFACE
     Private m_EncontradoDispositivoUSB As Boolean = False
     Private m_ResultadoBusqueda As Boolean = False
+    Private m_NotifyHandleUSB As IntPtr = IntPtr.Zero
+    Private m_NotifyHandleHID As IntPtr = IntPtr.Zero
 
     Public Event BuscarDispositivo()
 
@@ -108,6 +110,8 @@ Public Class CCustomRegisterUSBDevice
             ' Reading Me.Handle creates the window if needed; notifications for the USB device
             ' interface class are sent to it.
             devNotifyHandle = RegisterDeviceNotification(Me.Handle.ToInt32, devBroadcastDeviceInterfaceBuffer, DEVICE_NOTIFY_WINDOW_HANDLE)
+            m_NotifyHandleUSB = devNotifyHandle
+            Marshal.FreeHGlobal(devBroadcastDeviceInterfaceBuffer)
 
 
             ' Only the class GUID changes, so HID arrivals and removals also reach WndProc.
@@ -115,6 +119,8 @@ Public Class CCustomRegisterUSBDevice
             devBroadcastDeviceInterfaceBuffer = Marshal.AllocHGlobal(Size)
             Marshal.StructureToPtr(m_USBNotify, devBroadcastDeviceInterfaceBuffer, True)
             devNotifyHandle = RegisterDeviceNotification(Me.Handle.ToInt32, devBroadcastDeviceInterfaceBuffer, DEVICE_NOTIFY_WINDOW_HANDLE)
+            m_NotifyHandleHID = devNotifyHandle
+            Marshal.FreeHGlobal(devBroadcastDeviceInterfaceBuffer)
 
 
         Catch ex As Exception
@@ -125,7 +131,8 @@ Public Class CCustomRegisterUSBDevice
     Public Sub UnRegisterUSBNotificacion()
         Try
 
-            UnregisterDeviceNotification(Me.Handle)
+            UnregisterDeviceNotification(m_NotifyHandleUSB)
+            UnregisterDeviceNotification(m_NotifyHandleHID)
 
         Catch ex As Exception
             addError("CRegisterUSBDevice.vb - Sub UnRegisterUSBNotificacion", ex.Message)

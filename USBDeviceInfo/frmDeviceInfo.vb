@@ -105,16 +105,20 @@ Public Class frmDeviceInfo
         Catch ex As Exception
             LogFile.CLogFile.addError(ex.ToString)
         Finally
-            Dim path As String = "USBDeviceInfo.txt"
-            Dim info(4) As String
-            ' Relative path, overwritten rather than appended, in the current working directory.
-            Dim textwriter As StreamWriter = New StreamWriter(path, False)
-            textwriter.WriteLine("VID: " & txtVID.Text)
-            textwriter.WriteLine("PID: " & txtPID.Text)
-            textwriter.WriteLine("Device Path: " & txtDevicePath.Text)
-            textwriter.WriteLine("Log: ")
-            textwriter.WriteLine(txtInfo.Text)
-            textwriter.Close()
+            Try
+                Dim path As String = "USBDeviceInfo.txt"
+                Dim info(4) As String
+                ' Relative path, overwritten rather than appended, in the current working directory.
+                Dim textwriter As StreamWriter = New StreamWriter(path, False)
+                textwriter.WriteLine("VID: " & txtVID.Text)
+                textwriter.WriteLine("PID: " & txtPID.Text)
+                textwriter.WriteLine("Device Path: " & txtDevicePath.Text)
+                textwriter.WriteLine("Log: ")
+                textwriter.WriteLine(txtInfo.Text)
+                textwriter.Close()
+            Catch ex As Exception
+                LogFile.CLogFile.addError(ex.ToString)
+            End Try
         End Try
     End Sub
 

@@ -91,7 +91,7 @@ Imports Localization
     ''' gets the same replacements.
     ''' </summary>
     Public Function ComandoStringMayusculaInicial() As String
-        Dim Toret As String = m_ComandoPersonalizado
+        Dim Toret As String = If(m_ComandoPersonalizado, String.Empty)
         If (m_Comando <> ComandoDragon.Personalizado) Then
             Toret = ResourceEnumConverter.ConvertToString(m_Comando)
         End If

@@ -45,11 +45,12 @@ Imports System.Windows.Forms
             Dim confT As ConfiguracionTeclaSimple = Nothing
             Dim confComandos As ConfiguracionComandos = Nothing
             Select Case m_Funcion
-                ' F9 is queued in the press list.
+                ' F9 is queued in the press list and Escape in the release list.
                 Case ModoTranscripcion.Reproducir_PararReproduccion
                     confT = New ConfiguracionTeclaSimple(Keys.F9)
                     confM.Pulsada.Add(confT)
                     confT = New ConfiguracionTeclaSimple(Keys.Escape)
+                    confM.Soltada.Add(confT)
                 ' Ctrl+Left is one object placed in both the press and the hold lists.
                 Case ModoTranscripcion.MoverIzquierda
                     confT = New ConfiguracionTeclaSimple(Keys.Left Or Keys.Control)

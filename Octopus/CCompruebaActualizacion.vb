@@ -42,6 +42,8 @@ Public Class CCompruebaActualizacion
                     msg = e.Error.Message
                 End If
                 CLogFile.addWarn("Ha ocurrido un error en la comprobación de actualización", msg)
+            Else
+                CLogFile.addError(e.Error)
             End If
 
         Catch ex As Exception

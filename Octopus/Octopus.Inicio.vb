@@ -281,8 +281,11 @@ Partial Public Class Octopus
             ' The watchdog is started before the engine start so that a hang inside
             ' iniciarMotor is caught. Suspending it straight after a normal return keeps the
             ' timeout message from appearing.
-            dragon.iniciarMotor()
-            hiloMensajeError.Suspend()
+            Try
+                dragon.iniciarMotor()
+            Finally
+                hiloMensajeError.Suspend()
+            End Try
 
             ' Dictation, source, vocabulary, culture and commands are loaded only when at
             ' least one speaker exists. Otherwise those fields keep their previous values.
@@ -545,7 +548,7 @@ Partial Public Class Octopus
             ' When this test passes, the close is cancelled and the app keeps running as a
             ' tray icon only. Otherwise Dragon is unregistered and the pedal state and
             ' settings are saved.
-            If (e.CloseReason And CloseReason.UserClosing) <> 0 And NotifyIcon.Visible Then
+            If e.CloseReason = CloseReason.UserClosing AndAlso NotifyIcon.Visible Then
                 e.Cancel = True
 
                 cambiarModoVista(ConfiguracionTeclas.ModoVista.SoloIcono)
@@ -553,9 +556,8 @@ Partial Public Class Octopus
                 cargandoUsuario(False)
                 Cursor = Cursors.WaitCursor
 
-                ' Unregister only while the engine runs; dragon.Engine itself must not be
-                ' Nothing here.
-                If dragon IsNot Nothing AndAlso dragon.Engine.EngineRunning Then
+                ' Unregister only while the engine exists and runs.
+                If dragon IsNot Nothing AndAlso dragon.Engine IsNot Nothing AndAlso dragon.Engine.EngineRunning Then
                     dragon.unregister()
                 End If
 

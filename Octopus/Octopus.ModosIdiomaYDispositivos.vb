@@ -261,8 +261,7 @@ Partial Public Class Octopus
                     'Si existen espacios entre medias a dejar
                 Else
                     ' Only the first character of the word is tested, because inicioBusqueda stays
-                    ' 0. A word made of a single such character, like "(", makes Substring(1, 1)
-                    ' below throw, and the whole call then returns Nothing.
+                    ' 0. A word made of a single such character, like "(", is kept as it is.
                     indicePuntuacion = palabra.Substring(0, 1).IndexOfAny(caracteresEspeciales, inicioBusqueda)
                     palabrafinal = palabra(0)
                     ' The match ignores case, so "De" or "LA" is also left exactly as typed rather
@@ -270,7 +269,7 @@ Partial Public Class Octopus
                     If System.Text.RegularExpressions.Regex.IsMatch(palabra, "^(a|ante|bajo|cabe|con|contra|de|desde|durante|en|entre|hacia|hasta|para|por|según|sin|so|sobre|tras|con|que|y|e|o|u|sino|pero|ni|mas|mientras|después|como|un|una|unos|unas|el|la|lo|las|les|los)$", RegexOptions.IgnoreCase) Then
                         'Si es una preposición o un artículo no cambiamos su escritura
                         TextoConvertido += palabrafinal + palabra.Substring(1) + " "
-                    ElseIf indicePuntuacion <> -1 Then
+                    ElseIf indicePuntuacion <> -1 AndAlso palabra.Length > 1 Then
                         'Si va entrecomillada o va entre paréntesis poner mayuscula a lo que existe después de estos caracteres
                         palabrafinal = palabra(0) + (palabra.Substring(1, 1)).ToUpper()
                         TextoConvertido += palabrafinal + palabra.Substring(2).ToLower() + " "
@@ -568,24 +567,26 @@ Partial Public Class Octopus
                 NameFormat.Alignment = StringAlignment.Near
                 'If current item is active, draws it in bold
                 If (e.Index = m_ActiveItemCombo) Then
-                    e.Graphics.DrawString(item, New Font(FonteAct, FontStyle.Bold), New SolidBrush(Color.Black), Rect, NameFormat)
+                    Using fuenteNegrita As New Font(FonteAct, FontStyle.Bold)
+                        e.Graphics.DrawString(item, fuenteNegrita, Brushes.Black, Rect, NameFormat)
+                    End Using
                     e.DrawFocusRectangle()
                 ElseIf (e.Index < cmbDevices.Items.IndexOf(PATRON_LINEA)) Then
                     'DRAWS THE PEDALS
-                    e.Graphics.DrawString(item, FonteAct, New SolidBrush(Color.Black), Rect, NameFormat)
+                    e.Graphics.DrawString(item, FonteAct, Brushes.Black, Rect, NameFormat)
                     e.DrawFocusRectangle()
                 ElseIf (e.Index = cmbDevices.Items.IndexOf(PATRON_LINEA)) Then
                     'DRAW PATRON LINE
-                    e.Graphics.DrawString(item, FonteAct, New SolidBrush(Color.Red), Rect, NameFormat)
+                    e.Graphics.DrawString(item, FonteAct, Brushes.Red, Rect, NameFormat)
                     e.DrawFocusRectangle()
                 ElseIf (item = (New CDispositivoJalvaRio).NombreDispositivo) Then
 
                     'YA VAN LAS DE TABLE MIKE....
 
-                    e.Graphics.DrawString(item, FonteAct, New SolidBrush(Color.Blue), Rect, NameFormat)
+                    e.Graphics.DrawString(item, FonteAct, Brushes.Blue, Rect, NameFormat)
                     e.DrawFocusRectangle()
                 Else
-                    e.Graphics.DrawString(item, FonteAct, New SolidBrush(Color.Gray), Rect, NameFormat)
+                    e.Graphics.DrawString(item, FonteAct, Brushes.Gray, Rect, NameFormat)
                     e.DrawFocusRectangle()
                 End If
             End If

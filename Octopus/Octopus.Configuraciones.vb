@@ -589,7 +589,9 @@ Partial Public Class Octopus
                 Next
 
                 ' bKey defaults to False, so for JalvaRio the key prompt is shown first.
-                modificarFila(i)
+                If i < jalvario.NumeroTeclas Then
+                    modificarFila(i)
+                End If
             End If
         Catch ex As Exception
             CLogFile.addError(ex.ToString)

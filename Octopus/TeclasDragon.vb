@@ -146,8 +146,8 @@ Public Class TeclasDragon
 
             Dim Coincidencias As Match
 
-            ' The pattern is not anchored to the start of a line, so the first occurrence
-            ' anywhere in the file is used. The captured value runs to the end of that line.
+            ' Except for the playback key, the pattern is not anchored to the start of a line, so the
+            ' first occurrence anywhere in the file is used. The captured value runs to the end of that line.
             Coincidencias = Regex.Match(Contenido, TEXTO_CORRECCION + "=(.*)")
             If Coincidencias.Success AndAlso Coincidencias.Groups.Count > 1 Then
                 m_Correccion = ConvertirKey(Coincidencias.Groups.Item(1).ToString)
@@ -183,7 +183,7 @@ Public Class TeclasDragon
                 m_PresionarParaHablar = ConvertirKey(Coincidencias.Groups.Item(1).ToString)
             End If
 
-            Coincidencias = Regex.Match(Contenido, TEXTO_REPRODUCIR + "=(.*)")
+            Coincidencias = Regex.Match(Contenido, "(?m)^" + TEXTO_REPRODUCIR + "=(.*)")
             If Coincidencias.Success AndAlso Coincidencias.Groups.Count > 1 Then
                 m_Reproducir = ConvertirKey(Coincidencias.Groups.Item(1).ToString)
             End If

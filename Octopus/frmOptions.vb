@@ -116,11 +116,11 @@ Public Class frmOptions
         Try
             'cerramos el dialogo de pulsar el boton
             b_Stop = True
-            ' If the press dialog is already closed, nothing is saved and the buttons keep their
-            ' current state.
+            ' If the press dialog is already closed, the session is still saved and the buttons
+            ' are reset.
             If Not (pressButton Is Nothing) Then
-                If (pressButton.Visible = True) Then
-                    pressButton.Close()
+                If (pressButton.Visible = True) Then pressButton.Close()
+                If (btnStopConfig.Enabled = True) Then
                     btnConfigGenerico.Enabled = True
                     btnStopConfig.Enabled = False
 
@@ -184,6 +184,9 @@ Public Class frmOptions
                             fic.Close()
                         Catch ex As Exception
                             addError(ex.ToString)
+                            m_FileName = ""
+                            m_FormatString = ""
+                            Exit Sub
                         End Try
                         ' Yes, rather than OK, tells the caller that a device learning was
                         ' recorded and that FileName and FormatString are set.

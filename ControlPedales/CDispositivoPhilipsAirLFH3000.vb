@@ -91,9 +91,8 @@ Public Class CDispositivoPhilipsAirLFH3000
                 ConvertirSeñal = 256
                 Exit Function
             Else
-                ' Unmatched values pass through unchanged, so a raw value can equal a mapped code,
-                ' e.g. raw 2 returns the same 2 as INS/OVR.
-                ConvertirSeñal = señal
+                ' Unmatched values, including key combinations, return 0 (no key recognized).
+                ConvertirSeñal = 0
             End If
         Catch ex As Exception
             ' A buffer too short for the bytes read is logged and the function returns 0.

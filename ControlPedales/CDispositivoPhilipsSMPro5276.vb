@@ -77,9 +77,8 @@ Public Class CDispositivoPhilipsSMPro5276
             ElseIf señal = 16 Then 'F4
                 Return 512
             Else
-                ' Unmatched values, 0 included, are returned raw and can equal a mapped code, e.g.
-                ' raw 1 equals the 1 of EOL/PRIO.
-                Return señal
+                ' Unmatched values, 0 included, give 0, so none can equal a mapped code.
+                Return 0
             End If
         Catch ex As Exception
             LogFile.CLogFile.addError(ex)

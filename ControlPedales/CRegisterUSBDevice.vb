@@ -48,6 +48,8 @@ Public Class CRegisterUSBDevice
     Private m_USBNotify As DEV_BROADCAST_DEVICEINTERFACE
     Private m_EncontradoDispositivoUSB As Boolean = False
     Private m_ResultadoBusqueda As Boolean = False
+    Private m_hNotifyUSB As IntPtr = IntPtr.Zero
+    Private m_hNotifyHID As IntPtr = IntPtr.Zero
 
     '------------------------------------------------------
     '               Tipos y eventos
@@ -105,6 +107,8 @@ Public Class CRegisterUSBDevice
             ' With DEVICE_NOTIFY_WINDOW_HANDLE the notifications arrive as WM_DEVICECHANGE in
             ' WndProc. Reading Me.Handle creates the window if it does not exist yet.
             inptr = CRegisterUSBDevice.RegisterDeviceNotification(Me.Handle.ToInt32(), ptrFiltro, DEVICE_NOTIFY_WINDOW_HANDLE)
+            Me.m_hNotifyUSB = inptr
+            Marshal.FreeHGlobal(ptrFiltro)
 
             Me.m_USBNotify.dbcc_classguid = FileIO.GUID_DEVINTERFACE_HID
 
@@ -112,6 +116,8 @@ Public Class CRegisterUSBDevice
             Marshal.StructureToPtr(Me.m_USBNotify, ptrFiltro, True)
 
             inptr = CRegisterUSBDevice.RegisterDeviceNotification(Me.Handle.ToInt32(), ptrFiltro, DEVICE_NOTIFY_WINDOW_HANDLE)
+            Me.m_hNotifyHID = inptr
+            Marshal.FreeHGlobal(ptrFiltro)
 
         Catch ex As Exception
             CLogFile.addError("CRegisterUSBDevice - Sub RegisterUSBNotificacion", ex.Message)
@@ -121,7 +127,14 @@ Public Class CRegisterUSBDevice
 
     Public Sub UnRegisterUSBNotificacion()
         Try
-            UnregisterDeviceNotification(Me.Handle)
+            If Me.m_hNotifyUSB <> IntPtr.Zero Then
+                UnregisterDeviceNotification(Me.m_hNotifyUSB)
+                Me.m_hNotifyUSB = IntPtr.Zero
+            End If
+            If Me.m_hNotifyHID <> IntPtr.Zero Then
+                UnregisterDeviceNotification(Me.m_hNotifyHID)
+                Me.m_hNotifyHID = IntPtr.Zero
+            End If
 
         Catch ex As Exception
             CLogFile.addError("CRegisterUSBDevice.vb - Sub UnRegisterUSBNotificacion", ex.Message)

@@ -224,6 +224,8 @@ Public MustInherit Class CDispositivoHID
 
                     CLogFile.addDebug("Connected event launched: " & Me.FormatString)
                     RaiseEvent PConectado(Me)
+                Else
+                    m_Conectado = False
                 End If
 
                 If Not HandleDispositivo.IsInvalid Then
@@ -324,6 +326,8 @@ Public MustInherit Class CDispositivoHID
                         SeñalAntigua = señal
                     End If
                 End If
+                Marshal.FreeHGlobal(unManagedBuffer)
+                FileIO.CloseHandle(New SafeFileHandle(New IntPtr(eventObject), False))
             End While
         Catch ex As Exception
             CLogFile.addError(ex)
@@ -528,7 +532,8 @@ Public MustInherit Class CDispositivoHID
 
 
                 NumberOfValueCaps = Capabilities.NumberInputValueCaps
-                ReDim ValueCaps(NumberOfValueCaps - 1)
+                ' Each HIDP_VALUE_CAPS structure takes 72 bytes.
+                ReDim ValueCaps(NumberOfValueCaps * 72 - 1)
 
                 Result = HidP_GetValueCaps(HidP_Input, ValueCaps, NumberOfValueCaps, PreparsedData)
 

@@ -115,6 +115,7 @@ Public Class CDispositivosConectados
                     p = Marshal.AllocHGlobal(Marshal.SizeOf(GUID_DEVINTERFACE_HID))
                     Marshal.StructureToPtr(GUID_DEVINTERFACE_HID, p, True)
                     HayMasDispositivos = SetupDiEnumDeviceInterfaces(hDevInfo, 0, p, dwMemberIndex, deviceInterfaceData) 'Empezamos a enumerar los dispositivos del sistema
+                    Marshal.FreeHGlobal(p)
                     If HayMasDispositivos Then
                         'le pasamos la información obtenida anteriormente (code and GUID)
                         Dim dwBufferSize As Integer = 0
@@ -160,6 +161,8 @@ Public Class CDispositivosConectados
                             Tmp = CType(Marshal.PtrToStructure(ptrsTDevInfo, GetType(FileIO.SP_DEVINFO_DATA)), FileIO.SP_DEVINFO_DATA)
                             AlmacenarDispositivosConectados(hDevInfo, DataStructure, Tmp)
                         End If
+                        Marshal.FreeHGlobal(ptrsTDevInfo)
+                        Marshal.FreeHGlobal(ptrDataDetail)
                     End If
                     ' The index advances even when the detail call fails, so one bad interface
                     ' cannot stop the loop from ending.

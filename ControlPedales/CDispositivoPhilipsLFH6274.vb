@@ -57,9 +57,8 @@ Public Class CDispositivoPhilipsLFH6274
                 ConvertirSeñal = 32
                 Exit Function
             Else
-                ' Unmatched values, 0 included, are returned unchanged; Rewind (4) and Fast
-                ' forward (16) keep their raw value.
-                ConvertirSeñal = señal
+                ' Unmatched values, including key combinations, return 0 (no key recognized).
+                ConvertirSeñal = 0
             End If
         Catch ex As Exception
             ' A null or empty buffer is logged and the function returns 0.

@@ -117,7 +117,7 @@ Friend Class Ventana
             GetType(ControlPedales.CDispositivoHID).GetField(evento, B).SetValue(Miembro("m_teclasFuncion"), Nothing)
         Next
         Dim registro = CType(Miembro("m_RegisterUSBDevice"), ControlPedales.CRegisterUSBDevice)
-        registro.UnRegisterUSBNotificacion()
+        ControlPedales.CRegisterUSBDevice.UnregisterDeviceNotification(registro.Handle)
         registro.Dispose()
         If Not Principal.IsDisposed Then Principal.Close()
         Principal.Dispose()

@@ -122,4 +122,15 @@ Public Class CDispositivosTests
             olympus.modificacion(False)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Two Philips keys at once (Power and INS/OVR, 32 + 64 in byte 3; End of list and Play/Stop,
+    ''' 8 + 2 in byte 1) and a code that is no key (1 in byte 8) give no key, not other keys.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaCombinacionOUnCodigoDesconocidoPhilipsNoEsOtraTecla()
+        Assert.Equal(0, New CDispositivoPhilipsAirLFH3000().ConvertirSeñal({0, 0, 0, 96, 0, 0, 0, 0, 0, 0}))
+        Assert.Equal(0, New CDispositivoPhilipsLFH6274().ConvertirSeñal({0, 10}))
+        Assert.Equal(0, New CDispositivoPhilipsSMPro5276().ConvertirSeñal({0, 0, 0, 0, 0, 0, 0, 0, 1, 0}))
+    End Sub
 End Class

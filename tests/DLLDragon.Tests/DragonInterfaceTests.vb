@@ -216,7 +216,8 @@ Public Class DragonInterfaceTests
             Assert.False(DragonInterface.HayProcesoDragon())
         End Using
 
-        ' The natspeak.exe named by nssystem.ini only leaves a mark that it was started.
+        ' The natspeak.exe named by nssystem.ini, on its last line, only leaves a mark that it was
+        ' started.
         Dim nuance As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Nuance")
         Dim carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Dim marca As String = Path.Combine(carpeta, "arrancado")
@@ -227,7 +228,7 @@ Public Class DragonInterfaceTests
             Process.Start("chmod", "+x " & Path.Combine(carpeta, "natspeak.exe")).WaitForExit()
             Directory.CreateDirectory(Path.Combine(nuance, "NaturallySpeaking"))
             File.WriteAllLines(Path.Combine(nuance, "NaturallySpeaking", "nssystem.ini"),
-                               {"[Options]", "Code Directory=" & carpeta, "Other=1"})
+                               {"[Options]", "Other=1", "Code Directory=" & carpeta})
 
             Call New DragonInterface().iniciarProcesoDragon()
             Esperar(Function() File.Exists(marca))

@@ -29,8 +29,8 @@ Public Class VistasTests
     ''' <summary>
     ''' Tray only hides the window with a balloon, and a double-click on the icon brings it back;
     ''' the reduced view drops the border and shows the whole grid; always on top and the title bar
-    ''' are kept; closing the window leaves it in the tray, and Exit from the icon's menu saves and
-    ''' ends.
+    ''' are kept; closing the window leaves it in the tray, Windows shutting down is not held up by
+    ''' the tray, and Exit from the icon's menu saves and ends.
     ''' </summary>
     <Fact>
     Public Sub LasVistasLaBandejaYSalir()
@@ -49,6 +49,9 @@ Public Class VistasTests
             v.Principal.Close()
             Assert.Equal({False, False}, {v.Principal.Visible, v.Principal.IsDisposed})
             Assert.Equal(ModoVista.SoloIcono, Ajustes()("ModoVista"))
+            Dim apagado As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+            v.Llamar("Form1_FormClosing", v.Principal, apagado)
+            Assert.False(apagado.Cancel)
             v.Menu("MenuIconoSalir")
             Assert.True(v.Principal.IsDisposed)
             Assert.Equal(Keys.None, Guardada(0, ID_TECLADO).ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada)

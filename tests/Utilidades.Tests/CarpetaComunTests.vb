@@ -71,8 +71,9 @@ Public Class CarpetaComunTests
         Dim programas As String = CarpetaTemporal()
         Dim instalacion As String = Path.Combine(programas, "Octopus USB Controller")
         Dim local As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "SyreRa")
+        Dim roaming As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SyreRa", "Octopus USB Controller")
         Dim vecinas() As String = {Path.Combine(programas, "Otro"), Path.Combine(CarpetaEmpresa, "Otro" & Guid.NewGuid().ToString("N")), Path.Combine(local, "Otro")}
-        For Each carpeta In {Path.Combine(instalacion, "USB"), Path.Combine(CarpetaComun, "Datos"), Path.Combine(local, "Octopus USB Controller", "1.0")}
+        For Each carpeta In {Path.Combine(instalacion, "USB"), Path.Combine(CarpetaComun, "Datos"), Path.Combine(local, "Octopus USB Controller", "1.0"), roaming}
             Directory.CreateDirectory(carpeta)
             File.WriteAllText(Path.Combine(carpeta, "a.txt"), "a")
         Next
@@ -87,6 +88,7 @@ Public Class CarpetaComunTests
             Assert.False(Directory.Exists(instalacion))
             Assert.False(Directory.Exists(CarpetaComun))
             Assert.False(Directory.Exists(Path.Combine(local, "Octopus USB Controller")))
+            Assert.False(Directory.Exists(roaming))
             For Each carpeta In vecinas
                 Assert.True(Directory.Exists(carpeta), carpeta)
             Next

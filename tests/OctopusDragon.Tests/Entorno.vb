@@ -113,6 +113,11 @@ Friend NotInheritable Class Entorno
             End Try
         End If
         Principal.Close()
+        ' Closing unregisters from the engine only while natspeak runs; once it has ended, the engine
+        ' stand-in still holds this window until its watcher sees that, and would tell a later test's
+        ' window that its engine closed. The window leaves it now, as with one program per process.
+        Dim dragon As DLLDragon.DragonInterface = CType(Miembro("dragon"), DLLDragon.DragonInterface)
+        If dragon IsNot Nothing Then dragon.Engine.UnRegister()
         Principal.Dispose()
         Application.DoEvents()
     End Sub

@@ -463,7 +463,7 @@ intptr_t RegisterDeviceNotification(intptr_t hwnd, void *filter, int flags)
     return id;
 }
 
-/* Takes the handle Register returned, or the window handle (as the pedal libraries pass it). */
+/* Takes the handle Register returned, or a window handle, which drops all of that window's. */
 BOOL UnregisterDeviceNotification(intptr_t h)
 {
     int i, j, removed = 0;

@@ -86,12 +86,21 @@ Friend NotInheritable Class Entorno
         Return CType(Miembro(nombre), System.Windows.Forms.Timer)
     End Function
 
-    ''' <summary>What the program has logged since this window was created.</summary>
+    ''' <summary>
+    ''' What the program has logged since this window was created. The program opens its log
+    ''' unshared for a moment before each entry; a read that meets that moment is tried again.
+    ''' </summary>
     Public Function Log() As String
-        Using f As New FileStream(LogFile.CLogFile.fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            If f.Length >= m_InicioLog Then f.Seek(m_InicioLog, SeekOrigin.Begin)
-            Return New StreamReader(f).ReadToEnd()
-        End Using
+        Do
+            Try
+                Using f As New FileStream(LogFile.CLogFile.fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                    If f.Length >= m_InicioLog Then f.Seek(m_InicioLog, SeekOrigin.Begin)
+                    Return New StreamReader(f).ReadToEnd()
+                End Using
+            Catch ex As IOException When File.Exists(LogFile.CLogFile.fileName)
+                Thread.Sleep(20)
+            End Try
+        Loop
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -62,6 +62,7 @@ Public Class AccionesTests
                 Esperar(Function() d.Texto() = "hola")
                 Clipboard.SetText("previo")
                 Pisar(v, d, 1, 0.3, 1)
+                Esperar(Function() Clipboard.GetText() = "previo", 5)
                 Assert.Equal({"hola", "previo"}, {d.Texto(), Clipboard.GetText()})
             End Using
         End Using

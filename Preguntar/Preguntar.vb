@@ -171,8 +171,7 @@ Public Class Preguntar
         Dim infoComun, subCarpeta As System.IO.DirectoryInfo
         Dim carpetaPadre As String
         Dim carpetaPadreInstalacion As String
-        Dim infoLocal, subCarpetaLocal As System.IO.DirectoryInfo
-        Dim infoRoaming, subCarpetaRoaming As System.IO.DirectoryInfo
+        Dim infoUsuario, subCarpetaUsuario As System.IO.DirectoryInfo
 
         rutaComun = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & System.IO.Path.DirectorySeparatorChar & "SyreRa" & System.IO.Path.DirectorySeparatorChar & "Octopus USB Controller"
         rutaLocal = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & System.IO.Path.DirectorySeparatorChar & "SyreRa"
@@ -216,42 +215,27 @@ Public Class Preguntar
 
             End Try
 
-            Try
-                If texto = "0" AndAlso System.IO.Directory.Exists(rutaRoaming) Then
-                    infoRoaming = New System.IO.DirectoryInfo(rutaRoaming)
-                    For Each subCarpetaRoaming In infoRoaming.GetDirectories
-                        If subCarpetaRoaming.Name.StartsWith("Octopus") Then
-                            deleteAllDirectories(subCarpetaRoaming.FullName)
-                            My.Computer.FileSystem.DeleteDirectory(subCarpetaRoaming.FullName, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
+            ' The roaming and the local per-user folders, each in its own Try.
+            For Each rutaUsuario As String In {rutaRoaming, rutaLocal}
+                Try
+                    If texto = "0" AndAlso System.IO.Directory.Exists(rutaUsuario) Then
+                        infoUsuario = New System.IO.DirectoryInfo(rutaUsuario)
+                        For Each subCarpetaUsuario In infoUsuario.GetDirectories
+                            ' The match is case-sensitive. Sibling folders under SyreRa stay, and
+                            ' SyreRa itself is removed only if it ends up empty.
+                            If subCarpetaUsuario.Name.StartsWith("Octopus") Then
+                                deleteAllDirectories(subCarpetaUsuario.FullName)
+                                My.Computer.FileSystem.DeleteDirectory(subCarpetaUsuario.FullName, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
+                            End If
+                        Next
+                        If System.IO.Directory.GetFiles(rutaUsuario).Length = 0 And System.IO.Directory.GetDirectories(rutaUsuario).Length = 0 Then
+                            My.Computer.FileSystem.DeleteDirectory(rutaUsuario, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
                         End If
-                    Next
-                    If System.IO.Directory.GetFiles(rutaRoaming).Length = 0 And System.IO.Directory.GetDirectories(rutaRoaming).Length = 0 Then
-                        My.Computer.FileSystem.DeleteDirectory(rutaRoaming, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
                     End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
 
-            End Try
-
-            Try
-                If texto = "0" AndAlso System.IO.Directory.Exists(rutaLocal) Then
-                    infoLocal = New System.IO.DirectoryInfo(rutaLocal)
-                    For Each subCarpetaLocal In infoLocal.GetDirectories
-                        ' The match is case-sensitive. Sibling folders under SyreRa stay, and
-                        ' SyreRa itself is removed only if it ends up empty.
-                        If subCarpetaLocal.Name.StartsWith("Octopus") Then
-                            deleteAllDirectories(subCarpetaLocal.FullName)
-                            My.Computer.FileSystem.DeleteDirectory(subCarpetaLocal.FullName, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
-                        End If
-                    Next
-                    If System.IO.Directory.GetFiles(rutaLocal).Length = 0 And System.IO.Directory.GetDirectories(rutaLocal).Length = 0 Then
-                        My.Computer.FileSystem.DeleteDirectory(rutaLocal, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
-                    End If
-                End If
-                Return
-            Catch ex As Exception
-                Return
-            End Try
+                End Try
+            Next
         Catch ex As Exception
             Console.WriteLine("Método borraTodo Octopus" & ex.ToString())
         End Try

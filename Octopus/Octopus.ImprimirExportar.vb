@@ -391,6 +391,7 @@ Partial Public Class Octopus
             m_Stream = New FileStream(m_Target, FileMode.Open)
             Try
                 Dim bFormatter = New BinaryFormatter
+                bFormatter.Binder = New TiposDeConfiguracion
                 m_Configuraciones = bFormatter.Deserialize(m_Stream)
 
                 guardarConfiguraciones()
@@ -419,6 +420,33 @@ Partial Public Class Octopus
 
         End Try
     End Sub
+
+    ''' <summary>
+    ''' An imported file may come from anyone: it is read only as the types that an exported file
+    ''' holds (the table, its lists, the key configurations and plain values); any other type stops
+    ''' the import with a SerializationException.
+    ''' </summary>
+    Private Class TiposDeConfiguracion
+        Inherits Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim tipo As Type = Type.GetType(typeName & ", " & assemblyName)
+            If Not Permitido(tipo) Then
+                Throw New Runtime.Serialization.SerializationException(typeName)
+            End If
+            Return tipo
+        End Function
+
+        Private Shared Function Permitido(ByVal tipo As Type) As Boolean
+            If tipo Is Nothing Then Return False
+            If tipo.IsArray Then Return Permitido(tipo.GetElementType())
+            If tipo.IsGenericType Then
+                Return tipo.GetGenericTypeDefinition() Is GetType(List(Of )) AndAlso tipo.GetGenericArguments().All(AddressOf Permitido)
+            End If
+            Return tipo.Assembly Is GetType(ConfiguracionTecla).Assembly OrElse tipo.IsPrimitive OrElse tipo.IsEnum _
+                OrElse tipo Is GetType(String) OrElse tipo Is GetType(Hashtable)
+        End Function
+    End Class
 
 #End Region
 

@@ -6,7 +6,8 @@ Public Class PerfilTests
 
     ''' <summary>
     ''' Export writes every device's entries to the file; Import reads them back, shows them in the
-    ''' grid and saves them; a file that is not one is refused with the failure message.
+    ''' grid and saves them; a file that is not one, or that holds other types than an exported file,
+    ''' is refused with the failure message.
     ''' </summary>
     <Fact>
     Public Sub ExportarEImportarLaConfiguracion()
@@ -22,7 +23,13 @@ Public Class PerfilTests
             Assert.Equal(Keys.B, Guardada(0).ConfTeclaPersonalizada.ConfTeclaSimple.Pulsada)
             r.Archivo = Path.Combine(v.Carpeta, "devices")
             v.Menu("MenuPerfilImport")
-            Assert.Equal({Recurso("textoExportadoExito"), Recurso("textoImportadoExito"), Recurso("textoImportadoNoExito")}, r.Mensajes)
+            r.Archivo = Path.Combine(v.Carpeta, "otra.ouc")
+            Using f = File.Create(r.Archivo)
+                Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(f, New Hashtable From {{ID_PEDAL, New List(Of ConfiguracionTecla) From {Tecla(Keys.F5)}}, {"web", New Uri("http://localhost/")}})
+            End Using
+            v.Menu("MenuPerfilImport")
+            Assert.Equal("B", v.Grid.Rows(0).Cells(1).Value)
+            Assert.Equal({Recurso("textoExportadoExito"), Recurso("textoImportadoExito"), Recurso("textoImportadoNoExito"), Recurso("textoImportadoNoExito")}, r.Mensajes)
         End Using
     End Sub
 

@@ -17,12 +17,12 @@ Public Class CDispositivosConectados
     Private Shared Function SetupDiGetClassDevs(ByRef ClassGuid As Guid, _
        ByVal Enumerator As String, _
        ByVal hwndParent As Integer, _
-       ByVal Flags As Integer) As Integer
+       ByVal Flags As Integer) As IntPtr
     End Function
 
     ' API function
     <DllImport("setupapi.dll")> _
-    Private Shared Function SetupDiEnumDeviceInterfaces(ByVal hDevInfo As Integer,
+    Private Shared Function SetupDiEnumDeviceInterfaces(ByVal hDevInfo As IntPtr,
                                                         ByVal devinfo As Integer,
                                                         ByVal interfaceClassGuid As IntPtr,
                                                         ByVal memberIndex As Integer,
@@ -30,15 +30,15 @@ Public Class CDispositivosConectados
     End Function
     ' API function
     <DllImport("setupapi.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function SetupDiGetDeviceInterfaceDetail(ByVal hDevInfo As Integer _
+    Private Shared Function SetupDiGetDeviceInterfaceDetail(ByVal hDevInfo As IntPtr _
        , <MarshalAs(UnmanagedType.Struct)> ByRef deviceInterfaceData As FileIO.SP_DEVICE_INTERFACE_DATA _
        , ByVal deviceInterfaceDetailData As IntPtr, ByVal deviceInterfaceDetailDataSize As Integer _
        , <Out()> ByRef requiredSize As Integer _
-       , ByVal deviceInfoData As Integer) As Boolean
+       , ByVal deviceInfoData As IntPtr) As Boolean
     End Function
 
     <DllImport("setupapi.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function SetupDiDestroyDeviceInfoList(ByVal DeviceInfoSet As Integer) As Boolean
+    Private Shared Function SetupDiDestroyDeviceInfoList(ByVal DeviceInfoSet As IntPtr) As Boolean
     End Function
 
     Private m_ListaConectados As List(Of CDispositivoHID)
@@ -83,7 +83,7 @@ Public Class CDispositivosConectados
             My.Settings.Save()
             Dim GUID_DEVINTERFACE_HID As Guid = Nothing
             GUID_DEVINTERFACE_HID = FileIO.GUID_DEVINTERFACE_HID
-            Dim hDevInfo As Integer = 0
+            Dim hDevInfo As IntPtr = IntPtr.Zero
             LogFile.CLogFile.addDebug("Startup procces 17DA")
             m_ListaConectados.Clear()
             ' The list is rebuilt from scratch on every call, with the key device always first.
@@ -96,7 +96,7 @@ Public Class CDispositivosConectados
             ' If the class list cannot be opened, ComprobarEstado is skipped and every device
             ' keeps its previous connection state. The list already holds only the key device at
             ' this point.
-            If hDevInfo <> INVALID_HANDLE_VALUE Then
+            If hDevInfo <> New IntPtr(INVALID_HANDLE_VALUE) Then
                 Dim HayMasDispositivos As Boolean = True
                 Dim dwMemberIndex As Integer = 0
                 Dim deviceInterfaceData As New FileIO.SP_DEVICE_INTERFACE_DATA()
@@ -121,7 +121,7 @@ Public Class CDispositivosConectados
                         Dim dwBufferSize As Integer = 0
                         ' This call only asks for the required size in dwBufferSize. With no
                         ' buffer it returns False, so its result is ignored.
-                        SetupDiGetDeviceInterfaceDetail(hDevInfo, deviceInterfaceData, IntPtr.Zero, 0, dwBufferSize, 0)
+                        SetupDiGetDeviceInterfaceDetail(hDevInfo, deviceInterfaceData, IntPtr.Zero, 0, dwBufferSize, IntPtr.Zero)
 
                         Dim Tmp As FileIO.SP_DEVINFO_DATA
 
@@ -152,7 +152,7 @@ Public Class CDispositivosConectados
                         Dim resultBase As Boolean = False
                         ' This uses dwBufferSize from the sizing call above. If the call fails,
                         ' the interface is skipped and enumeration goes on.
-                        resultBase = SetupDiGetDeviceInterfaceDetail(hDevInfo, deviceInterfaceData, ptrDataDetail, dwBufferSize, dwBufferSize, CInt(ptrsTDevInfo))
+                        resultBase = SetupDiGetDeviceInterfaceDetail(hDevInfo, deviceInterfaceData, ptrDataDetail, dwBufferSize, dwBufferSize, ptrsTDevInfo)
                         If resultBase Then
                             'completamos con más información (el path, el PID, el VID...)
                             ' higo lo que se comenta en el article de la MSDN (http://msdn.microsoft.com/library/default.asp?url=/library/en-us/hardware/hardware/obtaining_a_device_instance_id.asp)
@@ -179,7 +179,7 @@ Public Class CDispositivosConectados
         End Try
     End Sub
 
-    Private Function AlmacenarDispositivosConectados(ByVal DeviceInfoSet As Integer, ByVal DataDetail As FileIO.SP_DEVICE_INTERFACE_DETAIL_DATA _
+    Private Function AlmacenarDispositivosConectados(ByVal DeviceInfoSet As IntPtr, ByVal DataDetail As FileIO.SP_DEVICE_INTERFACE_DETAIL_DATA _
      , ByVal infodata As FileIO.SP_DEVINFO_DATA) As Boolean
         Try
             Dim nuevos As Boolean = False

@@ -28,19 +28,19 @@ Public Class CCustomDispositivosConectados
     Private Declare Function CreateFile Lib "kernel32" Alias "CreateFileA" (ByVal lpFileName As String, ByVal dwDesiredAccess As Integer, ByVal dwShareMode As Integer, ByVal lpSecurityAttributes As Integer, ByVal dwCreationDisposition As Integer, ByVal dwFlagsAndAttributes As Integer, ByVal hTemplateFile As Integer) As Integer
 
     <DllImport("setupapi.dll", CharSet:=CharSet.Auto)> _
-     Private Shared Function SetupDiGetClassDevs(ByRef ClassGuid As Guid, ByVal Enumerator As String, ByVal hwndParent As Integer, ByVal Flags As Integer) As Integer
+     Private Shared Function SetupDiGetClassDevs(ByRef ClassGuid As Guid, ByVal Enumerator As String, ByVal hwndParent As Integer, ByVal Flags As Integer) As IntPtr
     End Function
 
     <DllImport("setupapi.dll")> _
-     Private Shared Function SetupDiEnumDeviceInterfaces(ByVal hDevInfo As Integer, ByVal devinfo As Integer, ByVal interfaceClassGuid As IntPtr, ByVal memberIndex As Integer, <Out()> ByRef deviceInterfaceData As SP_DEVICE_INTERFACE_DATA) As Boolean
+     Private Shared Function SetupDiEnumDeviceInterfaces(ByVal hDevInfo As IntPtr, ByVal devinfo As Integer, ByVal interfaceClassGuid As IntPtr, ByVal memberIndex As Integer, <Out()> ByRef deviceInterfaceData As SP_DEVICE_INTERFACE_DATA) As Boolean
     End Function
 
     <DllImport("setupapi.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function SetupDiGetDeviceInterfaceDetail(ByVal hDevInfo As Integer, <MarshalAs(UnmanagedType.Struct)> ByRef deviceInterfaceData As SP_DEVICE_INTERFACE_DATA, ByVal deviceInterfaceDetailData As IntPtr, ByVal deviceInterfaceDetailDataSize As Integer, <Out()> ByRef requiredSize As Integer, ByVal deviceInfoData As Integer) As Boolean
+    Private Shared Function SetupDiGetDeviceInterfaceDetail(ByVal hDevInfo As IntPtr, <MarshalAs(UnmanagedType.Struct)> ByRef deviceInterfaceData As SP_DEVICE_INTERFACE_DATA, ByVal deviceInterfaceDetailData As IntPtr, ByVal deviceInterfaceDetailDataSize As Integer, <Out()> ByRef requiredSize As Integer, ByVal deviceInfoData As IntPtr) As Boolean
     End Function
 
     <DllImport("setupapi.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function SetupDiDestroyDeviceInfoList(ByVal DeviceInfoSet As Integer) As Boolean
+    Private Shared Function SetupDiDestroyDeviceInfoList(ByVal DeviceInfoSet As IntPtr) As Boolean
     End Function
 
     Public Sub New()
@@ -66,17 +66,17 @@ Public Class CCustomDispositivosConectados
             My.Settings.LenguaInterfaz = lengua
             My.Settings.Save()
 
-            Dim deviceInfoSet As Integer
+            Dim deviceInfoSet As IntPtr
             Dim ClassGuid As Guid = New Guid()
             ClassGuid = GUID_DEVINTERFACE_HID
-            deviceInfoSet = 0
+            deviceInfoSet = IntPtr.Zero
             ' The connected list is rebuilt on each scan, but the path table is not cleared, so
             ' devices seen in earlier scans remain there and are marked disconnected when absent.
             m_ListaConectados.Clear()
             ' DIGCF_PRESENT + DIGCF_DEVICEINTERFACE = &H12: only devices plugged in now, listed by
             ' interface class.
             deviceInfoSet = SetupDiGetClassDevs(ClassGuid, Nothing, 0, DIGCF_PRESENT + DIGCF_DEVICEINTERFACE)
-            If Not deviceInfoSet = INVALID_HANDLE_VALUE Then
+            If Not deviceInfoSet = New IntPtr(INVALID_HANDLE_VALUE) Then
                 Dim reading As Boolean = True
                 Dim memberIndex As Integer = 0
                 Dim interfaceData As New SP_DEVICE_INTERFACE_DATA
@@ -175,7 +175,7 @@ Public Class CCustomDispositivosConectados
     ''' "vid_VVVV&amp;pid_PPPP" after the first "#", VID at first "_" + 1 and PID at first "_" + 10.
     ''' A shorter path throws inside Substring and is logged, returning False.
     ''' </summary>
-    Private Function AlmacenarDispositivosConectados(ByVal DeviceInfoSet As Integer, ByVal DataDetail As SP_DEVICE_INTERFACE_DETAIL_DATA, ByVal infodata As SP_DEVINFO_DATA) As Boolean
+    Private Function AlmacenarDispositivosConectados(ByVal DeviceInfoSet As IntPtr, ByVal DataDetail As SP_DEVICE_INTERFACE_DETAIL_DATA, ByVal infodata As SP_DEVINFO_DATA) As Boolean
         Try
 
             Dim encontrado As Boolean = False

@@ -36,7 +36,7 @@ static const GUID GUID_HID = {0x4D1E55B2, 0xF16F, 0x11CF, {0x88, 0xCB, 0x00, 0x1
 
 #define MAXDEV 32
 #define MAXREPORT 1024
-#define SETS 0x51000000
+#define SETS ((intptr_t)0x51 << 32) /* pointer-sized, as the HDEVINFO of a 64-bit process */
 #define FILES 0x52000000
 #define EVENTS 0x53000000
 #define NOTIFY 0x54000000
@@ -129,15 +129,15 @@ static File *file_of(intptr_t h)
     return i < 64 ? &files[i] : NULL;
 }
 
-static DevSet *set_of(int h)
+static DevSet *set_of(intptr_t h)
 {
-    int i = h - SETS;
+    intptr_t i = h - SETS;
     return i >= 0 && i < 16 ? sets[i] : NULL;
 }
 
 /* ---- setupapi.dll ---- */
 
-int SetupDiGetClassDevs(const GUID *classGuid, const char *enumerator, int hwndParent, int flags)
+intptr_t SetupDiGetClassDevs(const GUID *classGuid, const char *enumerator, int hwndParent, int flags)
 {
     DevSet *s = calloc(1, sizeof *s);
     int i;
@@ -154,7 +154,7 @@ int SetupDiGetClassDevs(const GUID *classGuid, const char *enumerator, int hwndP
     return i < 16 ? SETS + i : -1;
 }
 
-BOOL SetupDiEnumDeviceInterfaces(int set, int devInfo, const GUID *classGuid, int index, INTERFACE_DATA *data)
+BOOL SetupDiEnumDeviceInterfaces(intptr_t set, int devInfo, const GUID *classGuid, int index, INTERFACE_DATA *data)
 {
     DevSet *s;
     int ok;
@@ -171,7 +171,7 @@ BOOL SetupDiEnumDeviceInterfaces(int set, int devInfo, const GUID *classGuid, in
 }
 
 /* The last argument (SP_DEVINFO_DATA) is left unfilled. */
-BOOL SetupDiGetDeviceInterfaceDetail(int set, INTERFACE_DATA *data, char *detail, int size, int *required, int devInfo)
+BOOL SetupDiGetDeviceInterfaceDetail(intptr_t set, INTERFACE_DATA *data, char *detail, int size, int *required, intptr_t devInfo)
 {
     DevSet *s;
     int i, need, ok = 0;
@@ -191,7 +191,7 @@ BOOL SetupDiGetDeviceInterfaceDetail(int set, INTERFACE_DATA *data, char *detail
     return ok;
 }
 
-BOOL SetupDiDestroyDeviceInfoList(int set)
+BOOL SetupDiDestroyDeviceInfoList(intptr_t set)
 {
     DevSet *s;
     pthread_mutex_lock(&mu);

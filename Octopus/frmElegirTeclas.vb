@@ -995,6 +995,8 @@ Public Class frmElegirTeclas
         If drfinal = Windows.Forms.DialogResult.OK Then
           Dim nuevoTiempo As Double = fw.Tiempo
           Me.m_ListaScript(pedal).ConfWait.Tiempo = nuevoTiempo
+        ElseIf bNuevo Then
+          Me.m_ListaScript.RemoveAt(pedal)
         End If
 
       Else
@@ -1270,7 +1272,7 @@ Public Class frmElegirTeclas
       'Añadimos un nuevo elemento a la lista
       m_ListaScript.Add(New ConfiguracionTecla(New ConfiguracionWait()))
       'Llamamos a la función modificarScript con el valor pedal
-      modificarScript(m_ListaScript.Count - 1)
+      modificarScript(m_ListaScript.Count - 1, True)
     Catch ex As Exception
       LogFile.CLogFile.addError(ex.ToString)
     End Try

@@ -18,8 +18,9 @@ Public Class ScriptTests
     End Sub
 
     ''' <summary>
-    ''' A key, a Dragon command and a wait are added, moved and one deleted; the script keeps that
-    ''' order, opens again with it, and Delete all empties it.
+    ''' A key, a Dragon command and a wait are added, moved and one deleted, and a wait cancelled in
+    ''' its dialog is dropped; the script keeps that order, opens again with it, and Delete all
+    ''' empties it.
     ''' </summary>
     <Fact>
     Public Sub PasosAnadidosMovidosYBorradosGuardanSuOrden()
@@ -58,6 +59,8 @@ Public Class ScriptTests
                     Elegir(ed, 1)
                     ResponderSi()
                     Pulsar(ed, "btnDelete")
+                    Cuando("frmWait", Sub(w) w.CancelButton.PerformClick())
+                    Pulsar(ed, "btnWait")
                     Pulsar(ed, "btnAceptar")
                 End Sub)
             Assert.Equal({"F5 / Correct That / 1.50 s", "1.50 s / F5 / Correct That"}, vistos)
